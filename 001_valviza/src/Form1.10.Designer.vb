@@ -1,0 +1,51 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DivideAllXYObjectCoordinatesBy1000ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator45 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ConvertAllXYFromLatLongituToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertAllXYFromLatLongitudeToUTMMapXYToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetAllXYZToObjectsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator46 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AddValueToAllXYZCoordinatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mbar_photo As System.Windows.Forms.Panel
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Button30 As System.Windows.Forms.Button
+    Friend WithEvents PhotoMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ph_plot_but As System.Windows.Forms.Button
+    Friend WithEvents ph_rot_but As System.Windows.Forms.Button
+    Friend WithEvents Button32 As System.Windows.Forms.Button
+    Friend WithEvents Button28 As System.Windows.Forms.Button
+    Friend WithEvents Button39 As System.Windows.Forms.Button
+    Friend WithEvents Button38 As System.Windows.Forms.Button
+    Friend WithEvents ExtractTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtractFirstLetterFromTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtractTextStartingWithALetterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator47 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SetEmptyFieldsToAZeroToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button40 As System.Windows.Forms.Button
+    Friend WithEvents ph_del_but As System.Windows.Forms.Button
+    Friend WithEvents add_image_edit_but As System.Windows.Forms.Button
+    Friend WithEvents ph_cam_but As System.Windows.Forms.Button
+    Friend WithEvents StretchImageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator31 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_paste_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator53 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EDITFIELDToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator56 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator57 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cms_clm_list_sct2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarkToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarkAllRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarkRowsWithDuplicatedColumnDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarkRowsWithNumericalSequenceGapsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SelectBlockStartEndToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sel_blok_end As System.Windows.Forms.ToolStripMenuItem
+End Class

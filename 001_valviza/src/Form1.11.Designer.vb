@@ -1,0 +1,60 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents Button43 As System.Windows.Forms.Button
+    Friend WithEvents map_info_lab_Q As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator58 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_delcur_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator59 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_path_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator60 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_show_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ima_zoom_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator62 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ima_crop_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cms_media As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator65 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator66 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GetFieldColumnTotalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator67 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GetFieldColumnValueTotalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_add_field As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_add_field_sep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mbar_dxf As System.Windows.Forms.Panel
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents find_next_but As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents cms_dxf As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator72 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents map_list_repozmapobj As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_dxf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mbar_geo As System.Windows.Forms.Panel
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents GeometryMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator51 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents cms_sketch As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents sketch_move_all_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator63 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sketch_rot_all_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator68 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sketch_scale_all_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator74 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sketch_del_all_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mbar_rpa As System.Windows.Forms.Panel
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents Button17 As System.Windows.Forms.Button
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Button18 As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents cms_rpa As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator76 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem26 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator77 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem27 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator78 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem28 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator79 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem29 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator80 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mbar_grid As System.Windows.Forms.Panel
+    Friend WithEvents Button22 As System.Windows.Forms.Button
+    Friend WithEvents Label30 As System.Windows.Forms.Label
+    Friend WithEvents Button27 As System.Windows.Forms.Button
+    Friend WithEvents GridMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator81 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents grid_lab As System.Windows.Forms.Label
+    Friend WithEvents gcol_lab As System.Windows.Forms.Label
+    Friend WithEvents Button21 As System.Windows.Forms.Button
+    Friend WithEvents ima_move_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZoomToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PickAndZoomToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ZoomAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_zoomobj_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_zoommap_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_move_1_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_rot_1_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_scale_1_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_del_1_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_menu_but2 As System.Windows.Forms.Label
+    Friend WithEvents sketch_copy_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator22 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sketch_menu_lab As System.Windows.Forms.Label
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator52 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents menu_sidebar As System.Windows.Forms.Panel
+    Friend WithEvents sb_side_ovr As System.Windows.Forms.Button
+    Friend WithEvents sb_side_func As System.Windows.Forms.Button
+    Friend WithEvents sb_side_gps As System.Windows.Forms.Button
+    Friend WithEvents sb_side_image As System.Windows.Forms.Button
+    Friend WithEvents sb_side_mag As System.Windows.Forms.Button
+    Friend WithEvents sb_side_angle As System.Windows.Forms.Button
+    Friend WithEvents sb_side_user As System.Windows.Forms.Button
+    Friend WithEvents sb_side_grid As System.Windows.Forms.Button
+    Friend WithEvents sb_side_sketch As System.Windows.Forms.Button
+    Friend WithEvents sb_side_photo As System.Windows.Forms.Button
+    Friend WithEvents sb_side_main As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HideShowMenuSideBarToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sb_side_measure As System.Windows.Forms.Button
+    Friend WithEvents sb_side_annon As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,55 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pc_lab As System.Windows.Forms.Label
+    Friend WithEvents mbar_anno As System.Windows.Forms.Panel
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents Button29 As System.Windows.Forms.Button
+    Friend WithEvents cms_anno As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem33 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button35 As System.Windows.Forms.Button
+    Friend WithEvents Button31 As System.Windows.Forms.Button
+    Friend WithEvents Button44 As System.Windows.Forms.Button
+    Friend WithEvents Button45 As System.Windows.Forms.Button
+    Friend WithEvents MultiplyAllXYCoordinatesByValueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MergeDataFrom2ColumnsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator61 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ObjectToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator73 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents map_list_deleteall_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_repozobj2_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_delete_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_repozSOBJ_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator75 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Button36 As System.Windows.Forms.Button
+    Friend WithEvents Button41 As System.Windows.Forms.Button
+    Friend WithEvents sketch_copy_all_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator70 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DeleteAllMarkedRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator71 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReverseAllMarksToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_moveV_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents sketch_deleteV_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator83 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents sketch_addV_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents skcol_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator84 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents anno_edit_pana As System.Windows.Forms.Panel
+    Friend WithEvents anno_th_but As System.Windows.Forms.Button
+    Friend WithEvents anno_hidebox_lab As System.Windows.Forms.Label
+    Friend WithEvents anno_hideleader_lab As System.Windows.Forms.Label
+    Friend WithEvents ac_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator85 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents repozzy_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents delitem_anno_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator86 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents adv_but As System.Windows.Forms.Button
+    Friend WithEvents cms_adv As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents read_dia_cms As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator87 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator88 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents show_adv_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents adv_but_mm_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents clone_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MeasureToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_measure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents map_list_angle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button47 As System.Windows.Forms.Button
+    Friend WithEvents Button48 As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator89 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents explode_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModRPAMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator90 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents modrpa_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents exp_az_mi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents shortcut_cms As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator92 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExportToCADToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator93 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator94 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ResetclearMapDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator96 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents OpenTemplateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator97 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents IOInterfaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator98 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ImportTemplateFromDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SiteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents readout_lab As System.Windows.Forms.Label
+    Friend WithEvents ExtractFirstNumberFromTextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents rotgam_combo As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator69 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FlipBracketedItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RenumberSortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_rnc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_scn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SortColumnUsingDropDownMenuItemsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator91 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem21 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem22 As System.Windows.Forms.ToolStripMenuItem
+End Class

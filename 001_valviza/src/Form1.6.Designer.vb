@@ -1,0 +1,57 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cms_list As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents TestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisableToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_paste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents StatusToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cms_map As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents map_list_mag_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents map_list_over_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lpb As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents fbd As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents status_main_pana As System.Windows.Forms.Panel
+    Friend WithEvents status_path_lab As System.Windows.Forms.Label
+    Friend WithEvents status_total_lab As System.Windows.Forms.Label
+    Friend WithEvents epb As System.Windows.Forms.PictureBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cms_edit As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents edit_scr_copy_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents edit_scr_paste_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents edit_scr_delete_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents edit_scr_error_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_ecc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_frt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_sct As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RemoveMandatoryErrorCheckToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents PasteAboveToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ReplaceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PasteBelowToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,56 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MarkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents es_mk_but As System.Windows.Forms.Button
+    Friend WithEvents es_ds_but As System.Windows.Forms.Button
+    Friend WithEvents MarkAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents UnMarkAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mbar_cancel As System.Windows.Forms.Panel
+    Friend WithEvents cana_but As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cms_clm_list_efnft As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents plot2_help_lab As System.Windows.Forms.Label
+    Friend WithEvents plot_help_lab As System.Windows.Forms.Label
+    Friend WithEvents HiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents YouToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents axon_strip As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents snapmodeC_lab As System.Windows.Forms.Label
+    Friend WithEvents batt_lab As System.Windows.Forms.Label
+    Friend WithEvents mbar_cancel_help As System.Windows.Forms.Label
+    Friend WithEvents rot_nu As System.Windows.Forms.NumericUpDown
+    Friend WithEvents mbar_rotate As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cms_clm_list_mo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MultiplyAllValuesByNumberToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DivideAllValuesByNumberToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents AddAllValluesWithNumberToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SubtractAllValuesWithNumberToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clm_list_tf As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertToUpperCaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ConvertToLowerCaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cms_image As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ima_scalexy_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ima_scale4_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ima_reset_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ima_scalex_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ima_scaley_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator30 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents rot_sel_lab As System.Windows.Forms.Label
+    Friend WithEvents ima_hide_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator32 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_delall_cms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents adj_vert_but As System.Windows.Forms.Button
+    Friend WithEvents mbar_vertex As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,51 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ve_add_but As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents ve_del_but As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents ve_mve_but As System.Windows.Forms.Button
+    Friend WithEvents vert_ob_but As System.Windows.Forms.Label
+    Friend WithEvents vert_cl_but As System.Windows.Forms.Label
+    Friend WithEvents vert_op_but As System.Windows.Forms.Label
+    Friend WithEvents ToolStripSeparator35 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents map_list_imagemenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UserCirclesMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageMenuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DeleteAllRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mpb As System.Windows.Forms.PictureBox
+    Friend WithEvents scrn_mode_cts As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ListEditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator37 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ListEditMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListMapEditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator38 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents EditListMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EditMapListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MapListEditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MapEditListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MapEditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MapListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator40 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cms_map_clicka As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents CancelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clika_fin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cms_clika_cls As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents wait_lab As System.Windows.Forms.Label
+    Friend WithEvents io_but As System.Windows.Forms.Button
+    Friend WithEvents list_but As System.Windows.Forms.Button
+    Friend WithEvents mbar_multi4 As System.Windows.Forms.Panel
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents m4_butt As System.Windows.Forms.Button
+    Friend WithEvents DisableMandatoryErrorOnAllColumnsWithNoDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DisableAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EnableAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator33 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ima_str_but As System.Windows.Forms.Button
+    Friend WithEvents ima_bp_but As System.Windows.Forms.Button
+    Friend WithEvents ima_mov_but As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator41 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cms_clm_xyz_list As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator42 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator48 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MarkToggleToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents note_but As System.Windows.Forms.Button
+    Friend WithEvents cms_clm_list_basic As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem36 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem37 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator49 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem40 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents snapmodeE_lab As System.Windows.Forms.Label
+    Friend WithEvents CopyColumnToColumnsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExchangeColumnDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator43 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DisableEnableRowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MarkSelectedRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents UnMarkSelectedRowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents set_a_sela As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator44 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents gps_timer As System.Windows.Forms.Timer
+    Friend WithEvents map_cms_ena_divider As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mbar_gps As System.Windows.Forms.Panel
+    Friend WithEvents Button23 As System.Windows.Forms.Button
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Button25 As System.Windows.Forms.Button
+    Friend WithEvents map_cms_gps_menu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mbar_gps_but As System.Windows.Forms.Button
+    Friend WithEvents gps_pick_pana As System.Windows.Forms.Panel
+    Friend WithEvents Button24 As System.Windows.Forms.Button
+    Friend WithEvents Button26 As System.Windows.Forms.Button
+    Friend WithEvents gps_but As System.Windows.Forms.Label
+    Friend WithEvents gps_mode_lab As System.Windows.Forms.Label
+    Friend WithEvents mbar2_gps_but As System.Windows.Forms.Button
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents SetAllXYZLinesToClosedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetAllXYZLinesToOpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator36 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MultiplyAllXYObjectCordinatesBy1000ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

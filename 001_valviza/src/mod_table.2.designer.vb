@@ -1,0 +1,49 @@
+Partial Class mod_table
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents q3 As System.Windows.Forms.Label
+    Friend WithEvents dpf_tb As System.Windows.Forms.TextBox
+    Friend WithEvents dt_lab As System.Windows.Forms.Label
+    Friend WithEvents row_cms As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ONToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OFFToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SetSectionHeaderLinkToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OFFToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents SmallToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MediumToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LargeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtraLargeToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SmallToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MediumToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LargeToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExtraLargeToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents TextColumnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents YesNoColumnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Value0Or1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Value13ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ValueColumnToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SetColumnTypeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TextToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents YesOrNoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Value0Or1ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Value12Or3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AnyValueToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents table_lab As System.Windows.Forms.Label
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+End Class
