@@ -318,7 +318,7 @@ Partial Friend Class Form1
                 gp_pen.Width = 2
                 gp_pen.DashStyle = Drawing2D.DashStyle.Solid
                 m_gra.DrawLine(gp_pen, 0, sy1, m_bit_width, sy1)
-                m_gra.FillRectangle(Brushes.White, 0, (sy1 * 1.0) - 6.0, 40, 12)
+                m_gra.FillRectangle(Brushes.White, 0, sy1 - 6.0F, 40, 12)
                 If Math.Abs(grid_mety) >= 1000 Then
                     ' The label is negated to show map y, since grid_mety was counted in screen
                     ' direction.

@@ -185,7 +185,7 @@ Partial Friend Class Form1
     ''' the selection to -1. Changing to a different record also resets the cell and field
     ''' selection.
     ''' </summary>
-    Friend Sub set_cbmode_to_indezz(ByVal cindex As Integer, ByVal vert_index As Integer, ByVal setlisttocurr As Boolean)
+    Friend Sub set_cbmode_to_indezz(ByVal cindex As Integer, Optional ByVal vert_index As Integer = 0, Optional ByVal setlisttocurr As Boolean = True)
 
         do_readouttt("")
 
@@ -756,7 +756,7 @@ Partial Friend Class Form1
 
     End Function
 
-    Friend Function start_load_databasE(ByVal org_kode As Short, ByVal mergi As Boolean) As String
+    Friend Function start_load_databasE(ByVal org_kode As Short, Optional ByVal mergi As Boolean = False) As String
         ofd.FileName = ""
 
         If org_kode = 39 Then
@@ -870,7 +870,7 @@ Partial Friend Class Form1
 
 #Region "Templates"
 
-    Friend Overloads Sub save_templatee(ByVal doing_export_selected_fields As Boolean)
+    Friend Overloads Sub save_templatee(Optional ByVal doing_export_selected_fields As Boolean = False)
         sfd.FileName = ""
 
         If doing_export_selected_fields = True Then

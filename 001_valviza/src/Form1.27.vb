@@ -7,7 +7,7 @@ Partial Friend Class Form1
     ''' wn1 is read for one pane and only wn1 and wn2 for two. new_orien_hoz True puts panes side by
     ''' side, False stacks them.
     ''' </summary>
-    Friend Sub set_screen_layoutt(ByVal ignore_save_sizes As Boolean, ByVal new_orien_hoz As Boolean, ByVal wn1 As Int16, ByVal wn2 As Int16, ByVal wn3 As Int16)
+    Friend Sub set_screen_layoutt(ByVal ignore_save_sizes As Boolean, ByVal new_orien_hoz As Boolean, ByVal wn1 As Int16, Optional ByVal wn2 As Int16 = -1, Optional ByVal wn3 As Int16 = -1)
 
         ' Hidden while views are reparented and resized, and shown again only at the end of the
         ' Try.

@@ -451,4 +451,93 @@ Partial Class Form1
 
     Private components As System.ComponentModel.IContainer
 
+    '---------------------------------------------------------------------------------
+    Friend CENT_SNAP_PEN As New Pen(Color.Black, 1)
+    Friend comportCLASS As comport
+    Friend dxf_menu As Boolean
+    Friend dxf_bp As Integer
+    Friend geometry_current As Integer
+    Friend geometry_current_vertice As Integer
+    Friend anno_menu As Boolean
+    Friend annotation_current As Integer
+    Friend Mrpa_current As Integer
+    Friend Mrpa_current_vertice As Integer
+    Friend rpa_menu As Boolean
+    Friend photo_current As Integer
+    Friend photoHOLDER_current As Integer
+    Friend photo_menu As Boolean
+    Friend mapset_ALERT_flag As Boolean
+    Friend hold_read_diam As Double
+    Friend polycircle_snap_reboot_flagg As Boolean
+    Friend gps_enabled As Boolean
+    Friend gps_menu As Boolean
+    Friend ugps_en(1) As Double
+    Friend ugps_xy(1) As Double
+    Friend blip_textt(3) As String
+    Friend blip_x(3) As Double
+    Friend blip_y(3) As Double
+    Friend ucircle_diam(1) As Single
+    Friend ucircle_menuu As Boolean
+    Friend ucircle_x(1) As Double
+    Friend ucircle_y(1) As Double
+    Friend uxcircle_x(1) As Double
+    Friend uxcircle_y(1) As Double
+    Friend grid_menu As Boolean
+    Friend hide_BUILDerror As Boolean
+    Friend hide_image As Boolean
+    Friend hide_readoutt As Boolean
+    Friend ignore_dsp_list_screen As Boolean
+    Friend ignore_dsp_map_screen As Boolean
+    Friend ignore_rot_combo As Boolean
+    Friend ignore_rot_vuk As Boolean
+    Friend menu_sidebar_show As Boolean
+    Friend SHOW_adv_but As Boolean
+    Friend show_Cimagee As Boolean
+    Friend Show_gridd As Boolean
+    Friend show_hatch As Boolean
+    Friend show_zoom_window As Boolean
+    Friend show_zoom_window_location As Boolean
+    Friend grid_mess As String
+    Friend mwin_1_stat As Short
+    Friend mwin_2_stat As Short
+    Friend mwin_3_stat As Short
+    Friend scrn_edit_2sr_percentage As Double
+    Friend scrn_edit_3sr_percentage As Double
+    Friend scrn_list_2sr_percentage As Double
+    Friend scrn_list_3sr_percentage As Double
+    Friend scrn_map_2sr_percentage As Double
+    Friend scrn_map_3sr_percentage As Double
+    Friend show_kbb As Boolean
+    Friend stylus_moda As Integer
+    Friend kate_bypass As Boolean
+    Friend kate_overide As Boolean
+    Friend kate_unlokk As Boolean
+    Friend geo_menuu As Boolean
+    Friend image_menu As Boolean
+    Friend map_menus_runningg As Boolean
+    Friend axomedit_font As Integer
+    Friend axomedit_h As Integer
+    Friend axomedit_maxx As Integer
+    Friend axomedit_w As Integer
+    Friend current_export_filterr As Integer
+    Friend current_import_filter As Integer
+    Friend header_export_filter As Integer
+    Friend default_tablefile_name As String
+    Friend default_tableimage_path As String
+    Friend export_arborcad_dxf_patha As String
+    Friend export_arborcad_script_patha As String
+    Friend loaded_ima_pathh As String
+    Friend notes_user_notes As String
+    Friend temp_dbase_map_path As String
+    Friend template_LIVE_Npath As String
+    Friend export_summ_zero As Boolean
+    Friend mtextb_flagg As Boolean
+    Friend notes_user_dispp As Boolean
+    Friend copy_buff() As String
+    Friend DOING_build_drawstak As Boolean
+    Friend drawstak_reboot_flagg As Boolean
+    Friend edit_map_screen_NOredisp_flagg As Boolean
+    Friend export_command_list_count As Integer = 13
+    Friend export_command_listt(12) As String
+    Friend END_SNAP_PEN As New Pen(Color.Black, 1)
 End Class

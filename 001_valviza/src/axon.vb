@@ -152,8 +152,4 @@ Partial Friend Class axon
     Friend WithEvents xyz_cz_but As Button
     Friend WithEvents use_psel_but As Button
 
-    Friend ret_text_count As Integer
-    Friend idf_index As Integer
-    Friend currline As String
-    Friend start_valinc As Single
 End Class

@@ -12,8 +12,8 @@ Public Class copy_column
             Exit Sub
         End If
         For a = 0 To fields_count - 1
-            If screen_field(True, True, True, True, a) = True Then
-                fc_cb.Items.Add(fields_name(a))
+            If screen_field(True, True, True, True, True, True, a) = True Then
+                fc_cb.Items.Add(fields_namee(a))
             End If
         Next
     End Sub

@@ -3,7 +3,7 @@ Partial Module main_modw
     ''' <summary>
     ''' Indexed by drawing colour number 0 to 255 and filled by setup_cadcols.
     ''' </summary>
-    Dim cadkols_argb() As Integer
+    Dim cadkols_argb(255) As Integer
 
     ''' <summary>
     ''' Only the sign is used, to pick the checkbox size in get_a_cb_cbb.

@@ -399,7 +399,7 @@ Partial Module main_modw
     ''' A typo below 0 shows a critical icon, above 0 an exclamation, and 0 information. An empty
     ''' tity falls back to app_namee.
     ''' </summary>
-    Friend Sub do_msgboz(ByVal mess As String, ByVal ex_mess As String, ByVal typo As SByte, ByVal tity As String)
+    Friend Sub do_msgboz(ByVal mess As String, Optional ByVal ex_mess As String = "", Optional ByVal typo As SByte = 0, Optional ByVal tity As String = "")
         Dim banda As Microsoft.VisualBasic.MsgBoxStyle
         Dim titles As String
         titles = app_namee

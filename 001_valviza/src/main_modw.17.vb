@@ -873,7 +873,23 @@ HJAAAA:
 #Region "Main Variables - previously in MAIN MOD"
 
 #Region "STREAMS GLOBALS"
+    Friend Function open_sr(ByVal pth As String) As Boolean
+        Try
+            sr = New System.IO.StreamReader(pth)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 
+    Friend Function create_sw(ByVal pth As String) As Boolean
+        Try
+            sw = New System.IO.StreamWriter(pth, False)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 #End Region
 
 #Region "Constants"

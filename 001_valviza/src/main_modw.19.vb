@@ -19,7 +19,7 @@ Partial Module main_modw
     ''' group matches. A multi-line message depends on its first line assigning tp before the
     ''' following lines append to it.
     ''' </summary>
-    Function do_yesno_box(com As String, dattt As String) As Boolean
+    Function do_yesno_box(com As String, Optional dattt As String = "") As Boolean
         ' The title stays "Alert" unless a key sets its own.
         Dim tit As String = "Alert"
         ' tp is shared module state and is cleared on every call, so text left by an earlier call

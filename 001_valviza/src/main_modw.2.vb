@@ -45,7 +45,7 @@ Partial Module main_modw
     Friend stop_ffs As Boolean
     Friend AXIOMM As axon
 
-    Friend ignore_dsp_map_edit_list As Boolean
+    Friend ignore_dsp_map_edit_list As Boolean = True
 
 
     Friend win_1_stat As Short

@@ -8,7 +8,7 @@ Partial Module main_modw
     ''' bound itself, with no check. All parameters are ByVal, so the changes to expand and forceit
     ''' below stay local to this call.
     ''' </summary>
-    Friend Sub chk_array(ByVal arak As String, ByVal expand As Integer, ByVal actual_needed As Integer, ByVal forceit As Boolean)
+    Friend Sub chk_array(ByVal arak As String, ByVal expand As Integer, ByVal actual_needed As Integer, Optional ByVal forceit As Boolean = False)
 
         ' The name is lowered before comparing, so callers may pass it in any case. Every branch
         ' ends in Exit Sub, so at most one group is touched per call.
@@ -742,6 +742,13 @@ Partial Module main_modw
             Exit Sub
         End If
 
+    End Sub
+
+    Friend Sub reset_dxf_countz()
+        lipoo_total = 0
+        lipoo_text_total = 0
+        lipod_xy_stak_totall = 0
+        lipod_rz_stak_total = 0
     End Sub
 
 End Module

@@ -4,8 +4,6 @@ Imports System.Math
 Partial Module main_modw
     'SOLAR APPROX FORMULAE
 
-    Friend Const pi_2 As Double = 2 * PI
-    Friend Const one_degree As Double = PI / 180
 
     Friend clusty(,) As Short
     Friend nest_tally() As Integer

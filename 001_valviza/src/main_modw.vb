@@ -109,7 +109,6 @@ Partial Module main_modw
     Friend polycircle_snap_total As Integer
     Friend sizeoftext As Drawing.Size
     '---------------------------------------------------------------------------------
-    Friend Const C_geometry_layerr As String = "Axciscape_Sketch_lines"
     ''' <summary>
     ''' "7" is an AutoCAD Colour Index value, drawn white on a dark background and black on a light
     ''' one.
@@ -280,7 +279,6 @@ Partial Module main_modw
 
 
     '-----------------------------------Constants,variables and types---------------------------------------------------------------    
-    Friend Const app_namee As String = "AxciScape"
     Friend Const app_ws As String = "AxciScape_Work_Space"
 
     '-------------------------------------------------------------------------------
@@ -425,4 +423,299 @@ Partial Module main_modw
     Friend Const uke_mess As String = "Vxgufukytmx}.Kp~)Ewtq" & ChrW(&H81)
     Friend Const ikf_mess As String = "Vxgufukytmx}.Kp~)Fu" & ChrW(&H81) & "onu$Iuxqlhm:"
 
+    '---------------------------------------------------------------------------------
+    Friend cell_bdr_col As New SolidBrush(Color.Black)
+    Friend cell_bg_col As New SolidBrush(Color.Black)
+    Friend cell_txt_col As New SolidBrush(Color.Black)
+    Friend gp_brush As New SolidBrush(Color.Black)
+    Friend dspar_pen As New Pen(Color.Black, 1)
+    Friend gp_pen As New Pen(Color.Black, 1)
+    Friend fld_scell_bg_col As Color = Color.LightYellow
+    Friend format_centre_wrap As New StringFormat
+    Friend format_centree As New StringFormat
+    Friend format_left As New StringFormat
+    Friend format_right As New StringFormat
+    Friend map_bitmap_colorMatrix As New Imaging.ColorMatrix
+    Friend map_bitmap_ia As New Imaging.ImageAttributes
+    Friend pb_txt10 As New Font("Microsoft Sans Serif", 10, FontStyle.Regular, GraphicsUnit.Pixel)
+    Friend pb_txt12 As New Font("Microsoft Sans Serif", 12, FontStyle.Regular, GraphicsUnit.Pixel)
+    Friend pb_txt20 As New Font("Microsoft Sans Serif", 20, FontStyle.Regular, GraphicsUnit.Pixel)
+    Friend pb_txt8 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Pixel)
+    Friend pb_txt_n8 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Pixel)
+    Friend SB_gp As New System.Text.StringBuilder
+    Friend AXIOMEDITEXT As New axomedit
+    Friend lipkode() As Byte
+    Friend liplayy() As Byte
+    Friend lipod_rz_stak_data() As Single
+    Friend lipod_rz_stak_idd() As SByte
+    Friend lipod_rz_stak_total As Integer
+    Friend lipod_xy_stak_totall As Integer
+    Friend lipoo_text_total As Integer
+    Friend lipoo_total As Integer
+    Friend lipod_texti() As String
+    Friend lipod_xy_stak(,) As Double
+    Friend lipodixx() As Integer
+    Friend lipodizz() As Integer
+    Friend lipstat() As Boolean
+    Friend current_nlayers As Integer = -1
+    Friend total_nlayers As Integer
+    Friend nlayers() As String
+    Friend nlayers_cadcol() As Integer
+    Friend nlayers_prgcol() As Integer
+    Friend nlayers_ltn() As Short
+    Friend nlayers_stata() As Boolean
+    Friend circy_famy() As Short
+    Friend circy_rad() As Double
+    Friend circy_x() As Double
+    Friend circy_y() As Double
+    Friend family_ents() As Integer
+    Friend family_x1() As Double
+    Friend family_x2() As Double
+    Friend family_y1() As Double
+    Friend family_y2() As Double
+    Friend bitmap_map_statt As Boolean
+    Friend c_bit_flag As Boolean
+    Friend data_map_statuss As Boolean
+    Friend map_dxf_statass As Boolean
+    Friend map_running As Boolean
+    Friend opt_dxf As Boolean
+    Friend work_map_statuss As Boolean
+    Friend DXF_CONVERT_VERSION As Short = 401
+    Friend dxf_line_width As Integer
+    Friend run_statar As Integer
+    Friend scroll_modee As Integer
+    Friend ignore_dxf_text As Boolean
+    Friend pzoom_ratee As Double
+    Friend zoom_rrate As Double
+    Friend map_bitmap_bp_x() As Double
+    Friend map_bitmap_bp_y() As Double
+    Friend map_bitmap_scale_x() As Double
+    Friend map_bitmap_scale_y() As Double
+    Friend map_bitmap_x() As Double
+    Friend map_bitmap_y() As Double
+    Friend map_bitmap_gammy() As Single
+    Friend map_bitmap_rotatar() As Single
+    Friend map_bitmap_h() As Integer
+    Friend map_bitmap_ww() As Integer
+    Friend map_bitmap_path() As String
+    Friend map_bitmap_stat() As Boolean
+    Friend map_bitmapp_currentt As Integer = -1
+    Friend map_bitmapp_total As Integer
+    Friend load_map_bitmap_gammy() As Single
+    Friend load_map_bitmap_rotatar() As Single
+    Friend load_map_bitmap_h() As Integer
+    Friend load_map_bitmap_w() As Integer
+    Friend load_map_bitmap_path() As String
+    Friend load_map_bitmap_rot_x() As Double
+    Friend load_map_bitmap_rot_y() As Double
+    Friend load_map_bitmap_scale_x() As Double
+    Friend load_map_bitmap_scale_y() As Double
+    Friend load_map_bitmap_x() As Double
+    Friend load_map_bitmap_y() As Double
+    Friend load_map_bitmap_total As Integer
+    Friend current_naza As Integer
+    Friend naza_count As Integer
+    Friend naza_dd() As String
+    Friend naza_tit() As String
+    Friend naza_utextt() As String
+    Friend naza_sorted() As Boolean
+    Friend naza_typa() As Short
+    Friend geometry_closed() As Boolean
+    Friend geometry_countt As Integer
+    Friend geometry_rad() As Double
+    Friend geometry_type() As Short
+    Friend geometry_xyz() As String
+    Friend annonn_flag As Boolean
+    Friend Const annotation_blob_dia As Single = 0.25F
+    Friend annotation_box_h() As Double
+    Friend annotation_box_line_xx() As Double
+    Friend annotation_box_line_y() As Double
+    Friend annotation_box_w() As Double
+    Friend annotation_box_x() As Double
+    Friend annotation_box_y() As Double
+    Friend annotation_targ_xx() As Double
+    Friend annotation_targ_y() As Double
+    Friend annotation_countt As Integer
+    Friend annotation_desc() As String
+    Friend annotation_hide_boxx() As Boolean
+    Friend annotation_hide_leader() As Boolean
+    Friend annotation_txt_heightt() As Single
+    Friend Mrpa_count As Integer
+    Friend Mrpa_stat() As Short
+    Friend Mrpa_xyz() As String
+    Friend rpa_flag As Boolean
+    Friend RPA_mod_Onn As Boolean
+    Friend photo_desc() As String
+    Friend photo_pathh() As String
+    Friend photo_tag() As String
+    Friend photo_Thpath() As String
+    Friend Photo_field_current As Integer
+    Friend Photo_field_fullpathh() As String
+    Friend Photo_field_fullthumbpath() As String
+    Friend Photo_field_idd() As Integer
+    Friend Photo_field_ima_rectt() As Rectangle
+    Friend photo_flag As Boolean
+    Friend photo_folder_user As String
+    Friend photo_Mainpath As String
+    Friend Const photo_marker_size As Single = 1.0F
+    Friend Const photo_tag_x_offset As Single = 1.0F
+    Friend Const photo_tag_y_offset As Single = 0.5F
+    Friend photoHOLDER_photo_id() As Integer
+    Friend photoHOLDER_rot() As Single
+    Friend VARZz_count As Integer
+    Friend VARZz_DEFvaluee() As String
+    Friend VARZz_desc() As String
+    Friend VARZz_name() As String
+    Friend VARZz_id() As Short
+    Friend VARZz_mult_type() As Short
+    Friend mapsett() As String
+    Friend mapsett_rot_angla As Double
+    Friend mapsett_rot_flagg As Boolean
+    Friend mapsett_user_temp_lab_1 As Boolean
+    Friend mapsett_user_temp_lab_22 As Boolean
+    Friend mapsett_user_temp_lab_1_fieldname As String
+    Friend mapsett_user_temp_lab_22_fieldname As String
+    Friend unpack_mapsett_k_colr() As String
+    Friend unpack_mapsett_k_dcrule() As String
+    Friend unpack_mapsett_k_dlayrulee() As String
+    Friend unpack_mapsett_k_drrule() As String
+    Friend unpack_mapsett_k_laya() As String
+    Friend unpack_mapsett_k_wid() As String
+    Friend unpack_mapsett_k_con() As Boolean
+    Friend unpack_mapsett_k_drr() As Boolean
+    Friend unpack_mapsett_k_global_flagg() As Boolean
+    Friend unpack_mapsett_k_functt() As Short
+    Friend unpack_mapsett_k_targ() As Short
+    Friend colour_pack As String
+    Friend symbol_pack As String
+    Friend gp_array() As String
+    Friend valers() As String
+    Friend gp_com() As PointF
+    Friend index_drawstak_count As Integer
+    Friend sort_array_counter As Integer
+    Friend xy_drawstak_count As Integer
+    Friend xyz_read_diam_count As Integer
+    Friend index_drawstakk() As Integer
+    Friend new_valers_count As Short
+    Friend valers_count As Short
+    Friend valers_xy_count As Short
+    Friend polycircle_snap_xy(,) As Double
+    Friend sort_array_byte() As Byte
+    Friend sort_array_Msingg(,) As Single
+    Friend sort_array_Psing(,) As Single
+    Friend sort_array_Ssing() As Single
+    Friend sort_xy_array(,) As Double
+    Friend valers_xy(,) As Double
+    Friend xy_drawstakk(,) As Double
+    Friend xyz_read_diam() As Double
+    Friend Nincursion_ang_diff() As Single
+    Friend Nincursion_ang_from_0() As Single
+    Friend Nincursion_stat() As Short
+    Friend Nincursion_x1() As Double
+    Friend Nincursion_y1() As Double
+    Friend gps_conv_mode As Short
+    Friend gps_store_modee As Short
+    Friend gps_port_name As String
+    Friend gps_read_statuss As Integer
+    Friend ugps_picked As Boolean
+    Friend blip_statuss(3) As Boolean
+    Friend ucircle_pickedd(1) As Boolean
+    Friend uxcircle_stat(1) As Boolean
+    Friend edit_field_sizerr As Short
+    Friend header_stat As Short
+    Friend edit_scrn_can_scroll_right As Boolean
+    Friend esdisp As Boolean
+    Friend grid_font_size_larger As Boolean
+    Friend grid_size_large As Boolean
+    Friend hide_dxf_hatch As Boolean
+    Friend hide_listTBAR As Boolean
+    Friend hide_MAPerror As Boolean
+    Friend hide_sbarzz As Boolean
+    Friend ignore_dsp_edit_screen As Boolean
+    Friend ignore_io_shortcut_menu As Boolean
+    Friend list_screen_row_header As Boolean
+    Friend orient_hoz As Boolean
+    Friend zoom_windoww As Boolean
+    Friend edit_scrn_last_column_count As Integer
+    Friend edit_scrn_scroll_val As Integer
+    Friend hide_textbackg As Boolean
+    Friend list_header_factorr As Single
+    Friend stylus_active As Boolean
+    Friend stylus_x As Integer
+    Friend stylus_yy As Integer
+    Friend hold_add As Boolean
+    Friend hold_auto As Boolean
+    Friend hold_copy As Boolean
+    Friend hold_include As Boolean
+    Friend hold_mplot As Boolean
+    Friend hold_no As Boolean
+    Friend hold_plott As Boolean
+    Friend hold_count As String
+    Friend hold_end As String
+    Friend hold_field As String
+    Friend hold_mcnt_val As String
+    Friend hold_start As String
+    Friend holda_end As String
+    Friend holda_start As String
+    Friend hold_io_tab As Integer
+    Friend CLONE_modar As Boolean
+    Friend Force_read_DIAM_mode As Boolean
+    Friend MOD_PLOT_DIA_MM As Boolean
+    Friend MOD_PLOT_DIA_FACTOR As Double
+    Friend MOD_PLOT_DIA_field As String
+    Friend axomtable_maxx As Boolean
+    Friend draw_map_first As Boolean
+    Friend mtextt_flagg As Boolean
+    Friend osnap_flag As Boolean
+    Friend sketch_flag As Boolean
+    Friend symOL_flagg As Boolean
+    Friend use_black_bggg As Boolean
+    Friend use_map_colourr As Boolean
+    Friend use_map_slinetype As Boolean
+    Friend cad_export_single_layer_namee As String
+    Friend excel_mult_mode_charr As String
+    Friend osnap_val As String
+    Friend smult_val As String
+    Friend custom_photo_pathhh As String
+    Friend database_LIVE_Npath As String
+    Friend install_script_layerz As Integer
+    Friend map_colourr As String
+    Friend smult_flaga As Boolean
+    Friend spline_flagg As Boolean
+    Friend changez_database As Boolean
+    Friend changez_template As Boolean
+    Friend edit_changes_mada As Boolean
+    Friend edit_control_returnn As Boolean
+    Friend gp_return As Integer
+    Friend import_return As Integer
+    Friend mdf_return_integer As Integer
+    Friend add_field_text As String
+    Friend atext As String
+    Friend jolak As String
+    Friend axom_strip_field_index As Integer
+    Friend cell_select_stat As Integer
+    Friend copy_buff_count As Integer
+    Friend current_field As Integer
+    Friend current_index As Integer
+    Friend current_verticee As Integer
+    Friend logi_count As Integer
+    Friend modification_index As Integer
+    Friend name_list_flipper_list_count As Integer
+    Friend rot_gam_select As Integer
+    Friend temp_fields_base As Integer
+    Friend temp_fields_count As Integer
+    Friend doing_3d_xy_drawstak As Boolean
+    Friend process_global_circle As Boolean
+    Friend logii(11) As String
+    Friend name_list_flipper_list() As String
+    Friend UFU_kountflg As Boolean
+    Friend xyz_copy_buff As String
+
+    Friend dbase_map_pathh As String
+    Friend loaded_dxf_pathh As String
+    Friend doing_mousemove As Boolean
+    Friend changez_map As Boolean
+    Friend Enum my_flags As Short
+        xya_circle_STRT = 66
+    End Enum
 End Module
