@@ -468,7 +468,6 @@ Partial Class Form1
     Friend photo_menu As Boolean
     Friend mapset_ALERT_flag As Boolean
     Friend hold_read_diam As Double
-    Friend polycircle_snap_reboot_flagg As Boolean
     Friend gps_enabled As Boolean
     Friend gps_menu As Boolean
     Friend ugps_en(1) As Double
@@ -535,7 +534,6 @@ Partial Class Form1
     Friend notes_user_dispp As Boolean
     Friend copy_buff() As String
     Friend DOING_build_drawstak As Boolean
-    Friend drawstak_reboot_flagg As Boolean
     Friend edit_map_screen_NOredisp_flagg As Boolean
     Friend export_command_list_count As Integer = 13
     Friend export_command_listt(12) As String

@@ -511,6 +511,16 @@ jpmy_skyp:
     ''' Uses the same tag-value-"~" scheme as the colour pack, with a to d, k to q for diama rows 0
     ''' to 6, and r to w. The second dimension of diama must therefore hold at least 7 rows.
     ''' </summary>
+    ''' <summary>
+    ''' Index of a symbol in unpack_symbol_k_name, -1 when no symbol has that name.
+    ''' </summary>
+    Friend Function get_sim_index(ByVal sim_name As String) As Integer
+        For hul As Integer = 0 To unpack_symbol_k_count - 1
+            If unpack_symbol_k_name(hul) = sim_name Then Return hul
+        Next
+        Return -1
+    End Function
+
     Friend Function repack_symbol_packa() As String
         Dim hul As Integer, bj As String
         bj = ""

@@ -698,4 +698,77 @@ Partial Module main_modw
         AddHandler ryt.Click, AddressOf muhh
         Return ryt
     End Function
+    ''' <summary>
+    ''' Straight-line distance between two points.
+    ''' </summary>
+    Friend Function get_distance_Doublee(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double) As Double
+        Return Math.Sqrt((x2 - x1) ^ 2 + (y2 - y1) ^ 2)
+    End Function
+
+    Friend Function get_distance_single(ByVal x1 As Single, ByVal y1 As Single, ByVal x2 As Single, ByVal y2 As Single) As Single
+        Return CSng(Math.Sqrt((x2 - x1) ^ 2 + (y2 - y1) ^ 2))
+    End Function
+
+    ''' <summary>
+    ''' Compass bearing in degrees (0 to under 360, clockwise from north, y up) from point 1 to
+    ''' point 2, as get_xy_dub takes it: x = sin, y = cos.
+    ''' </summary>
+    Friend Function get_bearingd(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double) As Double
+        Dim bear As Double = Math.Atan2(x2 - x1, y2 - y1) / one_degree
+        If bear < 0 Then bear += 360
+        Return bear
+    End Function
+
+    Friend Function get_ofst_x_dub(ByVal bear As Double, ByVal dist As Double) As Double
+        Return Math.Sin(bear * one_degree) * dist
+    End Function
+
+    Friend Function get_ofst_y_dub(ByVal bear As Double, ByVal dist As Double) As Double
+        Return Math.Cos(bear * one_degree) * dist
+    End Function
+
+    ''' <summary>
+    ''' Leaves in pixel_x and pixel_y the offset of dist at bearing sank turned by rota.
+    ''' </summary>
+    Friend Sub rotate_a_vertice(ByVal dist As Single, ByVal sank As Single, ByVal rota As Single)
+        pixel_x = get_ofst_x_dub(sank + rota, dist)
+        pixel_y = get_ofst_y_dub(sank + rota, dist)
+    End Sub
+
+    ''' <summary>
+    ''' Angle A in radians opposite side a, from the three side lengths (cosine rule).
+    ''' </summary>
+    Friend Function get_angle_A_cosine_rulee(ByVal a As Double, ByVal b As Double, ByVal c As Double) As Double
+        side_a = a : side_b = b : side_c = c
+        If side_b = 0 Or side_c = 0 Then Return 0
+        side_a = (side_b ^ 2 + side_c ^ 2 - side_a ^ 2) / (2 * side_b * side_c)
+        If side_a > 1 Then side_a = 1
+        If side_a < -1 Then side_a = -1
+        Return Math.Acos(side_a)
+    End Function
+
+    Friend Function get_contrast_lab_colourr(ByVal lab As Label) As Label
+        lab.ForeColor = get_contrast_colour(lab.BackColor)
+        Return lab
+    End Function
+
+    Friend Function get_contrast_cms_colourr(ByVal itm As ToolStripMenuItem) As ToolStripMenuItem
+        itm.ForeColor = get_contrast_colour(itm.BackColor)
+        Return itm
+    End Function
+
+    Private Function get_contrast_colour(ByVal bk As Color) As Color
+        ' Perceived brightness: light backgrounds get black text, dark ones white.
+        If bk.R * 0.299 + bk.G * 0.587 + bk.B * 0.114 > 140 Then Return Color.Black
+        Return Color.White
+    End Function
+
+    ''' <summary>
+    ''' Shortens a text to at most maxlen characters, keeping its end behind "...".
+    ''' </summary>
+    Friend Function elipsiate(ByVal ipt As String, ByVal maxlen As Integer) As String
+        If ipt.Length <= maxlen Then Return ipt
+        Return "..." & ipt.Substring(ipt.Length - (maxlen - 3))
+    End Function
+
 End Module

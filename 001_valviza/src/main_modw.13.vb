@@ -178,6 +178,44 @@ Partial Module main_modw
     ''' created. Flags and non-zero or non-empty settings are written only when set, so absent
     ''' entries reload as their defaults.
     ''' </summary>
+    ''' <summary>
+    ''' Inverse of repack_data_line: the SVD/SVK/SVM/SVX/SVI flags go into the unpack_svr_*
+    ''' settings, every other "name#data~" item into unpack_data_name/_data/_count.
+    ''' </summary>
+    Friend Sub unpack_data_linea(ByVal wik As String)
+        unpack_data_count = 0
+        unpack_svr_disabled = False
+        unpack_svr_marked = False
+        unpack_svr_mtypa_NOT_FIELDS = 0
+        unpack_svr_xyz_NOT_FIELDSs = ""
+        unpack_svr_ima_NOT_FIELDS = ""
+        If unpack_data_name Is Nothing Then chk_array("unpack", 20, -1, True)
+        If wik Is Nothing OrElse wik = "" Then Exit Sub
+        UDL_mik_sta = 0
+        Do
+            UDL_counta3 = wik.IndexOf("~"c, UDL_mik_sta)
+            If UDL_counta3 < 0 Then UDL_counta3 = wik.Length
+            UDL_mik_count = wik.IndexOf("#"c, UDL_mik_sta, UDL_counta3 - UDL_mik_sta)
+            If UDL_mik_count > UDL_mik_sta Then
+                UDL_doing_sv = wik.Substring(UDL_mik_sta, UDL_mik_count - UDL_mik_sta)
+                ULS_nik = wik.Substring(UDL_mik_count + 1, UDL_counta3 - UDL_mik_count - 1)
+                Select Case UDL_doing_sv
+                    Case "SVD" : unpack_svr_disabled = True
+                    Case "SVK" : unpack_svr_marked = True
+                    Case "SVM" : unpack_svr_mtypa_NOT_FIELDS = CShort(Val(ULS_nik))
+                    Case "SVX" : unpack_svr_xyz_NOT_FIELDSs = ULS_nik
+                    Case "SVI" : unpack_svr_ima_NOT_FIELDS = ULS_nik
+                    Case Else
+                        chk_array("unpack", 20, 1, False)
+                        unpack_data_name(unpack_data_count) = UDL_doing_sv
+                        unpack_data_data(unpack_data_count) = ULS_nik
+                        unpack_data_count += 1
+                End Select
+            End If
+            UDL_mik_sta = UDL_counta3 + 1
+        Loop While UDL_mik_sta < wik.Length
+    End Sub
+
     Friend Function repack_data_line() As String
         SB_repack_line.Clear()
         If unpack_svr_disabled = True Then SB_repack_line.Append("SVD" & "#" & "t" & "~")

@@ -368,6 +368,17 @@ skipddf:
     End Sub
 
     ''' <summary>
+    ''' Inverse of load_listboxx: the list's items joined, each ended by seppa.
+    ''' </summary>
+    Friend Function unload_listbox(ByVal bui As ListBox, ByVal seppa As String) As String
+        Dim stk As String = ""
+        For Each itm As Object In bui.Items
+            stk &= CStr(itm) & seppa
+        Next
+        Return stk
+    End Function
+
+    ''' <summary>
     ''' A rule string holds up to five slots, each ended by "Á", and each rule is ended by "Ó".
     ''' Slots 0, 2 and 4 name fields whose values are looked up. Slots 1 and 3 are literal
     ''' separators. Option tokens ended by "Í" must come before the field name in the same slot.

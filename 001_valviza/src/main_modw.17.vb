@@ -32,6 +32,34 @@ Partial Module main_modw
 
   End Function
 
+  ''' <summary>
+  ''' Midpoint of two points, left in xx1 and yy1.
+  ''' </summary>
+  Friend Sub calc_centre_double(ByVal x1 As Double, ByVal y1 As Double, ByVal x2 As Double, ByVal y2 As Double)
+    xx1 = get_halfway(x1, x2)
+    yy1 = get_halfway(y1, y2)
+  End Sub
+
+  ''' <summary>
+  ''' The first number in a text, e.g. "approx -12.5 m" gives "-12.5"; "" when there is none.
+  ''' </summary>
+  Friend Function extract_a_value(ByVal ipt As String) As String
+    Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(ipt & "", "-?[0-9]*\.?[0-9]+")
+    If m.Success Then Return m.Value
+    Return ""
+  End Function
+
+  ''' <summary>
+  ''' Length of the longest line of a text whose lines are split by nl.
+  ''' </summary>
+  Friend Function get_max_mult_text_lengthh(ByVal ipt As String) As Integer
+    Dim mx As Integer = 0
+    For Each lin As String In Split(ipt & "", nl)
+      If lin.Length > mx Then mx = lin.Length
+    Next
+    Return mx
+  End Function
+
   Private Function get_volume_crown_cone_cyl(ByVal aNx1 As Double, ByVal aSx1 As Double, ByVal aEx1 As Double, ByVal aWx1 As Double, ByVal ratioo As Single, ByVal hgty As Single, ByVal divvy As Single) As Double
 
     Dim xvoly As Double

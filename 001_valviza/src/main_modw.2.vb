@@ -137,6 +137,14 @@ Partial Module main_modw
         End If
     End Sub
 
+    ''' <summary>
+    ''' Marks the draw stack and the polyline circle snaps stale, so the next map draw rebuilds them.
+    ''' </summary>
+    Friend Sub set_to_reload_drawstak_display()
+        drawstak_reboot_flagg = False
+        polycircle_snap_reboot_flagg = True
+    End Sub
+
 
     ''' <summary>
     ''' A negative comand removes every entry matching kode, duplicates included. Any other comand

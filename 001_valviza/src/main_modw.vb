@@ -715,6 +715,8 @@ Partial Module main_modw
     Friend loaded_dxf_pathh As String
     Friend doing_mousemove As Boolean
     Friend changez_map As Boolean
+    Friend polycircle_snap_reboot_flagg As Boolean
+    Friend drawstak_reboot_flagg As Boolean
     Friend Enum my_flags As Short
         xya_circle_STRT = 66
     End Enum

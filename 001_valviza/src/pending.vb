@@ -13,42 +13,6 @@ Partial Module main_modw
         Throw New NotImplementedException("get_dist_from_just_lengths")
     End Function
 
-    Friend Function send_xyz_ix(x As Double, y As Double) As Integer
-        Throw New NotImplementedException("send_xyz_ix")
-    End Function
-
-    Friend Function get_distance_Doublee(x1 As Double, y1 As Double, x2 As Double, y2 As Double) As Double
-        Throw New NotImplementedException("get_distance_Doublee")
-    End Function
-
-    Friend Function get_bearingd(x1 As Double, y1 As Double, x2 As Double, y2 As Double) As Double
-        Throw New NotImplementedException("get_bearingd")
-    End Function
-
-    Friend Sub set_to_reload_drawstak_display()
-        Throw New NotImplementedException("set_to_reload_drawstak_display")
-    End Sub
-
-    Friend Function get_ofst_x_dub(bearing As Double, dist As Double) As Double
-        Throw New NotImplementedException("get_ofst_x_dub")
-    End Function
-
-    Friend Sub unpack_data_linea(line As String)
-        Throw New NotImplementedException("unpack_data_linea")
-    End Sub
-
-    Friend Function get_ofst_y_dub(bearing As Double, dist As Double) As Double
-        Throw New NotImplementedException("get_ofst_y_dub")
-    End Function
-
-    Friend Function get_contrast_lab_colourr(lab As Label) As Label
-        Throw New NotImplementedException("get_contrast_lab_colourr")
-    End Function
-
-    Friend Sub rotate_a_vertice(dist As Single, bearing As Single, rota As Single)
-        Throw New NotImplementedException("rotate_a_vertice")
-    End Sub
-
     Friend Sub unpack_mapset(packed As String)
         Throw New NotImplementedException("unpack_mapset")
     End Sub
@@ -65,18 +29,6 @@ Partial Module main_modw
         Throw New NotImplementedException("unpack_symbol_packa")
     End Sub
 
-    Friend Function extract_a_value(s As String) As String
-        Throw New NotImplementedException("extract_a_value")
-    End Function
-
-    Friend Function get_sim_index(symbol_name As String) As Integer
-        Throw New NotImplementedException("get_sim_index")
-    End Function
-
-    Friend Function get_max_mult_text_lengthh(text As String) As Integer
-        Throw New NotImplementedException("get_max_mult_text_lengthh")
-    End Function
-
     Friend Function repack_mapsett() As String
         Throw New NotImplementedException("repack_mapsett")
     End Function
@@ -89,17 +41,9 @@ Partial Module main_modw
         Throw New NotImplementedException("return_cb_fieldy_as_textline_for_sitefield")
     End Function
 
-    Friend Sub calc_centre_double(x1 As Double, y1 As Double, x2 As Double, y2 As Double)
-        Throw New NotImplementedException("calc_centre_double")
-    End Sub
-
     Friend Sub calc_cluster_poz(a As Short, b As Short, idx As Integer)
         Throw New NotImplementedException("calc_cluster_poz")
     End Sub
-
-    Friend Function unload_listbox(lb As ListBox, sep As String) As String
-        Throw New NotImplementedException("unload_listbox")
-    End Function
 
 End Module
 
@@ -115,10 +59,6 @@ Partial Class Form1
     Friend Sub set_map_bitmapp(index As Integer)
         Throw New NotImplementedException("set_map_bitmapp")
     End Sub
-
-    Friend Function get_distance_single(x1 As Single, y1 As Single, x2 As Single, y2 As Single) As Single
-        Throw New NotImplementedException("get_distance_single")
-    End Function
 
     Friend Sub convert_line_into_vertices(mode As Integer, count As Integer, field As String, start As Integer, include As Boolean)
         Throw New NotImplementedException("convert_line_into_vertices")
@@ -156,17 +96,9 @@ Partial Class Form1
         Throw New NotImplementedException("edit_the_fieldy")
     End Function
 
-    Friend Function get_contrast_cms_colourr(item As ToolStripMenuItem) As ToolStripMenuItem
-        Throw New NotImplementedException("get_contrast_cms_colourr")
-    End Function
-
     Friend Sub load_prefs()
         Throw New NotImplementedException("load_prefs")
     End Sub
-
-    Friend Function get_angle_A_cosine_rulee(a As Double, b As Double, c As Double) As Double
-        Throw New NotImplementedException("get_angle_A_cosine_rulee")
-    End Function
 
     Friend Sub add_sketch_box()
         Throw New NotImplementedException("add_sketch_box")
@@ -348,10 +280,6 @@ Partial Class start_io
 End Class
 
 Partial Class photo_path_form
-    Friend Function elipsiate(text As String, maxlen As Integer) As String
-        Throw New NotImplementedException("elipsiate")
-    End Function
-
 End Class
 
 Friend Class io_form
