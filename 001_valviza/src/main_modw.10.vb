@@ -282,6 +282,34 @@ jpmy_skyp:
     End Function
 
     ''' <summary>
+    ''' Inverse of repack_colour_pack: tag "a" (the name) opens each colour, "b" to "d" fill it.
+    ''' Without bappend the list is emptied first.
+    ''' </summary>
+    Friend Sub unpack_colour_packk(ByVal bappend As Boolean, ByVal pakk As String)
+        Dim itm As String
+        If Not bappend Then unpack_colour_k_countt = 0
+        If unpack_colour_k_name Is Nothing Then chk_array("mapsett_ckomms", 10, -1, True)
+        For Each itm In Split(pakk & "", "~")
+            If itm = "" Then Continue For
+            If itm.Substring(0, 1) = "a" Then
+                chk_array("mapsett_ckomms", 10, 1, False)
+                unpack_colour_k_countt += 1
+                unpack_colour_k_name(unpack_colour_k_countt - 1) = ""
+                unpack_colour_k_descc(unpack_colour_k_countt - 1) = ""
+                unpack_colour_k_col(unpack_colour_k_countt - 1) = ""
+                unpack_colour_k_coli(unpack_colour_k_countt - 1) = ""
+            End If
+            If unpack_colour_k_countt = 0 Then Continue For
+            Select Case itm.Substring(0, 1)
+                Case "a" : unpack_colour_k_name(unpack_colour_k_countt - 1) = itm.Substring(1)
+                Case "b" : unpack_colour_k_descc(unpack_colour_k_countt - 1) = itm.Substring(1)
+                Case "c" : unpack_colour_k_col(unpack_colour_k_countt - 1) = itm.Substring(1)
+                Case "d" : unpack_colour_k_coli(unpack_colour_k_countt - 1) = itm.Substring(1)
+            End Select
+        Next
+    End Sub
+
+    ''' <summary>
     ''' setup_cadcols must run first. Numbers below 0 or above 255 fall back to entry 0, which is
     ''' black.
     ''' </summary>
@@ -520,6 +548,49 @@ jpmy_skyp:
         Next
         Return -1
     End Function
+
+    ''' <summary>
+    ''' Inverse of repack_symbol_packa: tag "a" (the name) opens each symbol; "b" to "d",
+    ''' "k" to "q" (the seven diama rows) and "r" to "w" fill it. Without bappend the list is
+    ''' emptied first.
+    ''' </summary>
+    Friend Sub unpack_symbol_packa(ByVal bappend As Boolean, ByVal pakk As String)
+        Dim itm, vv As String, hul As Integer
+        If Not bappend Then unpack_symbol_k_count = 0
+        If unpack_symbol_k_name Is Nothing Then chk_array("mapsett_skomms", 10, -1, True)
+        For Each itm In Split(pakk & "", "~")
+            If itm = "" Then Continue For
+            If itm.Substring(0, 1) = "a" Then
+                chk_array("mapsett_skomms", 10, 1, False)
+                unpack_symbol_k_count += 1
+                hul = unpack_symbol_k_count - 1
+                unpack_symbol_k_name(hul) = "" : unpack_symbol_k_descc(hul) = ""
+                unpack_symbol_k_sym_l_typ_rule(hul) = "" : unpack_symbol_k_sym_s_typ_rule(hul) = ""
+                For vx As Integer = 0 To 6
+                    unpack_symbol_k_diama(vx, hul) = ""
+                Next
+                unpack_symbol_k_osrule(hul) = "" : unpack_symbol_k_isrule(hul) = ""
+                unpack_symbol_k_oscrule(hul) = "" : unpack_symbol_k_iscrule(hul) = ""
+                unpack_symbol_k_sym_os_col(hul) = "" : unpack_symbol_k_sym_is_col(hul) = ""
+            End If
+            If unpack_symbol_k_count = 0 Then Continue For
+            hul = unpack_symbol_k_count - 1
+            vv = itm.Substring(1)
+            Select Case itm.Substring(0, 1)
+                Case "a" : unpack_symbol_k_name(hul) = vv
+                Case "b" : unpack_symbol_k_descc(hul) = vv
+                Case "c" : unpack_symbol_k_sym_l_typ_rule(hul) = vv
+                Case "d" : unpack_symbol_k_sym_s_typ_rule(hul) = vv
+                Case "k", "l", "m", "n", "o", "p", "q" : unpack_symbol_k_diama(Asc(itm.Substring(0, 1)) - Asc("k"), hul) = vv
+                Case "r" : unpack_symbol_k_osrule(hul) = vv
+                Case "s" : unpack_symbol_k_isrule(hul) = vv
+                Case "t" : unpack_symbol_k_oscrule(hul) = vv
+                Case "u" : unpack_symbol_k_iscrule(hul) = vv
+                Case "v" : unpack_symbol_k_sym_os_col(hul) = vv
+                Case "w" : unpack_symbol_k_sym_is_col(hul) = vv
+            End Select
+        Next
+    End Sub
 
     Friend Function repack_symbol_packa() As String
         Dim hul As Integer, bj As String

@@ -17,17 +17,9 @@ Partial Module main_modw
         Throw New NotImplementedException("unpack_mapset")
     End Sub
 
-    Friend Sub unpack_colour_packk(append As Boolean, packed As String)
-        Throw New NotImplementedException("unpack_colour_packk")
-    End Sub
-
     Friend Function edit_a_stringy(allow_cr As Boolean, col As Integer, text As String, title As String, schar As Short, allow_empty As Boolean, multiline As Boolean) As String
         Throw New NotImplementedException("edit_a_stringy")
     End Function
-
-    Friend Sub unpack_symbol_packa(append As Boolean, packed As String)
-        Throw New NotImplementedException("unpack_symbol_packa")
-    End Sub
 
     Friend Function repack_mapsett() As String
         Throw New NotImplementedException("repack_mapsett")
