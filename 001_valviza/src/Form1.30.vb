@@ -578,7 +578,7 @@ Partial Class Form1
                             update_fields_userdatar(current_index, 0, False)
                             add_field_text = fields_userdata(current_field)
 
-                            If add_or_look_data_to_drop_down_field_130(False, current_field, add_field_text) = False Then
+                            If add_or_look_data_to_drop_down_field_130(True, current_field, add_field_text) = False Then
                                 cms_add_field.Text = "Add  " & add_field_text & "  to Field List"
                                 cms_add_field_sep.Visible = True
                                 cms_add_field.Visible = True

@@ -533,8 +533,18 @@ Partial Friend Class Form1
         clear_list_block_stats()
     End Sub
 
-    Private Sub SortToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub SortToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cms_clm_list_scn.Click
+        sort_numerically(fields_namee(selected_grid_column))
+        after_column_sortt()
+    End Sub
+    Private Sub after_column_sortt()
+        changez_database = True
+        edit_changes_mada = True
+        ' The sorts leave the lock on when they stop at a count or verify error.
+        lock_alert_message(False, "", False)
+        loadup_cb_comboxx()
+        set_to_reload_drawstak_display()
+        set_cbmode_to_indezz(current_index, 0, True)
     End Sub
 
     Private Sub MeasureBetween2PointsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -586,6 +596,130 @@ Partial Friend Class Form1
         loadup_cb_comboxx()
         set_to_reload_drawstak_display()
         set_cbmode_to_indezz(current_index, 0, True)
+    End Sub
+
+    Private Sub ExtractFirstNumberFromTextToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtractFirstNumberFromTextToolStripMenuItem.Click
+        do_a_meniah(85)
+    End Sub
+
+    Private Sub ExtractFirstLetterFromTextToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtractFirstLetterFromTextToolStripMenuItem.Click
+        do_a_meniah(10)
+    End Sub
+
+    Private Sub ExtractTextStartingWithALetterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtractTextStartingWithALetterToolStripMenuItem.Click
+        do_a_meniah(11)
+    End Sub
+
+    Private Sub SetEmptyFieldsToAZeroToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetEmptyFieldsToAZeroToolStripMenuItem.Click
+        do_a_meniah(12)
+    End Sub
+
+    Private Sub FlipBracketedItemsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FlipBracketedItemsToolStripMenuItem.Click
+        do_a_meniah(52)
+    End Sub
+
+    Private Sub MarkAllRowsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarkAllRowsToolStripMenuItem.Click
+        mark_all_rows()
+    End Sub
+
+    Private Sub ToolStripMenuItem3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
+        unmark_all_rows()
+    End Sub
+
+    Private Sub MarkRowsWithDuplicatedColumnDataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarkRowsWithDuplicatedColumnDataToolStripMenuItem.Click
+        mark_column_rowss(25)
+    End Sub
+
+    Private Sub MarkRowsWithNumericalSequenceGapsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MarkRowsWithNumericalSequenceGapsToolStripMenuItem.Click
+        mark_column_rowss(27)
+    End Sub
+    Private Sub mark_column_rowss(ByVal mei As Short)
+        ' Old marks are cleared first, so only the rows this pass finds are marked and counted.
+        lock_alert_message(True, "", True)
+        modify_data_file(22, 0, "", "", "", False)
+        changez_database = True
+        edit_changes_mada = True
+        modify_data_file(mei, 0, fields_namee(selected_grid_column), "", "", False)
+        do_marked_message()
+        lock_alert_message(False, "", False)
+        loadup_cb_comboxx()
+        set_to_reload_drawstak_display()
+        set_cbmode_to_indezz(current_index, 0, True)
+    End Sub
+
+    Private Sub GetFieldColumnTotalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetFieldColumnTotalToolStripMenuItem.Click
+        do_msgboz(get_column_totall(), "", 0, "")
+    End Sub
+
+    Private Sub GetFieldColumnValueTotalToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GetFieldColumnValueTotalToolStripMenuItem.Click
+        do_msgboz(get_column_totall(), "", 0, "")
+    End Sub
+    ''' <summary>
+    ''' Adds up the selected column over all rows. Each comma item is read with Val, as the column
+    ''' math does, so "2,3" counts 5 and text counts 0.
+    ''' </summary>
+    Private Function get_column_totall() As String
+        Dim tot As Double = 0
+        Dim i, v As Integer
+        For i = 0 To data_count - 1
+            update_fields_userdatar(i, 1, False)
+            unpack_list_stringss(fields_userdata(selected_grid_column), ",")
+            For v = 0 To unpack_listval_countt - 1
+                tot = tot + Val(unpack_listval(v))
+            Next
+        Next
+        Return "Column " & fields_gridtitle(selected_grid_column).ToUpper & " value total:  " & CStr(tot)
+    End Function
+
+    Private Sub EDITFIELDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EDITFIELDToolStripMenuItem.Click
+        edit_column_fieldd()
+    End Sub
+
+    Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
+        edit_column_fieldd()
+    End Sub
+    Private Sub edit_column_fieldd()
+        ' Edits the selected column's field of the current row, as a click on that cell does.
+        If current_index < 0 Then Exit Sub
+        If edit_the_fieldy(selected_grid_column) Then
+            set_to_reload_drawstak_display()
+            update_cb_combo_linea(current_index)
+            disp_screens(True, True, False)
+        End If
+    End Sub
+
+    Private Sub cms_clm_list_rnc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cms_clm_list_rnc.Click
+        Dim fr As New mod_clm_renumber
+        fr.tab_fr_cb_name = fields_namee(selected_grid_column)
+        fr.ShowDialog()
+        changez_database = True
+        edit_changes_mada = True
+        loadup_cb_comboxx()
+        set_to_reload_drawstak_display()
+        set_cbmode_to_indezz(current_index, 0, True)
+    End Sub
+
+    Private Sub cms_clm_list_sct2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cms_clm_list_sct2.Click
+        set_columntextt(False)
+    End Sub
+
+    Private Sub ToolStripMenuItem21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem21.Click
+        set_list_header_sizee(1)
+    End Sub
+
+    Private Sub ToolStripMenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem22.Click
+        set_list_header_sizee(1.5)
+    End Sub
+
+    Private Sub ToolStripMenuItem23_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem23.Click
+        set_list_header_sizee(2)
+    End Sub
+    Private Sub set_list_header_sizee(ByVal fak As Single)
+        ' The same factors as the Options screen: 1 small, 1.5 medium, 2 large.
+        list_header_factorr = fak
+        changez_database = True
+        edit_changes_mada = True
+        disp_screens(True, False, False)
     End Sub
 
     Private Sub ToolStripMenuItem13_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -615,8 +615,9 @@ skipper:
         End If
     End Sub
 
-    Private Sub SortColumByDropDownMenuItemsToolStripMenuItem_Click(sender As Object, e As EventArgs)
-
+    Private Sub SortColumByDropDownMenuItemsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SortColumnUsingDropDownMenuItemsToolStripMenuItem.Click
+        sort_dropdown(fields_namee(selected_grid_column))
+        after_column_sortt()
     End Sub
 
     Private Sub snapmodeE_lab_Click(sender As Object, e As EventArgs) Handles snapmodeE_lab.Click
@@ -688,5 +689,36 @@ skipper:
         ' Both the start and end of a list selection must be set before column text is applied.
         If list_select_stat_startt = False Or list_select_stat_end = False Then Exit Sub
         set_columntextt(False)
+    End Sub
+
+    Private Sub SelectBlockStartEndToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SelectBlockStartEndToolStripMenuItem.Click
+        If current_index < 0 Then Exit Sub
+        clear_list_block_stats()
+        list_select_stat_startt = True
+        list_select_start = current_index
+        disp_screens(True, False, False)
+    End Sub
+
+    Private Sub sel_blok_end_Click(sender As Object, e As EventArgs) Handles sel_blok_end.Click
+        If list_select_stat_startt = False Or current_index < 0 Then Exit Sub
+        ' The block always runs from the lower row to the higher one, as a Shift-click block does.
+        If current_index < list_select_start Then
+            list_select_end = list_select_start
+            list_select_start = current_index
+        Else
+            list_select_end = current_index
+        End If
+        list_select_stat_end = True
+        disp_screens(True, False, False)
+    End Sub
+
+    Private Sub cms_add_field_Click(sender As Object, e As EventArgs) Handles cms_add_field.Click
+        ' do_clm_meny put the current row's text in add_field_text when the list does not hold it.
+        If add_field_text = "" Or current_field < 0 Then Exit Sub
+        add_or_look_data_to_drop_down_field_130(False, current_field, add_field_text)
+        add_field_text = ""
+        changez_database = True
+        changez_template = True
+        disp_screens(True, True, False)
     End Sub
 End Class

@@ -559,6 +559,68 @@ Partial Friend Class Form1
         set_cbmode_to_indezz(current_index, 0, True)
     End Sub
 
+    Private Sub SetAllXYZLinesToClosedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetAllXYZLinesToClosedToolStripMenuItem.Click
+        do_xyz_meniah(32)
+    End Sub
+
+    Private Sub SetAllXYZLinesToOpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetAllXYZLinesToOpenToolStripMenuItem.Click
+        do_xyz_meniah(33)
+    End Sub
+
+    Private Sub SetAllXYZToObjectsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetAllXYZToObjectsToolStripMenuItem.Click
+        do_xyz_meniah(34)
+    End Sub
+
+    Private Sub MultiplyAllXYObjectCordinatesBy1000ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MultiplyAllXYObjectCordinatesBy1000ToolStripMenuItem.Click
+        xx1 = 1000
+        yy1 = 1000
+        zz1 = 1
+        do_xyz_meniah(31)
+    End Sub
+
+    Private Sub DivideAllXYObjectCoordinatesBy1000ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DivideAllXYObjectCoordinatesBy1000ToolStripMenuItem.Click
+        xx1 = 0.001
+        yy1 = 0.001
+        zz1 = 1
+        do_xyz_meniah(31)
+    End Sub
+
+    Private Sub AddValueToAllXYZCoordinatesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddValueToAllXYZCoordinatesToolStripMenuItem.Click
+        Dim fr As New add_xyz
+        fr.xyz_tit_lab.Visible = False
+        fr.Text = "Enter XYZ Values to Add"
+        fr.ShowDialog()
+        If edit_control_returnn = False Then Exit Sub
+        xx1 = Val(fr.x_tb.Text)
+        yy1 = Val(fr.y_tb.Text)
+        zz1 = Val(fr.z_tb.Text)
+        do_xyz_meniah(30)
+    End Sub
+
+    Private Sub ConvertAllXYFromLatLongituToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConvertAllXYFromLatLongituToolStripMenuItem.Click
+        do_xyz_meniah(1000)
+    End Sub
+
+    Private Sub ConvertAllXYFromLatLongitudeToUTMMapXYToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConvertAllXYFromLatLongitudeToUTMMapXYToolStripMenuItem.Click
+        do_xyz_meniah(1001)
+    End Sub
+    ''' <summary>
+    ''' Runs one modify_data_file code over the coordinates of every row. A shift (30) or scale (31)
+    ''' takes xx1, yy1 and zz1 set by the caller and moves the photo holders with the objects.
+    ''' </summary>
+    Private Sub do_xyz_meniah(ByVal mei As Short)
+        If do_yesno_box("operation", "") = False Then Exit Sub
+        If mei = 30 Or mei = 31 Then modify_photo_data_file(mei)
+        modify_data_file(mei, 0, "", "", "", False)
+        changez_database = True
+        edit_changes_mada = True
+        loadup_cb_comboxx()
+        set_to_reload_drawstak_display()
+        reset_map_interface(False, False, False, True, True)
+        set_data_map_limitz()
+        set_cbmode_to_indezz(current_index, 0, True)
+    End Sub
+
     Private Sub Button46_Click_1(ByVal sender As Object, ByVal e As EventArgs)
 
         do_msgboz(get_map_statz(True), "", 0, "Map Statistics")

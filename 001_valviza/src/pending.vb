@@ -299,17 +299,6 @@ Friend Class cb_mod_form
     Friend doing_sitefield_screen As Boolean
 End Class
 
-Friend Class mod_swop
-    Inherits Form
-    Friend cont As Integer
-    Friend colm1 As String
-End Class
-
-Friend Class mod_clm_findrep
-    Inherits Form
-    Friend tab_fr_cb_name As String
-End Class
-
 Friend Class layer_rule_form
     Inherits Form
     Friend tran_rule_string As String
