@@ -425,4 +425,68 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
+    Private Sub map_cms_gps_menu_Click(sender As Object, e As EventArgs) Handles map_cms_gps_menu.Click, Button25.Click
+        toggle_gps_menu()
+    End Sub
+
+    Private Sub gps_but_Click(sender As Object, e As EventArgs) Handles gps_but.Click
+        gps_enabled = Not gps_enabled
+        If Not gps_enabled Then close_com_portt()
+        do_gps_menu_disp_and_timerr(-1)
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub gps_timer_Tick(sender As Object, e As EventArgs) Handles gps_timer.Tick
+        If comportCLASS Is Nothing Then comportCLASS = New comport
+        comportCLASS.READ_COM_PORT()
+        If gps_read_statuss = 1 Then os_conversion(Longitude_double, Latitude_doublee, gps_conv_mode, gps_store_modee)
+        If gps_enabled Then plot_gps_icon_and_position(True, True)
+    End Sub
+
+    Private Sub Button23_Click(sender As Object, e As EventArgs) Handles Button23.Click
+        Dim gpf As New gps
+        gpf.ShowDialog()
+        save_prefz()
+        do_gps_menu_disp_and_timerr(-1)
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Label16_Click(sender As Object, e As EventArgs) Handles Label16.Click
+        helpme("gps_menu")
+    End Sub
+
+    Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
+        map_mode = 8000
+        inc_modarr = False
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button24_Click(sender As Object, e As EventArgs) Handles Button24.Click
+        ugps_picked = False
+        do_gps_menu_disp_and_timerr(-1)
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Plot as GPS: the current GPS position is taken as the pick point, as if the map had been
+    ''' clicked there with the pointer locked to it.
+    ''' </summary>
+    Private Sub mbar_gps_but_Click(sender As Object, e As EventArgs) Handles mbar_gps_but.Click, mbar2_gps_but.Click
+        If chk_gps_read_status_with_massage() = False Then Exit Sub
+        If do_gps_poz_checks() = False Then Exit Sub
+        mouse_lock_typar = 999
+        mouse_lock_true_zz = 0
+        mouse_lock_diar = 0
+        mouse_lock_laya_index = -1
+        If gps_store_modee = 0 Then
+            mouse_lock_true_x = gps_raw_longitude_or_easting_BP
+            mouse_lock_true_y = gps_raw_latitude_or_northing_BP * -1
+        Else
+            mouse_lock_true_x = gps_raw_longitude_or_eastingg
+            mouse_lock_true_y = gps_raw_latitude_or_northing * -1
+        End If
+        pb_main_MouseUp(mpb, New MouseEventArgs(MouseButtons.Left, 1, CInt(screen_width_halff), CInt(screen_height_halff), 0))
+        mouse_lock_typar = 0
+    End Sub
+
 End Class

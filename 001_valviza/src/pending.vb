@@ -357,8 +357,3 @@ Friend Class axomedit
     Friend axiom_return_status As Integer
 End Class
 
-Friend Class comport
-    Friend Sub CLOSE_COM_PORT()
-        Throw New NotImplementedException("CLOSE_COM_PORT")
-    End Sub
-End Class

@@ -1,0 +1,38 @@
+Imports System.Windows.Forms
+
+Public Class GpsTests
+    <Fact>
+    Public Sub Gga_sentences_set_position_satellites_and_status()
+        Dim rdr As New comport
+        Assert.True(rdr.read_nmea_line("$GPGGA,123519,4807.038,N,01131.000,E,1,08,0.9,545.4,M,46.9,M,,*47"))
+        Assert.Equal(1, main_modw.gps_read_statuss)
+        Assert.Equal(48.1173, main_modw.Latitude_doublee, 4)
+        Assert.Equal(11.516667, main_modw.Longitude_double, 5)
+        Assert.Equal(8S, main_modw.satellites)
+        ' A bad checksum changes nothing.
+        Assert.False(rdr.read_nmea_line("$GNGGA,101010,3351.600,S,15112.300,W,1,10,0.8,20.0,M,0.0,M,,*5F"))
+        Assert.Equal(48.1173, main_modw.Latitude_doublee, 4)
+        ' Southern and western hemispheres are negative.
+        Assert.True(rdr.read_nmea_line("$GNGGA,101010,3351.600,S,15112.300,W,1,10,0.8,20.0,M,0.0,M,,*5E"))
+        Assert.Equal(-33.86, main_modw.Latitude_doublee, 4)
+        Assert.Equal(-151.205, main_modw.Longitude_double, 4)
+        Assert.Equal(10S, main_modw.satellites)
+        ' No fix: connected without data.
+        Assert.False(rdr.read_nmea_line("$GPGGA,123519,,,,,0,00,,,M,,M,,*6B"))
+        Assert.Equal(-1, main_modw.gps_read_statuss)
+    End Sub
+
+    <Fact>
+    Public Sub A_port_that_does_not_exist_is_not_connected()
+        main_modw.gps_port_name = "/dev/no_such_gps_port"
+        Dim rdr As New comport
+        rdr.READ_COM_PORT()
+        Assert.Equal(-2, main_modw.gps_read_statuss)
+        Using g As New gps
+            g.CreateControl()
+            g.GetType().GetMethod("gps_read_timer_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {Nothing, EventArgs.Empty})
+            Dim lab = CType(g.Controls.Find("oup_lab", True)(0), Label)
+            Assert.StartsWith("NOT Connected", lab.Text)
+        End Using
+    End Sub
+End Class
