@@ -491,6 +491,16 @@ L0:
 
     End Function
 
+    ''' <summary>
+    ''' Index of a layer in unpack_mapsett_layer_name, ignoring case; not_found when absent.
+    ''' </summary>
+    Friend Function get_layer_index_from_name(ByVal lname As String, ByVal not_found As Integer) As Integer
+        For i As Integer = 0 To unpack_mapsett_layer_count - 1
+            If unpack_mapsett_layer_name(i).ToUpper = lname.ToUpper Then Return i
+        Next
+        Return not_found
+    End Function
+
     Friend Sub set_drawstak_layer_linetype_colours(kbint As Integer)
         gp_pen.Width = 1
         gp_pen.DashStyle = Drawing2D.DashStyle.Solid

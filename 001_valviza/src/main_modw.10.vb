@@ -681,4 +681,125 @@ jpmy_skyp:
 jpmy_skyp:
         Return bj
     End Function
+
+    ''' <summary>
+    ''' Inverse of repack_layerz: tag "3" (the name) opens each layer, "I", "t", "J", "L", "K" and
+    ''' "4" fill it. Other tags of a whole map-settings string are passed over.
+    ''' </summary>
+    Friend Sub extract_layers_from_a_mapset(ByVal pakk As String)
+        Dim itm, vv As String, hul As Integer
+        unpack_mapsett_layer_count = 0
+        If unpack_mapsett_layer_name Is Nothing Then chk_array("mapsett_layer", 10, -1, True)
+        For Each itm In Split(pakk & "", "~")
+            If itm = "" Then Continue For
+            If itm.Substring(0, 1) = "3" Then
+                chk_array("mapsett_layer", 10, 1, False)
+                unpack_mapsett_layer_count += 1
+            End If
+            If unpack_mapsett_layer_count = 0 Then Continue For
+            hul = unpack_mapsett_layer_count - 1
+            vv = itm.Substring(1)
+            Select Case itm.Substring(0, 1)
+                Case "3" : unpack_mapsett_layer_name(hul) = vv
+                Case "I" : unpack_mapsett_layer_lw(hul) = vv
+                Case "t" : unpack_mapsett_layer_trr(hul) = vv
+                Case "J" : unpack_mapsett_layer_lt(hul) = vv
+                Case "L" : unpack_mapsett_layer_ltss(hul) = vv
+                Case "K" : unpack_mapsett_layer_desc(hul) = vv
+                Case "4" : unpack_mapsett_layer_color_name(hul) = vv
+            End Select
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' One drawing group as one line (template "*G"): "a" name, "b" desc ("^" for line breaks),
+    ''' "c" to "e" the three label fields, then the layers of repack_layerz, then each function
+    ''' opened by "f" (its function id) with every tag written even when empty: "g" desc, "h"
+    ''' colour, "i" width, "j" on, "k" draw-rule on, "l" draw rule, "m" layer, "n" layer rule,
+    ''' "o" colour rule, "A" to "H" the eight diamak values, "p" target bits, "q" hatch on, "r"
+    ''' colour on, "s" hatch colour on, "u" hatch layer, "v" hatch scale, "w" hatch angle, "x"
+    ''' hatch colour, "y" hatch name, "z" hatch layer rule, "M" hatch colour rule. No value may
+    ''' hold "~".
+    ''' </summary>
+    Friend Function repack_mapsett() As String
+        Dim hul, vx As Integer, bj As String
+        bj = "a" & unpack_mapsett_name & "~b" & unpack_mapsett_desc & "~c" & unpack_mapsett_t1 & "~d" & unpack_mapsett_t2 & "~e" & unpack_mapsett_t3 & "~"
+        bj = bj & repack_layerz()
+        If unpack_mapsett_k_count = 0 Then Return bj
+        For hul = 0 To unpack_mapsett_k_count - 1
+            bj = bj & "f" & unpack_mapsett_k_functt(hul) & "~g" & unpack_mapsett_k_descr(hul) & "~h" & unpack_mapsett_k_colr(hul) & "~i" & unpack_mapsett_k_wid(hul) & "~"
+            bj = bj & "j" & unpack_mapsett_k_on(hul) & "~k" & unpack_mapsett_k_drr(hul) & "~l" & unpack_mapsett_k_drrule(hul) & "~"
+            bj = bj & "m" & unpack_mapsett_k_laya(hul) & "~n" & unpack_mapsett_k_dlayrulee(hul) & "~o" & unpack_mapsett_k_dcrule(hul) & "~"
+            For vx = 0 To 7
+                bj = bj & Chr(65 + vx) & unpack_mapsett_k_diamak(vx, hul) & "~"
+            Next
+            bj = bj & "p" & unpack_mapsett_k_targ(hul) & "~q" & unpack_mapsett_k_hona(hul) & "~r" & unpack_mapsett_k_con(hul) & "~s" & unpack_mapsett_k_hcon(hul) & "~"
+            bj = bj & "u" & unpack_mapsett_k_hlaya(hul) & "~v" & unpack_mapsett_k_hscalea(hul) & "~w" & unpack_mapsett_k_hanglea(hul) & "~x" & unpack_mapsett_k_hcola(hul) & "~"
+            bj = bj & "y" & unpack_mapsett_k_hname(hul) & "~z" & unpack_mapsett_k_Hlayrule(hul) & "~M" & unpack_mapsett_k_Hcrule(hul) & "~"
+        Next
+        Return bj
+    End Function
+
+    ''' <summary>
+    ''' Inverse of repack_mapsett: fills the unpack_mapsett_* values, the layers and the function
+    ''' arrays; "f" opens each function. The run-time global flags start False.
+    ''' </summary>
+    Friend Sub unpack_mapset(ByVal pakk As String)
+        Dim itm, vv As String, hul As Integer
+        klr_mapsett()
+        extract_layers_from_a_mapset(pakk)
+        If unpack_mapsett_k_functt Is Nothing Then chk_array("mapsett_komms", 10, -1, True)
+        For Each itm In Split(pakk & "", "~")
+            If itm = "" Then Continue For
+            vv = itm.Substring(1)
+            If itm.Substring(0, 1) = "f" Then
+                chk_array("mapsett_komms", 10, 1, False)
+                unpack_mapsett_k_count += 1
+                hul = unpack_mapsett_k_count - 1
+                unpack_mapsett_k_descr(hul) = "" : unpack_mapsett_k_colr(hul) = "" : unpack_mapsett_k_wid(hul) = ""
+                unpack_mapsett_k_drrule(hul) = "" : unpack_mapsett_k_laya(hul) = "" : unpack_mapsett_k_dlayrulee(hul) = "" : unpack_mapsett_k_dcrule(hul) = ""
+                For vx As Integer = 0 To 7
+                    unpack_mapsett_k_diamak(vx, hul) = ""
+                Next
+                unpack_mapsett_k_hlaya(hul) = "" : unpack_mapsett_k_hscalea(hul) = "" : unpack_mapsett_k_hanglea(hul) = "" : unpack_mapsett_k_hcola(hul) = ""
+                unpack_mapsett_k_hname(hul) = "" : unpack_mapsett_k_Hlayrule(hul) = "" : unpack_mapsett_k_Hcrule(hul) = ""
+                unpack_mapsett_k_on(hul) = False : unpack_mapsett_k_drr(hul) = False : unpack_mapsett_k_hona(hul) = False
+                unpack_mapsett_k_con(hul) = False : unpack_mapsett_k_hcon(hul) = False : unpack_mapsett_k_global_flagg(hul) = False
+                unpack_mapsett_k_targ(hul) = 0
+            End If
+            hul = unpack_mapsett_k_count - 1
+            Select Case itm.Substring(0, 1)
+                Case "a" : unpack_mapsett_name = vv
+                Case "b" : unpack_mapsett_desc = vv
+                Case "c" : unpack_mapsett_t1 = vv
+                Case "d" : unpack_mapsett_t2 = vv
+                Case "e" : unpack_mapsett_t3 = vv
+            End Select
+            If hul < 0 Then Continue For
+            Select Case itm.Substring(0, 1)
+                Case "f" : unpack_mapsett_k_functt(hul) = CShort(Val(vv))
+                Case "g" : unpack_mapsett_k_descr(hul) = vv
+                Case "h" : unpack_mapsett_k_colr(hul) = vv
+                Case "i" : unpack_mapsett_k_wid(hul) = vv
+                Case "j" : unpack_mapsett_k_on(hul) = CBool(vv)
+                Case "k" : unpack_mapsett_k_drr(hul) = CBool(vv)
+                Case "l" : unpack_mapsett_k_drrule(hul) = vv
+                Case "m" : unpack_mapsett_k_laya(hul) = vv
+                Case "n" : unpack_mapsett_k_dlayrulee(hul) = vv
+                Case "o" : unpack_mapsett_k_dcrule(hul) = vv
+                Case "A", "B", "C", "D", "E", "F", "G", "H" : unpack_mapsett_k_diamak(Asc(itm.Substring(0, 1)) - 65, hul) = vv
+                Case "p" : unpack_mapsett_k_targ(hul) = CShort(Val(vv))
+                Case "q" : unpack_mapsett_k_hona(hul) = CBool(vv)
+                Case "r" : unpack_mapsett_k_con(hul) = CBool(vv)
+                Case "s" : unpack_mapsett_k_hcon(hul) = CBool(vv)
+                Case "u" : unpack_mapsett_k_hlaya(hul) = vv
+                Case "v" : unpack_mapsett_k_hscalea(hul) = vv
+                Case "w" : unpack_mapsett_k_hanglea(hul) = vv
+                Case "x" : unpack_mapsett_k_hcola(hul) = vv
+                Case "y" : unpack_mapsett_k_hname(hul) = vv
+                Case "z" : unpack_mapsett_k_Hlayrule(hul) = vv
+                Case "M" : unpack_mapsett_k_Hcrule(hul) = vv
+            End Select
+        Next
+    End Sub
 End Module

@@ -179,6 +179,42 @@ Partial Module main_modw
         If kav.SelectedIndex = -1 Then kav.Text = vala
     End Sub
     ''' <summary>
+    ''' Fills a map-settings combo: kind 1 fields (not the XYZ field) and "$" variables, 2 layers,
+    ''' 3 colours, 4 symbol shapes, 5 symbols. add_blank puts an empty entry first; sel is the
+    ''' index selected afterwards (-1 none). The callers' start, a and b options change nothing
+    ''' in these lists.
+    ''' </summary>
+    Friend Sub load_a_cb(ByVal kind As Integer, ByVal kav As ComboBox, ByVal add_blank As Boolean, ByVal start As Integer, ByVal a As Boolean, ByVal b As Boolean, ByVal sel As Integer)
+        Dim i As Integer
+        kav.Items.Clear()
+        If add_blank Then kav.Items.Add("")
+        If kind = 1 Then
+            For i = 0 To fields_count - 1
+                If screen_field(False, False, True, False, False, False, i) Then kav.Items.Add(fields_namee(i))
+            Next
+            For i = 0 To VARZz_count - 1
+                kav.Items.Add("$" & VARZz_name(i))
+            Next
+        End If
+        If kind = 2 Then
+            For i = 0 To unpack_mapsett_layer_count - 1
+                kav.Items.Add(unpack_mapsett_layer_name(i))
+            Next
+        End If
+        If kind = 3 Then
+            For i = 0 To unpack_colour_k_countt - 1
+                kav.Items.Add(unpack_colour_k_name(i))
+            Next
+        End If
+        If kind = 4 Then kav.Items.AddRange(New Object() {"CIRCLE", "SQUARE", "RHOMBUS", "TRIANGLE", "INVERTED TRIANGLE", "PENTAGON"})
+        If kind = 5 Then
+            For i = 0 To unpack_symbol_k_count - 1
+                kav.Items.Add(unpack_symbol_k_name(i))
+            Next
+        End If
+        If sel < kav.Items.Count Then kav.SelectedIndex = sel
+    End Sub
+    ''' <summary>
     ''' No selection and the blank entry both read back as factor 1.
     ''' </summary>
     Friend Function unload_a_unit_cb(ByVal kav As ComboBox) As Decimal

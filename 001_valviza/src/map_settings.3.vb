@@ -231,4 +231,114 @@ Partial Friend Class map_settings
             layer_lb.Items.Add(unpack_mapsett_layer_name(g)) 'layers menu
         Next
     End Sub
+
+    Friend Sub dsp_collist()
+        col_lb.Items.Clear()
+        Dim g As Integer
+        For g = 0 To unpack_colour_k_countt - 1
+            col_lb.Items.Add(unpack_colour_k_name(g))
+        Next
+        ' Every combo that names a colour is refilled; a function or symbol colour may also be the
+        ' layer's own colour.
+        load_a_cb(3, col_cb, True, 0, False, False, -1) : col_cb.Items.Add("USE LAYER COLOUR")
+        load_a_cb(3, sym_osc_cb, True, 0, False, False, -1) : sym_osc_cb.Items.Add("USE LAYER COLOUR")
+        load_a_cb(3, sym_isc_cb, True, 0, False, False, -1) : sym_isc_cb.Items.Add("USE LAYER COLOUR")
+        load_a_cb(3, hch_ovr_cb, True, 0, False, False, -1)
+        load_a_cb(3, lay_col_cb, True, 0, False, False, -1)
+    End Sub
+
+    Friend Sub dsp_symylistt()
+        sym_lb.Items.Clear()
+        Dim g As Integer
+        For g = 0 To unpack_symbol_k_count - 1
+            sym_lb.Items.Add(unpack_symbol_k_name(g))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' One row per function in drawing order, checked when the function is on; rows keep the
+    ''' index of the unpack_mapsett_k_* arrays (update_map_settz reads the checks back).
+    ''' </summary>
+    Friend Sub dsp_functionlist()
+        cf_sobj_lb.Items.Clear()
+        Dim g, tq As Integer
+        For g = 0 To unpack_mapsett_k_count - 1
+            tq = get_functn_index(unpack_mapsett_k_functt(g))
+            If tq >= 0 Then
+                cf_sobj_lb.Items.Add(func_stak(tq).ToUpper & " :  " & unpack_mapsett_k_descr(g), unpack_mapsett_k_on(g))
+            Else
+                cf_sobj_lb.Items.Add("[unknown]", unpack_mapsett_k_on(g))
+            End If
+        Next
+    End Sub
+
+    Friend Sub clear_funct_framee()
+        desc_tb.Text = ""
+        wd_tb.Text = ""
+        sobj_cb.Checked = False
+        mobj_cb.Checked = False
+        mline_cb.Checked = False
+        funct_cb.SelectedIndex = -1
+        For g As Integer = 1 To 8
+            sub_pana.Controls("d" & CStr(g) & "_cb").Text = ""
+        Next
+        lay_cb.Text = ""
+        ulr_cb.Checked = False
+        overide_cb.Checked = False
+        col_cb.SelectedIndex = -1
+        udc_cb.Checked = False
+        dr_cb.Checked = False
+        hatch_cb.Checked = False
+        hname_cb.Text = ""
+        hscale_tb.Text = ""
+        hangle_tb.Text = ""
+        hlaya_cb.Text = ""
+        uml_cb.Checked = False
+        Hulr_cb.Checked = False
+        overide_hcb.Checked = False
+        hch_ovr_cb.SelectedIndex = -1
+        Hudc_cb.Checked = False
+        dr_rule_hold = "" : dc_rule_holdd = "" : dlayer_rule_holddd = "" : Hlayer_rule_holdd = "" : Hc_rule_hold = ""
+    End Sub
+
+    Friend Sub clear_layer_framee()
+        layer_name_tb.Text = ""
+        layer_desc_tb.Text = ""
+        layer_tr_tb.Text = ""
+        layer_scale_tb.Text = ""
+        layer_linetype_cb.Text = ""
+        layer_lineweight_cb.SelectedIndex = -1
+        lay_col_cb.SelectedIndex = -1
+    End Sub
+
+    ''' <summary>
+    ''' layer_lb is sorted, so the layer is found by its name.
+    ''' </summary>
+    Friend Sub load_selected_layer()
+        clear_layer_framee()
+        If layer_lb.SelectedIndex < 0 Then Exit Sub
+        Dim i As Integer = Form1.get_layer_index_from_name(CStr(layer_lb.SelectedItem), -1)
+        If i < 0 Then Exit Sub
+        layer_name_tb.Text = unpack_mapsett_layer_name(i)
+        lay_col_cb.SelectedIndex = lay_col_cb.FindStringExact(unpack_mapsett_layer_color_name(i))
+        layer_linetype_cb.Text = unpack_mapsett_layer_lt(i)
+        layer_scale_tb.Text = unpack_mapsett_layer_ltss(i)
+        layer_lineweight_cb.SelectedIndex = layer_lineweight_cb.FindStringExact(unpack_mapsett_layer_lw(i))
+        layer_tr_tb.Text = unpack_mapsett_layer_trr(i)
+        layer_desc_tb.Text = unpack_mapsett_layer_desc(i)
+    End Sub
+
+    ''' <summary>
+    ''' Stores the unpacked settings (with the on/off checks of the function list) back into the
+    ''' current drawing group. Nothing is stored while the form loads.
+    ''' </summary>
+    Friend Sub update_map_settz()
+        If ig_update_setz Or mapsett_current < 0 Then Exit Sub
+        If cf_sobj_lb.Items.Count = unpack_mapsett_k_count Then
+            For g As Integer = 0 To unpack_mapsett_k_count - 1
+                unpack_mapsett_k_on(g) = cf_sobj_lb.GetItemChecked(g)
+            Next
+        End If
+        mapsett(mapsett_current) = repack_mapsett()
+    End Sub
 End Class

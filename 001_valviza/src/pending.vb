@@ -13,16 +13,8 @@ Partial Module main_modw
         Throw New NotImplementedException("get_dist_from_just_lengths")
     End Function
 
-    Friend Sub unpack_mapset(packed As String)
-        Throw New NotImplementedException("unpack_mapset")
-    End Sub
-
     Friend Function edit_a_stringy(allow_cr As Boolean, col As Integer, text As String, title As String, schar As Short, allow_empty As Boolean, multiline As Boolean) As String
         Throw New NotImplementedException("edit_a_stringy")
-    End Function
-
-    Friend Function repack_mapsett() As String
-        Throw New NotImplementedException("repack_mapsett")
     End Function
 
     Friend Sub loadup_cb_fieldyy(site As Boolean, idf As Integer, currline As String, controldata As String)
@@ -112,10 +104,6 @@ Partial Class Form1
         Throw New NotImplementedException("check_file_exits_else_do_choicebox")
     End Function
 
-    Friend Function get_layer_index_from_name(name As String, deflt As Integer) As Integer
-        Throw New NotImplementedException("get_layer_index_from_name")
-    End Function
-
 
     Friend Function get_default_autocad_dxf_path() As String
         Throw New NotImplementedException("get_default_autocad_dxf_path")
@@ -182,49 +170,6 @@ Partial Class cad_export
 
     Friend Sub install_a_script_layerr(i As Integer)
         Throw New NotImplementedException("install_a_script_layerr")
-    End Sub
-
-End Class
-
-Partial Class map_settings
-    Friend Sub load_a_cb(kind As Integer, cb As ComboBox, allow_none As Boolean, start As Integer, a As Boolean, b As Boolean, sel As Integer)
-        Throw New NotImplementedException("load_a_cb")
-    End Sub
-
-    Friend Sub dsp_collist()
-        Throw New NotImplementedException("dsp_collist")
-    End Sub
-
-    Friend Sub update_map_settz()
-        Throw New NotImplementedException("update_map_settz")
-    End Sub
-
-    Friend Sub load_selected_layer()
-        Throw New NotImplementedException("load_selected_layer")
-    End Sub
-
-    Friend Function do_edit_string(text As String, title As String, mode As Integer) As String
-        Throw New NotImplementedException("do_edit_string")
-    End Function
-
-    Friend Sub dsp_symylistt()
-        Throw New NotImplementedException("dsp_symylistt")
-    End Sub
-
-    Friend Sub dsp_functionlist()
-        Throw New NotImplementedException("dsp_functionlist")
-    End Sub
-
-    Friend Sub clear_funct_framee()
-        Throw New NotImplementedException("clear_funct_framee")
-    End Sub
-
-    Friend Sub clear_layer_framee()
-        Throw New NotImplementedException("clear_layer_framee")
-    End Sub
-
-    Friend Sub extract_layers_from_a_mapset(packed As String)
-        Throw New NotImplementedException("extract_layers_from_a_mapset")
     End Sub
 
 End Class
@@ -310,12 +255,6 @@ Friend Class mod_clm_findrep
     Friend tab_fr_cb_name As String
 End Class
 
-Friend Class layer_rule_form
-    Inherits Form
-    Friend tran_rule_string As String
-    Friend rule_edit_type As Integer
-End Class
-
 Friend Class move_objs
     Inherits Form
 End Class
@@ -341,10 +280,6 @@ Friend Class error_control
 End Class
 
 Friend Class varz
-    Inherits Form
-End Class
-
-Friend Class adv_mapsett
     Inherits Form
 End Class
 
