@@ -30,7 +30,7 @@ Friend Class layer_rule_form
             If k = 0 Then
                 rule_lb.Items.Add("Always -> " & rule_layer(i))
             Else
-                rule_lb.Items.Add("If " & rule_val2(i) & " : " & cmd_cb.Items(k) & " : " & rule_val1(i) & " -> " & rule_layer(i))
+                rule_lb.Items.Add(CStr(cmd_cb.Items(k)).Replace("Field", rule_val2(i)).Replace("Value", rule_val1(i)) & " -> " & rule_layer(i))
             End If
         Next
     End Sub

@@ -649,13 +649,14 @@ Partial Class map_settings
             Case 40 : labz = "Diameter|Radius|Arrow Angle|Arrow Size|Arrow Place|Offset"
         End Select
         Dim lz() As String = Split(labz, "|")
-        Dim cb As ComboBox, keep As String
+        Dim cb As ComboBox, keep As String, shw As Boolean
         For v As Integer = 0 To 7
             cb = sub_pana.Controls("d" & v + 1 & "_cb")
-            cb.Visible = v <= lz.GetUpperBound(0) AndAlso lz(v) <> ""
-            sub_pana.Controls("d" & v + 1 & "_lab").Visible = cb.Visible
+            shw = v <= lz.GetUpperBound(0) AndAlso lz(v) <> ""
+            cb.Visible = shw
+            sub_pana.Controls("d" & v + 1 & "_lab").Visible = shw
             sub_pana.Controls("d" & v + 1 & "_lab").Text = ""
-            If cb.Visible Then
+            If shw Then
                 sub_pana.Controls("d" & v + 1 & "_lab").Text = lz(v) & ":"
                 ' While a stored function is shown its values stay; a newly chosen function starts
                 ' empty.
@@ -665,7 +666,7 @@ Partial Class map_settings
             End If
         Next
         set_text_but.Visible = true_funct_index = 10
-        If set_text_but.Visible Then d4_lab.Visible = False : set_text_but.BringToFront()
+        If true_funct_index = 10 Then d4_lab.Visible = False : set_text_but.BringToFront()
         cb_info_lab.Visible = true_funct_index = 1 Or true_funct_index = 10
     End Sub
 
