@@ -18,7 +18,6 @@ Friend Class layer_rule_form
         If rule_edit_type = 1 Then res_cb.Items.Add("DO NOT DRAW") : res_lab.Text = "Draw:"
         If rule_edit_type = 2 Then load_a_cb(3, res_cb, False, 0, False, False, -1) : res_lab.Text = "Colour:"
         If rule_edit_type = 3 Then load_a_cb(4, res_cb, False, 0, False, False, -1) : res_lab.Text = "Shape:"
-        If rule_commandd Is Nothing Then chk_array("layerrule", 5, -1, True)
         unpack_layer_rules(tran_rule_string)
         dsp_rulez()
     End Sub

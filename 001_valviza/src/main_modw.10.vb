@@ -13,31 +13,31 @@ Partial Module main_modw
     Friend unpack_mapsett_t1, unpack_mapsett_t2 As String
     Friend unpack_mapsett_t3, unpack_mapsett_name, unpack_mapsett_desc As String
     Friend unpack_mapsett_layer_count As Integer
-    Friend unpack_mapsett_layer_name() As String
-    Friend unpack_mapsett_layer_desc() As String
-    Friend unpack_mapsett_layer_lt() As String
-    Friend unpack_mapsett_layer_ltss() As String
-    Friend unpack_mapsett_layer_lw() As String
-    Friend unpack_mapsett_layer_trr() As String
-    Friend unpack_mapsett_layer_color_name() As String
+    Friend unpack_mapsett_layer_name(0) As String
+    Friend unpack_mapsett_layer_desc(0) As String
+    Friend unpack_mapsett_layer_lt(0) As String
+    Friend unpack_mapsett_layer_ltss(0) As String
+    Friend unpack_mapsett_layer_lw(0) As String
+    Friend unpack_mapsett_layer_trr(0) As String
+    Friend unpack_mapsett_layer_color_name(0) As String
     Friend unpack_mapsett_k_count As Integer
     Friend unpack_symbol_k_count As Integer
-    Friend unpack_symbol_k_descc() As String
-    Friend unpack_symbol_k_name() As String
-    Friend unpack_symbol_k_sym_l_typ_rule() As String
-    Friend unpack_symbol_k_sym_s_typ_rule() As String
-    Friend unpack_symbol_k_sym_os_col() As String
-    Friend unpack_symbol_k_sym_is_col() As String
-    Friend unpack_symbol_k_diama(,) As String
-    Friend unpack_symbol_k_osrule() As String
-    Friend unpack_symbol_k_isrule() As String
-    Friend unpack_symbol_k_oscrule() As String
-    Friend unpack_symbol_k_iscrule() As String
+    Friend unpack_symbol_k_descc(0) As String
+    Friend unpack_symbol_k_name(0) As String
+    Friend unpack_symbol_k_sym_l_typ_rule(0) As String
+    Friend unpack_symbol_k_sym_s_typ_rule(0) As String
+    Friend unpack_symbol_k_sym_os_col(0) As String
+    Friend unpack_symbol_k_sym_is_col(0) As String
+    Friend unpack_symbol_k_diama(6, 0) As String
+    Friend unpack_symbol_k_osrule(0) As String
+    Friend unpack_symbol_k_isrule(0) As String
+    Friend unpack_symbol_k_oscrule(0) As String
+    Friend unpack_symbol_k_iscrule(0) As String
     Friend unpack_colour_k_countt As Integer
-    Friend unpack_colour_k_descc() As String
-    Friend unpack_colour_k_name() As String
-    Friend unpack_colour_k_col() As String
-    Friend unpack_colour_k_coli() As String
+    Friend unpack_colour_k_descc(0) As String
+    Friend unpack_colour_k_name(0) As String
+    Friend unpack_colour_k_col(0) As String
+    Friend unpack_colour_k_coli(0) As String
     Friend formula_count As Integer
     'COMMON AXIOM FIELDS
 
@@ -288,7 +288,6 @@ jpmy_skyp:
     Friend Sub unpack_colour_packk(ByVal bappend As Boolean, ByVal pakk As String)
         Dim itm As String
         If Not bappend Then unpack_colour_k_countt = 0
-        If unpack_colour_k_name Is Nothing Then chk_array("mapsett_ckomms", 10, -1, True)
         For Each itm In Split(pakk & "", "~")
             If itm = "" Then Continue For
             If itm.Substring(0, 1) = "a" Then
@@ -557,7 +556,6 @@ jpmy_skyp:
     Friend Sub unpack_symbol_packa(ByVal bappend As Boolean, ByVal pakk As String)
         Dim itm, vv As String, hul As Integer
         If Not bappend Then unpack_symbol_k_count = 0
-        If unpack_symbol_k_name Is Nothing Then chk_array("mapsett_skomms", 10, -1, True)
         For Each itm In Split(pakk & "", "~")
             If itm = "" Then Continue For
             If itm.Substring(0, 1) = "a" Then
@@ -689,7 +687,6 @@ jpmy_skyp:
     Friend Sub extract_layers_from_a_mapset(ByVal pakk As String)
         Dim itm, vv As String, hul As Integer
         unpack_mapsett_layer_count = 0
-        If unpack_mapsett_layer_name Is Nothing Then chk_array("mapsett_layer", 10, -1, True)
         For Each itm In Split(pakk & "", "~")
             If itm = "" Then Continue For
             If itm.Substring(0, 1) = "3" Then
@@ -748,7 +745,6 @@ jpmy_skyp:
         Dim itm, vv As String, hul As Integer
         klr_mapsett()
         extract_layers_from_a_mapset(pakk)
-        If unpack_mapsett_k_functt Is Nothing Then chk_array("mapsett_komms", 10, -1, True)
         For Each itm In Split(pakk & "", "~")
             If itm = "" Then Continue For
             vv = itm.Substring(1)

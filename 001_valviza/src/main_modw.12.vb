@@ -5,10 +5,10 @@ Partial Module main_modw
     Friend default_database_pathh As String
     Friend default_template_path As String
     Friend unpack_data_count As Integer
-    Friend unpack_data_name() As String
-    Friend unpack_data_data() As String
+    Friend unpack_data_name(0) As String
+    Friend unpack_data_data(0) As String
     Friend unpack_gp_count As Integer
-    Friend unpack_gp_data() As String
+    Friend unpack_gp_data(0) As String
     Friend cb_count As Integer
     Friend cb_controll() As CheckBox
     Friend cb_control_parent() As String

@@ -1,7 +1,7 @@
 Partial Module main_modw
 
     Friend IuserVARZz_count As Integer
-    Friend IuserVARZz_namee(), IuserVARZz_FIELDitem(), IuserVARZz_FIELDvalue() As String, IuserVARZz_FIELDmoda() As Short
+    Friend IuserVARZz_namee(0), IuserVARZz_FIELDitem(0), IuserVARZz_FIELDvalue(0) As String, IuserVARZz_FIELDmoda(0) As Short
     Private SB_repack_line As New System.Text.StringBuilder
     Friend Function chk_id_titz(ByVal idd As String, ByVal gtit As String, ByVal etit As String) As Boolean
         ' tp is shared with text_chkKr. When several texts are empty, the last check wins, so the
@@ -188,7 +188,6 @@ Partial Module main_modw
         unpack_svr_mtypa_NOT_FIELDS = 0
         unpack_svr_xyz_NOT_FIELDSs = ""
         unpack_svr_ima_NOT_FIELDS = ""
-        If unpack_data_name Is Nothing Then chk_array("unpack", 20, -1, True)
         If wik Is Nothing OrElse wik = "" Then Exit Sub
         UDL_mik_sta = 0
         Do

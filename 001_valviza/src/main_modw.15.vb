@@ -7,24 +7,24 @@ Partial Module main_modw
     Friend map_units_factor As Integer
 
     Friend photoHOLDER_count As Integer
-    Friend photoHOLDER_x() As Double
-    Friend photoHOLDER_y() As Double
+    Friend photoHOLDER_x(0) As Double
+    Friend photoHOLDER_y(0) As Double
 
-    Friend unpack_cb_parent() As String
+    Friend unpack_cb_parent(0) As String
 
     Friend xyz_pick_count As Integer
-    Friend xyz_pick_array(,) As Double
+    Friend xyz_pick_array(2, 0) As Double
 
-    Friend xya_plot_array(,) As Double
+    Friend xya_plot_array(2, 0) As Double
     Friend xya_plot_array_count As Integer
-    Friend xyz_array(,) As Double
+    Friend xyz_array(2, 0) As Double
 
     Friend unpack_combo_count As Integer
-    Friend unpack_combo_data() As String
+    Friend unpack_combo_data(0) As String
 
     Friend unpack_cb_user_count As Integer
-    Friend unpack_cb_user_datar() As String
-    Friend unpack_cb_user_parent() As String
+    Friend unpack_cb_user_datar(0) As String
+    Friend unpack_cb_user_parent(0) As String
 
     Friend Sub modify_photo_data_file(ByVal Kont As Short)
         Dim counta As Integer

@@ -964,23 +964,23 @@ HJAAAA:
 
   Friend drawstak_count As Int32
 
-  Friend drawstak_type() As Int16
-  Friend drawstak_function_index() As Int32
-  Friend drawstak_xyz_1(,) As Double
+  Friend drawstak_type(0) As Int16
+  Friend drawstak_function_index(0) As Int32
+  Friend drawstak_xyz_1(2, 0) As Double
 
-  Friend drawstak_layer() As String
-  Friend drawstak_widx() As String
-  Friend drawstak_on() As Boolean
-  Friend drawstak_colour() As String
-  Friend drawstak_diam_string() As String
-  Friend drawstak_diam(,) As Double ' 0. diameter, 2. side count, 3. start angle
-  Friend drawstak_hatch_on() As Boolean
-  Friend drawstak_hatch_col_onn() As Boolean
-  Friend drawstak_hatch_cola() As String
-  Friend drawstak_hatch_name() As String
-  Friend drawstak_hatch_scale() As String
-  Friend drawstak_hatch_angle() As String
-  Friend drawstak_hatch_laya() As String
+  Friend drawstak_layer(0) As String
+  Friend drawstak_widx(0) As String
+  Friend drawstak_on(0) As Boolean
+  Friend drawstak_colour(0) As String
+  Friend drawstak_diam_string(0) As String
+  Friend drawstak_diam(6, 0) As Double ' 0. diameter, 2. side count, 3. start angle
+  Friend drawstak_hatch_on(0) As Boolean
+  Friend drawstak_hatch_col_onn(0) As Boolean
+  Friend drawstak_hatch_cola(0) As String
+  Friend drawstak_hatch_name(0) As String
+  Friend drawstak_hatch_scale(0) As String
+  Friend drawstak_hatch_angle(0) As String
+  Friend drawstak_hatch_laya(0) As String
 
 
 #End Region
@@ -988,20 +988,20 @@ HJAAAA:
 #Region "MAP SETTINGS NEW PARSED FIELDS"
 
 
-  Friend unpack_mapsett_k_on() As Boolean
+  Friend unpack_mapsett_k_on(0) As Boolean
 
 
-  Friend unpack_mapsett_k_hcola() As String
-  Friend unpack_mapsett_k_hlaya() As String
+  Friend unpack_mapsett_k_hcola(0) As String
+  Friend unpack_mapsett_k_hlaya(0) As String
 
-  Friend unpack_mapsett_k_hona() As Boolean
-  Friend unpack_mapsett_k_hcon() As Boolean
-  Friend unpack_mapsett_k_hscalea() As String
-  Friend unpack_mapsett_k_hname() As String
-  Friend unpack_mapsett_k_hanglea() As String
+  Friend unpack_mapsett_k_hona(0) As Boolean
+  Friend unpack_mapsett_k_hcon(0) As Boolean
+  Friend unpack_mapsett_k_hscalea(0) As String
+  Friend unpack_mapsett_k_hname(0) As String
+  Friend unpack_mapsett_k_hanglea(0) As String
 
-  Friend unpack_mapsett_k_Hlayrule() As String
-  Friend unpack_mapsett_k_Hcrule() As String
+  Friend unpack_mapsett_k_Hlayrule(0) As String
+  Friend unpack_mapsett_k_Hcrule(0) As String
 
 #End Region
 
@@ -1016,7 +1016,7 @@ HJAAAA:
 #End Region
 
 #Region "GLOBAL - from last bash, better on and out of formula file, but formula after ffg"
-  Friend VARZz_CURvalue() As String
+  Friend VARZz_CURvalue(0) As String
 
 #End Region
 

@@ -4,12 +4,12 @@ Partial Module main_modw
     Public get_true_or_field_value_return_index As Integer
     Public nl As String = vbCrLf
     Public the_text_dump As String
-    Public unpack_mapsett_k_descr() As String
+    Public unpack_mapsett_k_descr(0) As String
 
-    Public unpack_mapsett_k_diamak(,) As String
+    Public unpack_mapsett_k_diamak(7, 0) As String
 
-    Public formula(,) As String
-    Public data() As String
+    Public formula(6, 0) As String
+    Public data(0) As String
     Public fields_data_errors_countt As Integer
     Public fields_draw_errorz_count As Integer
     Public fields_controldata() As String

@@ -3,7 +3,7 @@ Partial Module main_modw
     Friend glesut_ret_line_count As Integer
     Friend format_modablee As StringFormat
     Friend func_stak_idd() As Short, func_stak() As String, func_stak_count As Short
-    Friend photo_countt As Integer, photo_id() As Integer, xyz_count As Integer
+    Friend photo_countt As Integer, photo_id(0) As Integer, xyz_count As Integer
     Friend fields_userdata() As String
     Friend fields_edittitle() As String, fields_namee() As String, fields_grid_width() As Integer
     Friend fields_typk(), fields_statuss(), fields_soptionxx() As Short

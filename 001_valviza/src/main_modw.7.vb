@@ -6,10 +6,10 @@ Partial Module main_modw
     ''' one index per rule.
     ''' </summary>
     Friend rule_count As Integer
-    Friend rule_commandd() As String
-    Friend rule_layer() As String
-    Friend rule_val1() As String
-    Friend rule_val2() As String
+    Friend rule_commandd(0) As String
+    Friend rule_layer(0) As String
+    Friend rule_val1(0) As String
+    Friend rule_val2(0) As String
     Friend mapsett_current As Integer
     Friend mapsett_count As Integer
     Friend error_desc() As String

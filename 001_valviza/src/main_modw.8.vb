@@ -755,7 +755,6 @@ Partial Module main_modw
     ''' Pushes a point onto lipod_xy_stak and returns its index.
     ''' </summary>
     Friend Function send_xyz_ix(ByVal x As Double, ByVal y As Double) As Integer
-        If lipod_xy_stak Is Nothing Then chk_array("lipod_xy_stak", 10000, -1, True)
         chk_array("lipod_xy_stak", 10000, 1, False)
         lipod_xy_stak(0, lipod_xy_stak_totall) = x
         lipod_xy_stak(1, lipod_xy_stak_totall) = y

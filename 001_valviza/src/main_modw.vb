@@ -444,30 +444,30 @@ Partial Module main_modw
     Friend pb_txt_n8 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Pixel)
     Friend SB_gp As New System.Text.StringBuilder
     Friend AXIOMEDITEXT As New axomedit
-    Friend lipkode() As Byte
-    Friend liplayy() As Byte
-    Friend lipod_rz_stak_data() As Single
-    Friend lipod_rz_stak_idd() As SByte
+    Friend lipkode(0) As Byte
+    Friend liplayy(0) As Byte
+    Friend lipod_rz_stak_data(0) As Single
+    Friend lipod_rz_stak_idd(0) As SByte
     Friend lipod_rz_stak_total As Integer
     Friend lipod_xy_stak_totall As Integer
     Friend lipoo_text_total As Integer
     Friend lipoo_total As Integer
-    Friend lipod_texti() As String
-    Friend lipod_xy_stak(,) As Double
-    Friend lipodixx() As Integer
-    Friend lipodizz() As Integer
+    Friend lipod_texti(0) As String
+    Friend lipod_xy_stak(1, 0) As Double
+    Friend lipodixx(0) As Integer
+    Friend lipodizz(0) As Integer
     Friend lipstat() As Boolean
     Friend current_nlayers As Integer = -1
     Friend total_nlayers As Integer
-    Friend nlayers() As String
-    Friend nlayers_cadcol() As Integer
-    Friend nlayers_prgcol() As Integer
-    Friend nlayers_ltn() As Short
-    Friend nlayers_stata() As Boolean
-    Friend circy_famy() As Short
-    Friend circy_rad() As Double
-    Friend circy_x() As Double
-    Friend circy_y() As Double
+    Friend nlayers(0) As String
+    Friend nlayers_cadcol(0) As Integer
+    Friend nlayers_prgcol(0) As Integer
+    Friend nlayers_ltn(0) As Short
+    Friend nlayers_stata(0) As Boolean
+    Friend circy_famy(0) As Short
+    Friend circy_rad(0) As Double
+    Friend circy_x(0) As Double
+    Friend circy_y(0) As Double
     Friend family_ents() As Integer
     Friend family_x1() As Double
     Friend family_x2() As Double
@@ -487,68 +487,68 @@ Partial Module main_modw
     Friend ignore_dxf_text As Boolean
     Friend pzoom_ratee As Double
     Friend zoom_rrate As Double
-    Friend map_bitmap_bp_x() As Double
-    Friend map_bitmap_bp_y() As Double
-    Friend map_bitmap_scale_x() As Double
-    Friend map_bitmap_scale_y() As Double
-    Friend map_bitmap_x() As Double
-    Friend map_bitmap_y() As Double
-    Friend map_bitmap_gammy() As Single
-    Friend map_bitmap_rotatar() As Single
-    Friend map_bitmap_h() As Integer
-    Friend map_bitmap_ww() As Integer
-    Friend map_bitmap_path() As String
-    Friend map_bitmap_stat() As Boolean
+    Friend map_bitmap_bp_x(0) As Double
+    Friend map_bitmap_bp_y(0) As Double
+    Friend map_bitmap_scale_x(0) As Double
+    Friend map_bitmap_scale_y(0) As Double
+    Friend map_bitmap_x(0) As Double
+    Friend map_bitmap_y(0) As Double
+    Friend map_bitmap_gammy(0) As Single
+    Friend map_bitmap_rotatar(0) As Single
+    Friend map_bitmap_h(0) As Integer
+    Friend map_bitmap_ww(0) As Integer
+    Friend map_bitmap_path(0) As String
+    Friend map_bitmap_stat(0) As Boolean
     Friend map_bitmapp_currentt As Integer = -1
     Friend map_bitmapp_total As Integer
-    Friend load_map_bitmap_gammy() As Single
-    Friend load_map_bitmap_rotatar() As Single
-    Friend load_map_bitmap_h() As Integer
-    Friend load_map_bitmap_w() As Integer
-    Friend load_map_bitmap_path() As String
-    Friend load_map_bitmap_rot_x() As Double
-    Friend load_map_bitmap_rot_y() As Double
-    Friend load_map_bitmap_scale_x() As Double
-    Friend load_map_bitmap_scale_y() As Double
-    Friend load_map_bitmap_x() As Double
-    Friend load_map_bitmap_y() As Double
+    Friend load_map_bitmap_gammy(0) As Single
+    Friend load_map_bitmap_rotatar(0) As Single
+    Friend load_map_bitmap_h(0) As Integer
+    Friend load_map_bitmap_w(0) As Integer
+    Friend load_map_bitmap_path(0) As String
+    Friend load_map_bitmap_rot_x(0) As Double
+    Friend load_map_bitmap_rot_y(0) As Double
+    Friend load_map_bitmap_scale_x(0) As Double
+    Friend load_map_bitmap_scale_y(0) As Double
+    Friend load_map_bitmap_x(0) As Double
+    Friend load_map_bitmap_y(0) As Double
     Friend load_map_bitmap_total As Integer
     Friend current_naza As Integer
     Friend naza_count As Integer
-    Friend naza_dd() As String
-    Friend naza_tit() As String
-    Friend naza_utextt() As String
-    Friend naza_sorted() As Boolean
-    Friend naza_typa() As Short
-    Friend geometry_closed() As Boolean
+    Friend naza_dd(0) As String
+    Friend naza_tit(0) As String
+    Friend naza_utextt(0) As String
+    Friend naza_sorted(0) As Boolean
+    Friend naza_typa(0) As Short
+    Friend geometry_closed(0) As Boolean
     Friend geometry_countt As Integer
-    Friend geometry_rad() As Double
-    Friend geometry_type() As Short
-    Friend geometry_xyz() As String
+    Friend geometry_rad(0) As Double
+    Friend geometry_type(0) As Short
+    Friend geometry_xyz(0) As String
     Friend annonn_flag As Boolean
     Friend Const annotation_blob_dia As Single = 0.25F
-    Friend annotation_box_h() As Double
-    Friend annotation_box_line_xx() As Double
-    Friend annotation_box_line_y() As Double
-    Friend annotation_box_w() As Double
-    Friend annotation_box_x() As Double
-    Friend annotation_box_y() As Double
-    Friend annotation_targ_xx() As Double
-    Friend annotation_targ_y() As Double
+    Friend annotation_box_h(0) As Double
+    Friend annotation_box_line_xx(0) As Double
+    Friend annotation_box_line_y(0) As Double
+    Friend annotation_box_w(0) As Double
+    Friend annotation_box_x(0) As Double
+    Friend annotation_box_y(0) As Double
+    Friend annotation_targ_xx(0) As Double
+    Friend annotation_targ_y(0) As Double
     Friend annotation_countt As Integer
-    Friend annotation_desc() As String
-    Friend annotation_hide_boxx() As Boolean
-    Friend annotation_hide_leader() As Boolean
-    Friend annotation_txt_heightt() As Single
+    Friend annotation_desc(0) As String
+    Friend annotation_hide_boxx(0) As Boolean
+    Friend annotation_hide_leader(0) As Boolean
+    Friend annotation_txt_heightt(0) As Single
     Friend Mrpa_count As Integer
-    Friend Mrpa_stat() As Short
-    Friend Mrpa_xyz() As String
+    Friend Mrpa_stat(0) As Short
+    Friend Mrpa_xyz(0) As String
     Friend rpa_flag As Boolean
     Friend RPA_mod_Onn As Boolean
-    Friend photo_desc() As String
-    Friend photo_pathh() As String
-    Friend photo_tag() As String
-    Friend photo_Thpath() As String
+    Friend photo_desc(0) As String
+    Friend photo_pathh(0) As String
+    Friend photo_tag(0) As String
+    Friend photo_Thpath(0) As String
     Friend Photo_field_current As Integer
     Friend Photo_field_fullpathh() As String
     Friend Photo_field_fullthumbpath() As String
@@ -560,32 +560,32 @@ Partial Module main_modw
     Friend Const photo_marker_size As Single = 1.0F
     Friend Const photo_tag_x_offset As Single = 1.0F
     Friend Const photo_tag_y_offset As Single = 0.5F
-    Friend photoHOLDER_photo_id() As Integer
-    Friend photoHOLDER_rot() As Single
+    Friend photoHOLDER_photo_id(0) As Integer
+    Friend photoHOLDER_rot(0) As Single
     Friend VARZz_count As Integer
-    Friend VARZz_DEFvaluee() As String
-    Friend VARZz_desc() As String
-    Friend VARZz_name() As String
-    Friend VARZz_id() As Short
-    Friend VARZz_mult_type() As Short
-    Friend mapsett() As String
+    Friend VARZz_DEFvaluee(0) As String
+    Friend VARZz_desc(0) As String
+    Friend VARZz_name(0) As String
+    Friend VARZz_id(0) As Short
+    Friend VARZz_mult_type(0) As Short
+    Friend mapsett(0) As String
     Friend mapsett_rot_angla As Double
     Friend mapsett_rot_flagg As Boolean
     Friend mapsett_user_temp_lab_1 As Boolean
     Friend mapsett_user_temp_lab_22 As Boolean
     Friend mapsett_user_temp_lab_1_fieldname As String
     Friend mapsett_user_temp_lab_22_fieldname As String
-    Friend unpack_mapsett_k_colr() As String
-    Friend unpack_mapsett_k_dcrule() As String
-    Friend unpack_mapsett_k_dlayrulee() As String
-    Friend unpack_mapsett_k_drrule() As String
-    Friend unpack_mapsett_k_laya() As String
-    Friend unpack_mapsett_k_wid() As String
-    Friend unpack_mapsett_k_con() As Boolean
-    Friend unpack_mapsett_k_drr() As Boolean
-    Friend unpack_mapsett_k_global_flagg() As Boolean
-    Friend unpack_mapsett_k_functt() As Short
-    Friend unpack_mapsett_k_targ() As Short
+    Friend unpack_mapsett_k_colr(0) As String
+    Friend unpack_mapsett_k_dcrule(0) As String
+    Friend unpack_mapsett_k_dlayrulee(0) As String
+    Friend unpack_mapsett_k_drrule(0) As String
+    Friend unpack_mapsett_k_laya(0) As String
+    Friend unpack_mapsett_k_wid(0) As String
+    Friend unpack_mapsett_k_con(0) As Boolean
+    Friend unpack_mapsett_k_drr(0) As Boolean
+    Friend unpack_mapsett_k_global_flagg(0) As Boolean
+    Friend unpack_mapsett_k_functt(0) As Short
+    Friend unpack_mapsett_k_targ(0) As Short
     Friend colour_pack As String
     Friend symbol_pack As String
     Friend gp_array() As String
@@ -599,20 +599,20 @@ Partial Module main_modw
     Friend new_valers_count As Short
     Friend valers_count As Short
     Friend valers_xy_count As Short
-    Friend polycircle_snap_xy(,) As Double
+    Friend polycircle_snap_xy(1, 0) As Double
     Friend sort_array_byte() As Byte
     Friend sort_array_Msingg(,) As Single
     Friend sort_array_Psing(,) As Single
     Friend sort_array_Ssing() As Single
     Friend sort_xy_array(,) As Double
     Friend valers_xy(,) As Double
-    Friend xy_drawstakk(,) As Double
-    Friend xyz_read_diam() As Double
-    Friend Nincursion_ang_diff() As Single
-    Friend Nincursion_ang_from_0() As Single
-    Friend Nincursion_stat() As Short
-    Friend Nincursion_x1() As Double
-    Friend Nincursion_y1() As Double
+    Friend xy_drawstakk(1, 0) As Double
+    Friend xyz_read_diam(0) As Double
+    Friend Nincursion_ang_diff(0) As Single
+    Friend Nincursion_ang_from_0(0) As Single
+    Friend Nincursion_stat(0) As Short
+    Friend Nincursion_x1(0) As Double
+    Friend Nincursion_y1(0) As Double
     Friend gps_conv_mode As Short
     Friend gps_store_modee As Short
     Friend gps_port_name As String
@@ -707,7 +707,7 @@ Partial Module main_modw
     Friend doing_3d_xy_drawstak As Boolean
     Friend process_global_circle As Boolean
     Friend logii(11) As String
-    Friend name_list_flipper_list() As String
+    Friend name_list_flipper_list(0) As String
     Friend UFU_kountflg As Boolean
     Friend xyz_copy_buff As String
 

@@ -342,7 +342,6 @@ Partial Class map_settings
         update_map_settz()
         klr_mapsett()
         unpack_mapsett_name = appp
-        If mapsett Is Nothing Then chk_array("mapsett", 5, -1, True)
         chk_array("mapsett", 5, 1, False)
         mapsett(mapsett_count) = repack_mapsett()
         mapsett_current = mapsett_count
@@ -413,7 +412,6 @@ Partial Class map_settings
         If oafd.ShowDialog() <> DialogResult.OK Then Exit Sub
         If open_sr(oafd.FileName) = False Then Exit Sub
         update_map_settz()
-        If mapsett Is Nothing Then chk_array("mapsett", 5, -1, True)
         Dim first As Integer = mapsett_count
         Dim qtp As String
         Do While sr.Peek >= 0
@@ -902,7 +900,6 @@ Partial Class map_settings
             Exit Sub
         End If
         If sym_edit_index < 0 Then
-            If unpack_symbol_k_name Is Nothing Then chk_array("mapsett_skomms", 10, -1, True)
             chk_array("mapsett_skomms", 10, 1, False)
             unpack_symbol_k_count += 1
             sym_edit_index = unpack_symbol_k_count - 1
@@ -1018,7 +1015,6 @@ Partial Class map_settings
             Exit Sub
         End If
         If col_edit_index < 0 Then
-            If unpack_colour_k_name Is Nothing Then chk_array("mapsett_ckomms", 10, -1, True)
             chk_array("mapsett_ckomms", 10, 1, False)
             unpack_colour_k_countt += 1
             col_edit_index = unpack_colour_k_countt - 1
