@@ -133,6 +133,20 @@ Partial Friend Class Form1
         Return True
     End Function
 
+    ''' <summary>
+    ''' Writes a template file: the header lines as in a database file, then the template block
+    ''' (all fields, or only the selected ones when exporting fields).
+    ''' </summary>
+    Friend Function save_true_template(ByVal muk As String, ByVal only_selected_fields As Boolean) As Boolean
+        If Not create_sw(muk) Then Return False
+        sw.WriteLine("AXtmt_901_01")
+        sw.WriteLine("407")
+        sw.WriteLine("res")
+        save_raw_templateerr(only_selected_fields)
+        sw.Close()
+        Return True
+    End Function
+
     Private Function save_true_databasev(ByVal muk As String) As Boolean
 
 ' Any runtime error below jumps to narks, which reports the failure and returns False.

@@ -177,7 +177,7 @@ Partial Friend Class Form1
 
         ' The database is marked changed and the map recentred even when no file was chosen.
         If gp_return = 77 Then 'export_npkz
-            tp = start_load_databasE(gp_return)
+            tp = start_load_databasE(gp_return, True)
             If tp <> "" Then
                 lock_alert_message(True, "", True)
                 load_database(False, gp_return, ofd.FileName)

@@ -385,6 +385,40 @@ skipper:
         set_note_butcol()
     End Sub
 
+    ' The I/O shortcut menu (shown by io_but) runs the I/O screen's codes directly.
+    Private Sub IOInterfaceToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles IOInterfaceToolStripMenuItem.Click
+        clear_list_block_stats()
+        open_io("")
+    End Sub
+
+    Private Sub ToolStripMenuItem1_Click_1(sender As Object, e As EventArgs) Handles ToolStripMenuItem1.Click
+        process_io_screen(8)
+    End Sub
+
+    Private Sub ToolStripMenuItem14_Click_2(sender As Object, e As EventArgs) Handles ToolStripMenuItem14.Click
+        process_io_screen(9)
+    End Sub
+
+    Private Sub ImportTextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportTextToolStripMenuItem.Click
+        process_io_screen(5)
+    End Sub
+
+    Private Sub ExportTextToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportTextToolStripMenuItem.Click
+        process_io_screen(97)
+    End Sub
+
+    Private Sub OpenTemplateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenTemplateToolStripMenuItem.Click
+        process_io_screen(10)
+    End Sub
+
+    Private Sub ImportTemplateFromDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportTemplateFromDatabaseToolStripMenuItem.Click
+        process_io_screen(39)
+    End Sub
+
+    Private Sub ResetclearMapDatabaseToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ResetclearMapDatabaseToolStripMenuItem.Click
+        process_io_screen(707)
+    End Sub
+
     Private Sub Button10_Click_1(sender As Object, e As EventArgs) Handles list_but.Click
         reset_map_interface(True, True, True, True, True)
         do_readouttt("")

@@ -723,6 +723,32 @@ carruy:
 
     End Function
     ''' <summary>
+    ''' Returns the linked file's path when it exists, else the same file name in the folder of
+    ''' the file that links it (as for missing images). Failing both, the user chooses to browse
+    ''' for it or to go on without it (""), through choice_form.
+    ''' </summary>
+    Friend Function check_file_exits_else_do_choicebox(ByVal fpath As String, ByVal parent_path As String, ByVal what1 As String, ByVal what2 As String) As String
+        If File.Exists(fpath) Then Return fpath
+        tp = Path.GetDirectoryName(parent_path) & Path.DirectorySeparatorChar & Path.GetFileName(fpath)
+        If File.Exists(tp) Then Return tp
+
+        Dim fk As New choice_form
+        fk.choice_control = 2
+        fk.tit_lab.Text = "The " & what1 & " file linked to the " & what2 & ":" & nl & fpath & nl & nl & "does not exist."
+        fk.top_rb.Text = "Browse for correct " & what1 & " File..."
+        fk.mid_rb.Text = "Open the " & what2 & " without its " & what1
+        fk.bot_rb.Visible = False
+        fk.ShowDialog()
+        If fk.ret_statt <> 1 Then Return ""
+
+        ofd.Title = "Find " & what1 & " File"
+        ofd.InitialDirectory = Path.GetDirectoryName(parent_path)
+        ofd.FileName = Path.GetFileName(fpath)
+        ofd.Filter = what1 & " Files (*" & Path.GetExtension(fpath) & ")|*" & Path.GetExtension(fpath)
+        If ofd.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Return ""
+        Return ofd.FileName
+    End Function
+    ''' <summary>
     ''' Resets one pending image slot to defaults: no path, origin 0,0, width and height -1, scale
     ''' and gamma 1, no rotation.
     ''' </summary>

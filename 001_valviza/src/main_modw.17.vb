@@ -918,6 +918,37 @@ HJAAAA:
             Return False
         End Try
     End Function
+
+    ''' <summary>
+    ''' Text import/export filter files (Active\text_*_filters.axr): a "#name" line starts each
+    ''' filter and the non-blank lines up to the next "#" line are its body, kept as lines ending
+    ''' in vbLf.
+    ''' </summary>
+    Friend Sub load_filter_filee(ByVal pth As String, ByVal nams As List(Of String), ByVal bods As List(Of String))
+        nams.Clear()
+        bods.Clear()
+        If Not System.IO.File.Exists(pth) Then Exit Sub
+        If Not open_sr(pth) Then Exit Sub
+        Do While sr.Peek >= 0
+            tp = sr.ReadLine
+            If Mid(tp, 1, 1) = "#" Then
+                nams.Add(Mid(tp, 2))
+                bods.Add("")
+            ElseIf nams.Count > 0 And Trim(tp) <> "" Then
+                bods(bods.Count - 1) &= tp & vbLf
+            End If
+        Loop
+        sr.Close()
+    End Sub
+
+    Friend Sub save_filter_filee(ByVal pth As String, ByVal nams As List(Of String), ByVal bods As List(Of String))
+        If Not create_sw(pth) Then Exit Sub
+        For i As Integer = 0 To nams.Count - 1
+            sw.WriteLine("#" & nams(i))
+            sw.Write(Replace(bods(i), vbLf, sw.NewLine))
+        Next
+        sw.Close()
+    End Sub
 #End Region
 
 #Region "Constants"

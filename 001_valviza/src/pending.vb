@@ -108,10 +108,6 @@ Partial Class Form1
         Throw New NotImplementedException("is_anything_repozable")
     End Function
 
-    Friend Function check_file_exits_else_do_choicebox(path As String, fname As String, what1 As String, what2 As String) As String
-        Throw New NotImplementedException("check_file_exits_else_do_choicebox")
-    End Function
-
     Friend Function get_layer_index_from_name(name As String, deflt As Integer) As Integer
         Throw New NotImplementedException("get_layer_index_from_name")
     End Function
@@ -123,10 +119,6 @@ Partial Class Form1
 
     Friend Function get_default_autocad_script_path() As String
         Throw New NotImplementedException("get_default_autocad_script_path")
-    End Function
-
-    Friend Function save_true_template(path As String, selected_only As Boolean) As Boolean
-        Throw New NotImplementedException("save_true_template")
     End Function
 
     Friend Sub open_photo_selector()
@@ -274,11 +266,6 @@ End Class
 Partial Class photo_path_form
 End Class
 
-Friend Class io_form
-    Inherits Form
-    Friend io_tab As New TabControl
-End Class
-
 Friend Class pick_formula_command
     Inherits Form
     Friend typak As Integer
@@ -317,22 +304,6 @@ Friend Class layer_rule_form
 End Class
 
 Friend Class move_objs
-    Inherits Form
-End Class
-
-Friend Class import_form
-    Inherits Form
-End Class
-
-Friend Class export_table
-    Inherits Form
-End Class
-
-Friend Class export_summary
-    Inherits Form
-End Class
-
-Friend Class export_text
     Inherits Form
 End Class
 

@@ -1,0 +1,245 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' File jobs of the I/O screen, each through the procedure its process_io_screen code runs, on
+''' files the test writes. The program's default Form1 is used, as the dialogs and screens use it.
+''' </summary>
+Public Class FileJobTests
+    Private Shared ReadOnly F As Form1 = Global.valviza.My.MyProject.Forms.Form1
+    Private Shared ReadOnly TPL As String() = {"AXdbt_901_01", "407", "res", "CTag", "D101", "~", "CHeight", "BTree Height", "D105", "~", "*H-1"}
+
+    Shared Sub New()
+        ' The present start path sizes none of these nor clears the map setting; loads need them.
+        main_modw.chk_field_arrayyy(5, True, 0)
+        For Each n In {"data", "unpack", "listnum", "xyz_pick", "gp", "unpack_combo", "site", "varz", "resource", "mapsett"}
+            main_modw.chk_array(n, 5, -1, True)
+        Next
+        main_modw.klr_mapsett()
+    End Sub
+
+    Private Shared Function Run(name As String, ParamArray a() As Object) As Object
+        Return GetType(Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(F, a)
+    End Function
+
+    Private Shared Function Tmp(ext As String, ParamArray lines() As String) As String
+        Dim p As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ext)
+        File.WriteAllLines(p, lines)
+        Return p
+    End Function
+
+    ' Empty record list under a template of the given lines (default: Tag and Height).
+    Private Shared Sub Fresh(ParamArray lines() As String)
+        main_modw.data_count = 0
+        F.get_templatavv(Tmp(".axt", If(lines.Length = 0, TPL, lines)), 0)
+    End Sub
+
+    Private Shared Sub AddRecords(ParamArray recs() As String)
+        For Each r In recs
+            main_modw.chk_array("data", 5, 1, False)
+            main_modw.data(main_modw.data_count) = r
+            main_modw.data_count += 1
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Io_form_button_returns_its_code_and_tab()
+        main_modw.gp_return = -1
+        Using a As New DialogAnswerer(Function(d, t)
+                                          Dim io = CType(d, io_form)
+                                          io.io_tab.SelectedIndex = 1
+                                          io.io_tab.TabPages(1).Controls(0).Controls.OfType(Of Button)().First(Function(b) CStr(b.Tag) = "11").PerformClick()
+                                          Return True
+                                      End Function)
+            Call New io_form().ShowDialog()
+        End Using
+        Assert.Equal(11, main_modw.gp_return)
+        Assert.Equal(1, main_modw.hold_io_tab)
+    End Sub
+
+    <Fact>
+    Public Sub Open_database_loads_its_template_then_its_records()
+        Fresh("AXtmt_901_01", "res")
+        Dim db As String = Tmp(".axd", TPL.Concat({"#Tag#T1~Height#12~", "#Tag#T2~"}).ToArray())
+        Assert.True(Run("extract_template_from_true_databaseqv", 0S, db))
+        Assert.Equal(2, main_modw.fields_count)
+        Assert.True(Run("load_true_database", True, True, db))
+        Assert.Equal(2, main_modw.data_count)
+        Assert.Equal("Tag#T1~Height#12~", main_modw.data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Open_into_current_template_asks_about_fields_it_lacks_and_No_stops()
+        Fresh("AXtmt_901_01", "res", "CTag", "D101", "~")
+        Dim db As String = Tmp(".axd", TPL)
+        Using a As New DialogAnswerer(Function(d, t)
+                                          d.DialogResult = If(t.Contains("Height"), DialogResult.No, DialogResult.Yes)
+                                          Return True
+                                      End Function)
+            Assert.False(Run("extract_template_from_true_databaseqv", 2S, db))
+            Assert.Single(a.Seen)
+        End Using
+        Assert.Equal(1, main_modw.fields_count)
+    End Sub
+
+    <Fact>
+    Public Sub Merge_appends_the_records_of_another_database()
+        Fresh()
+        AddRecords("Tag#T0~")
+        Assert.True(Run("load_true_database", True, True, Tmp(".axd", TPL.Concat({"#Tag#T1~", "?ATag-True"}).ToArray())))
+        Assert.Equal(2, main_modw.data_count)
+        Assert.Equal("Tag#T0~", main_modw.data(0))
+        Assert.Equal("Tag#T1~", main_modw.data(1))
+    End Sub
+
+    <Fact>
+    Public Sub Linked_map_is_found_beside_the_database_else_the_user_may_go_on_without_it()
+        Dim db As String = Tmp(".axd", "x")
+        Dim beside As String = IO.Path.ChangeExtension(db, ".axm")
+        File.WriteAllText(beside, "")
+        Assert.Equal(beside, F.check_file_exits_else_do_choicebox("/no/such/folder/" & IO.Path.GetFileName(beside), db, "Map", "Database"))
+        Using a As New DialogAnswerer(Function(d, t)
+                                          Dim c = CType(d, choice_form)
+                                          c.mid_rb.Checked = True
+                                          c.Button1.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.Equal("", F.check_file_exits_else_do_choicebox("/no/such/folder/gone.axm", db, "Map", "Database"))
+            Assert.Single(a.Seen)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Save_and_backup_stay_off_unlicensed_while_the_writer_round_trips()
+        Fresh()
+        AddRecords("Tag#T1~Height#7~")
+        F.kate_unlokk = False
+        Using a As New DialogAnswerer()
+            Assert.Equal("", Run("save_database"))
+            Assert.Single(a.Seen)
+        End Using
+        main_modw.system_work_path = IO.Path.GetTempPath().TrimEnd("/"c) & "/vt_io_ws_" & Guid.NewGuid().ToString("N")
+        Directory.CreateDirectory(main_modw.system_work_path & "/Active")
+        For i = 1 To 6
+            main_modw.edit_changes_mada = True
+            Run("backup_dddbase", True)
+        Next
+        Assert.Empty(Directory.GetFiles(main_modw.system_work_path & "/Active"))
+
+        Dim db As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ".axd")
+        Assert.True(Run("save_true_databasev", db))
+        Fresh("AXtmt_901_01", "res")
+        Assert.True(Run("extract_template_from_true_databaseqv", 0S, db))
+        Assert.True(Run("load_true_database", True, True, db))
+        Assert.Equal(2, main_modw.fields_count)
+        Assert.Equal("Tag#T1~Height#7~", main_modw.data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Purge_removes_entries_that_match_no_field()
+        Fresh()
+        AddRecords("Tag#T1~Old#x~")
+        Using a As New DialogAnswerer(Function(d, t)
+                                          d.DialogResult = DialogResult.Yes
+                                          Return True
+                                      End Function)
+            F.check_for_purgee(False)
+        End Using
+        Assert.Equal("Tag#T1~", main_modw.data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Template_saves_and_reopens()
+        Fresh()
+        Dim tpl As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ".axt")
+        Assert.True(F.save_true_template(tpl, False))
+        Fresh("AXtmt_901_01", "res")
+        Assert.True(F.load_true_templatee(tpl))
+        Assert.Equal(2, main_modw.fields_count)
+        Assert.Equal("Height", main_modw.fields_namee(1))
+        Assert.Equal("Tree Height", main_modw.fields_gridtitle(1))
+    End Sub
+
+    <Fact>
+    Public Sub Extract_template_from_database_keeps_the_records()
+        Fresh("AXtmt_901_01", "res", "CTag", "D101", "~")
+        AddRecords("Tag#T9~")
+        Assert.True(Run("extract_template_from_true_databaseqv", 1S, Tmp(".axd", TPL.Concat({"#Tag#T1~"}).ToArray())))
+        Assert.Equal(2, main_modw.fields_count)
+        Assert.Equal(1, main_modw.data_count)
+        Assert.Equal("Tag#T9~", main_modw.data(0))
+    End Sub
+
+    <Fact>
+    Public Sub System_map_saves_unloads_and_reloads()
+        Assert.Equal(1S, F.load_true_maparr(Tmp(".axm", "AXdmp_901_Z012", "res", "res", "@50", "@6100", "@70", "@850", "@Q1", "@UFalse",
+            "@OWalls", "@M0", "@R1", "@S-65536", "@PTrue", "@A1", "@B0", "@C0", "@D-1", "@XX", "@F1", "@G2", "@F3", "@G4")))
+        Dim saved As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ".axm")
+        Assert.True(Run("save_true_mapdata", saved))
+        Run("unload_map")
+        Assert.False(main_modw.map_dxf_statass)
+        Assert.Equal(0, main_modw.total_nlayers)
+        Assert.Equal(1S, F.load_true_maparr(saved))
+        Assert.Equal("Walls", main_modw.nlayers(0))
+        Assert.Equal(4.0, main_modw.lipod_xy_stak(1, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Axc_survey_file_is_imported_as_records()
+        Fresh()
+        F.load_arborcad_file(Tmp(".axc", "arborcad_pfx_22334_7", "TREE", "tag", "T1", "height", "12", "x_position", "5", "y_position", "6",
+                                 "TREE", "tag", "T2"), False)
+        Assert.Equal(2, main_modw.data_count)
+        Assert.StartsWith("tag#T1~height#12~SVX#", main_modw.data(0))
+        Assert.Equal("tag#T2~", main_modw.data(1))
+    End Sub
+
+    <Fact>
+    Public Sub Text_file_is_imported_by_its_filter()
+        Fresh()
+        Dim txt As String = Tmp(".csv", "tag,Height,Note", "T1,12,""a, b""", "T2,,x")
+        Assert.Equal(2, New import_form().import_text_filee(txt, "," & vbLf))
+        Assert.Equal("Tag#T1~Height#12~Note#a, b~", main_modw.data(0))
+        Assert.Equal("Tag#T2~Note#x~", main_modw.data(1))
+        Assert.Equal(-1, New import_form().import_text_filee(txt & ".gone", "," & vbLf))
+    End Sub
+
+    <Fact>
+    Public Sub Records_are_exported_as_text_by_the_filter_commands()
+        Fresh()
+        AddRecords("Tag#T1~Name#Oak (Quercus)~Height#12~", "Tag#T2~Name#Ash~")
+        Dim filt As String = "1|Tag|" & vbLf & "3||-" & vbLf & "11|Name|" & vbLf & "7||!" & vbLf & "9|Height|" & vbLf
+        Dim lines As String() = New export_text().build_text_exportt(filt, True).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal({"(Tag)!-Name", "(T1)!-Quercus (Oak)"}, lines)
+    End Sub
+
+    <Fact>
+    Public Sub Summary_counts_each_value_and_lists_unused_dropdown_entries()
+        Fresh("AXtmt_901_01", "res", "CCat", "BCategory", "D130", "IA~B~", "~")
+        AddRecords("Cat#A~", "Cat#C~", "Cat#A~")
+        Dim s As String = New export_summary().build_text_summaryy(New List(Of String)({"Cat"}), True)
+        Assert.Equal("Category" & vbCrLf & "A" & vbTab & "2" & vbCrLf & "B" & vbTab & "0" & vbCrLf & "C" & vbTab & "1" & vbCrLf & vbCrLf, s)
+    End Sub
+
+    <Fact>
+    Public Sub Table_export_offers_table_fields_and_stays_off_unlicensed()
+        Fresh("AXtmt_901_01", "res", "CTag", "D101", "~", "CSurvey", "D557", "~")
+        F.kate_unlokk = False
+        Dim listed As String = ""
+        Using a As New DialogAnswerer(Function(d, t)
+                                          If TypeOf d IsNot export_table Then Return False
+                                          Dim x = CType(d, export_table)
+                                          listed = String.Join(",", x.field_cb.Items.Cast(Of String))
+                                          ' Clicked after this answer returns, so the answerer can meet the refusal box.
+                                          x.BeginInvoke(New MethodInvoker(Sub()
+                                                                              x.Button2.PerformClick()
+                                                                              x.Close()
+                                                                          End Sub))
+                                          Return True
+                                      End Function)
+            Call New export_table().ShowDialog()
+            Assert.Equal(2, a.Seen.Count)
+        End Using
+        Assert.Equal("Survey", listed)
+    End Sub
+End Class
