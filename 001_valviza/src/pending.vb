@@ -100,10 +100,6 @@ Partial Class Form1
         Throw New NotImplementedException("is_anything_repozable")
     End Function
 
-    Friend Function check_file_exits_else_do_choicebox(path As String, fname As String, what1 As String, what2 As String) As String
-        Throw New NotImplementedException("check_file_exits_else_do_choicebox")
-    End Function
-
 
     Friend Function get_default_autocad_dxf_path() As String
         Throw New NotImplementedException("get_default_autocad_dxf_path")
@@ -111,10 +107,6 @@ Partial Class Form1
 
     Friend Function get_default_autocad_script_path() As String
         Throw New NotImplementedException("get_default_autocad_script_path")
-    End Function
-
-    Friend Function save_true_template(path As String, selected_only As Boolean) As Boolean
-        Throw New NotImplementedException("save_true_template")
     End Function
 
     Friend Sub open_photo_selector()
@@ -211,11 +203,6 @@ Partial Class start_io
 
 End Class
 
-Friend Class io_form
-    Inherits Form
-    Friend io_tab As New TabControl
-End Class
-
 Friend Class pick_formula_command
     Inherits Form
     Friend typak As Integer
@@ -237,22 +224,6 @@ Friend Class cb_mod_form
 End Class
 
 Friend Class move_objs
-    Inherits Form
-End Class
-
-Friend Class import_form
-    Inherits Form
-End Class
-
-Friend Class export_table
-    Inherits Form
-End Class
-
-Friend Class export_summary
-    Inherits Form
-End Class
-
-Friend Class export_text
     Inherits Form
 End Class
 
