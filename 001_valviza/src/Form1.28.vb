@@ -602,6 +602,88 @@ block_err:
         Return True
     End Function
 
+    ''' <summary>
+    ''' I/O code 2771: reads the points of a LiDAR .las file (ASPRS LAS point records, X/Y/Z as
+    ''' scaled Int32) and adds them as a new background image in the next map bitmap slot: a
+    ''' grey-scale height picture (higher is lighter) saved as .png beside the .las, placed and
+    ''' scaled to the points' own extent. False when nothing was imported.
+    ''' </summary>
+    Friend Function import_lidar(Optional ByVal las_path As String = "") As Boolean
+        If las_path = "" Then
+            ofd.Filter = "LiDAR Files (*.las)|*.las"
+            ofd.Title = "Import LiDAR File"
+            ofd.FileName = ""
+            If ofd.ShowDialog <> DialogResult.OK Then Return False
+            las_path = ofd.FileName
+        End If
+        Try
+            Dim lasb() As Byte = File.ReadAllBytes(las_path)
+            If System.Text.Encoding.ASCII.GetString(lasb, 0, 4) <> "LASF" Then
+                do_msgboz("Not a valid LiDAR (.las) file.",, -1, "Error")
+                Return False
+            End If
+            Dim p_off As Integer = BitConverter.ToInt32(lasb, 96)
+            Dim p_len As Integer = BitConverter.ToUInt16(lasb, 105)
+            Dim p_count As Integer = BitConverter.ToInt32(lasb, 107)
+            Dim sc(2), ofs(2) As Double
+            For k As Integer = 0 To 2
+                sc(k) = BitConverter.ToDouble(lasb, 131 + k * 8)
+                ofs(k) = BitConverter.ToDouble(lasb, 155 + k * 8)
+            Next
+            Dim max_x As Double = BitConverter.ToDouble(lasb, 179), min_x As Double = BitConverter.ToDouble(lasb, 187)
+            Dim max_y As Double = BitConverter.ToDouble(lasb, 195), min_y As Double = BitConverter.ToDouble(lasb, 203)
+            Dim max_z As Double = BitConverter.ToDouble(lasb, 211), min_z As Double = BitConverter.ToDouble(lasb, 219)
+            If p_count <= 0 Or max_x <= min_x Or max_y <= min_y Then
+                do_msgboz("The LiDAR file holds no points to import.",, -1, "Error")
+                Return False
+            End If
+            ' The longer side of the picture is 1000 pixels.
+            Dim pix As Double = Math.Max(max_x - min_x, max_y - min_y) / 1000
+            Dim ww As Integer = Math.Max(1, CInt(Math.Ceiling((max_x - min_x) / pix)))
+            Dim hh As Integer = Math.Max(1, CInt(Math.Ceiling((max_y - min_y) / pix)))
+            Dim bmp As New Bitmap(ww, hh)
+            Dim lx, ly As Integer, z As Double, grey As Integer
+            For pn As Integer = 0 To p_count - 1
+                Dim at As Integer = p_off + pn * p_len
+                If at + 12 > lasb.Length Then Exit For
+                lx = CInt(Math.Floor((BitConverter.ToInt32(lasb, at) * sc(0) + ofs(0) - min_x) / pix))
+                ly = CInt(Math.Floor((max_y - (BitConverter.ToInt32(lasb, at + 4) * sc(1) + ofs(1))) / pix))
+                z = BitConverter.ToInt32(lasb, at + 8) * sc(2) + ofs(2)
+                lx = Math.Min(Math.Max(lx, 0), ww - 1)
+                ly = Math.Min(Math.Max(ly, 0), hh - 1)
+                grey = 40
+                If max_z > min_z Then grey = CInt(40 + 215 * (z - min_z) / (max_z - min_z))
+                ' The highest point of each pixel is kept.
+                If bmp.GetPixel(lx, ly).A = 0 Or bmp.GetPixel(lx, ly).R < grey Then bmp.SetPixel(lx, ly, Color.FromArgb(grey, grey, grey))
+            Next
+            Dim png As String = Path.ChangeExtension(las_path, ".png")
+            bmp.Save(png, Imaging.ImageFormat.Png)
+            chk_array("bitmap", 1, 1)
+            If map_bitmap IsNot Nothing Then map_bitmap.Dispose()
+            map_bitmap = bmp
+            hide_image = False
+            map_bitmap_path(map_bitmapp_total) = png
+            map_bitmap_x(map_bitmapp_total) = min_x * map_units_factor
+            ' Y is stored negated, as for a loaded image: the top edge is the highest y.
+            map_bitmap_y(map_bitmapp_total) = max_y * map_units_factor * -1
+            map_bitmap_bp_x(map_bitmapp_total) = map_bitmap_x(map_bitmapp_total)
+            map_bitmap_bp_y(map_bitmapp_total) = map_bitmap_y(map_bitmapp_total)
+            map_bitmap_scale_x(map_bitmapp_total) = pix * map_units_factor
+            map_bitmap_scale_y(map_bitmapp_total) = pix * map_units_factor
+            map_bitmap_ww(map_bitmapp_total) = ww
+            map_bitmap_h(map_bitmapp_total) = hh
+            map_bitmap_rotatar(map_bitmapp_total) = 0
+            map_bitmap_gammy(map_bitmapp_total) = 1
+            map_bitmap_stat(map_bitmapp_total) = True
+            map_bitmapp_currentt = map_bitmapp_total
+            map_bitmapp_total += 1
+            Return True
+        Catch ex As Exception
+            do_msgboz("Error on LiDAR import - Check the file is a valid .las file.",, -1, "Error")
+            Return False
+        End Try
+    End Function
+
     Private Function is_clipboard_a_bitmap() As Boolean
         Dim iData As IDataObject = Clipboard.GetDataObject()
         Return iData.GetDataPresent(GetType(System.Drawing.Bitmap))

@@ -362,7 +362,6 @@ Partial Class io_form
         '
         'Button22
         '
-        Me.Button22.Enabled = False
         Me.Button22.Name = "Button22"
         Me.Button22.Size = New System.Drawing.Size(220, 44)
         Me.Button22.TabIndex = 5

@@ -92,10 +92,6 @@ Partial Class Form1
         Throw New NotImplementedException("measure_angle")
     End Sub
 
-    Friend Function import_lidar() As Boolean
-        Throw New NotImplementedException("import_lidar")
-    End Function
-
     Friend Function is_anything_repozable() As Boolean
         Throw New NotImplementedException("is_anything_repozable")
     End Function

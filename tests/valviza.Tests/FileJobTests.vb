@@ -234,4 +234,39 @@ Public Class FileJobTests
         End Using
         Assert.Equal("Survey", listed)
     End Sub
+    <Fact>
+    Public Sub Lidar_points_become_a_height_image_at_their_extent()
+        ' A LAS 1.2 file: 227-byte header, three format-0 points (20 bytes each), scale 0.01.
+        Dim las As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ".las")
+        Dim b(227 + 3 * 20 - 1) As Byte
+        System.Text.Encoding.ASCII.GetBytes("LASF").CopyTo(b, 0)
+        BitConverter.GetBytes(227).CopyTo(b, 96)
+        BitConverter.GetBytes(CUShort(20)).CopyTo(b, 105)
+        BitConverter.GetBytes(3).CopyTo(b, 107)
+        For k = 0 To 2
+            BitConverter.GetBytes(0.01).CopyTo(b, 131 + k * 8)
+        Next
+        Dim ext() As Double = {20, 10, 105, 100, 9, 1}
+        For k = 0 To 5
+            BitConverter.GetBytes(ext(k)).CopyTo(b, 179 + k * 8)
+        Next
+        Dim pts() As Integer = {1000, 10000, 100, 2000, 10500, 900, 1500, 10250, 500}
+        For n = 0 To 8
+            BitConverter.GetBytes(pts(n)).CopyTo(b, 227 + (n \ 3) * 20 + (n Mod 3) * 4)
+        Next
+        File.WriteAllBytes(las, b)
+        main_modw.map_units_factor = 1
+        Dim before As Integer = main_modw.map_bitmapp_total
+        Assert.True(F.import_lidar(las))
+        Assert.Equal(before + 1, main_modw.map_bitmapp_total)
+        Assert.Equal(10.0, main_modw.map_bitmap_x(before))
+        Assert.Equal(-105.0, main_modw.map_bitmap_y(before))
+        Assert.Equal(0.01, main_modw.map_bitmap_scale_x(before), 6)
+        Using img As New System.Drawing.Bitmap(IO.Path.ChangeExtension(las, ".png"))
+            Assert.Equal(1000, img.Width)
+            Assert.Equal(500, img.Height)
+            ' The highest point (z 9) is the lightest, at the top right corner.
+            Assert.Equal(255, img.GetPixel(999, 0).R)
+        End Using
+    End Sub
 End Class
