@@ -62,7 +62,8 @@ Partial Friend Class Form1
             z1 = z1 & "AfLa: <2014" & nl
         End If
         z4 = System.Environment.SystemDirectory()
-        z3 = System.IO.File.GetLastAccessTime(z4)
+        ' Mono gives no system directory (""), which reports as "<2014".
+        If z4 <> "" Then z3 = System.IO.File.GetLastAccessTime(z4) Else z3 = Nothing
         If z3.Year >= 2014 Then
             z1 = z1 & "SdLa: " & str_to_kate(kate_to_str(z3)) & nl
         Else

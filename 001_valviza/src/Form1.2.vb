@@ -11,7 +11,7 @@ Partial Class Form1
     ''' files are copied into it, and the log is saved before any failure message is shown.
     ''' doing_form_load stays True until after the layout and licence steps.
     ''' </summary>
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim uopkeychek As Boolean = False
         doing_form_load = True
 
@@ -448,6 +448,13 @@ Partial Class Form1
             tp = "A file access error has occurred."
         End If
         MsgBox(tp & nl & nl & "Brarevia may not function correctly. Contact vendor for support." & nl & nl & "Windows Exception: " & ett.HResult.ToString("X"), MsgBoxStyle.Critical, "Error: " & CStr(kode))
+    End Sub
+
+    ''' <summary>
+    ''' Adds one start-up log line, "code: text", to logfile while dolog is True.
+    ''' </summary>
+    Friend Sub alfi(ByVal kode As Integer, ByVal txt As String)
+        If dolog Then logfile = logfile & CStr(kode) & ": " & txt & nl
     End Sub
 
     ''' <summary>

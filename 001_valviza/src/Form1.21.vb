@@ -425,4 +425,14 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
+    ''' <summary>
+    ''' Code 0 (program reset) switches the GPS off. The GPS button shows the state and the timer
+    ''' reads the GPS only while it is on.
+    ''' </summary>
+    Friend Sub do_gps_menu_disp_and_timerr(ByVal kode As Integer)
+        If kode = 0 Then gps_enabled = False
+        If gps_enabled Then gps_but.Text = "GPS OFF" Else gps_but.Text = "GPS ON"
+        gps_timer.Enabled = gps_enabled
+    End Sub
+
 End Class

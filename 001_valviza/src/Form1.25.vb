@@ -105,6 +105,17 @@ Partial Friend Class Form1
     End Sub
 
     ''' <summary>
+    ''' Version text for the start log and the title bar, e.g. "Name  v407".
+    ''' </summary>
+    Friend Function getv() As String
+        Return app_namee & "  v" & progvsrrr
+    End Function
+
+    Friend Sub do_readouttt(ByVal txt As String)
+        readout_lab.Text = txt
+    End Sub
+
+    ''' <summary>
     ''' Returns 1 under override and -1 when not unlocked. Otherwise it returns whole days to the
     ''' expiry encoded in characters 10 to 12 of kate, with a floor of 0. Comparing only the date
     ''' parts ignores the time of day.

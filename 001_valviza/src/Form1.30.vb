@@ -159,7 +159,7 @@ Partial Class Form1
         edit_changes_mada = True
         Exit Sub
     End Sub
-    Private Sub Form1_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub Form1_SizeChanged(sender As Object, e As EventArgs) Handles MyBase.SizeChanged
 
         adjust_resize_layout()
 

@@ -353,7 +353,7 @@ Partial Class Form1
     ''' <summary>
     ''' StringFormat implements IDisposable, like the brushes and pens here.
     ''' </summary>
-    Dim annon_centre As StringFormat
+    Dim annon_centre As New StringFormat
     Dim layindex As Integer
     Dim annon_rect_main As Rectangle
     Dim annon_rect_x As Rectangle
@@ -366,7 +366,7 @@ Partial Class Form1
     Dim annon_blob As Rectangle
     Dim annon_blob_stat As Boolean
 
-    Friend arrow_capi As Pen
+    Friend arrow_capi As New Pen(Color.Black)
 
     Dim radial_measure As Boolean
     Dim symbol_drawFormat_cent As StringFormat

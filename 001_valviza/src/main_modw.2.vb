@@ -43,7 +43,7 @@ Partial Module main_modw
     Friend C_Annon_export_cad_colr As Integer
 
     Friend stop_ffs As Boolean
-    Friend AXIOMM As axon
+    Friend AXIOMM As New axon
 
     Friend ignore_dsp_map_edit_list As Boolean = True
 

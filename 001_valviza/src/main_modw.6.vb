@@ -2,7 +2,7 @@ Partial Module main_modw
     Friend DEV_MODE As Boolean
     Friend glesut_ret_line_count As Integer
     Friend format_modablee As StringFormat
-    Friend func_stak_idd() As Short, func_stak() As String, func_stak_count As Short
+    Friend func_stak_idd(23) As Short, func_stak(23) As String, func_stak_count As Short
     Friend photo_countt As Integer, photo_id() As Integer, xyz_count As Integer
     Friend fields_userdata() As String
     Friend fields_edittitle() As String, fields_namee() As String, fields_grid_width() As Integer

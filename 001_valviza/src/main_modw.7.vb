@@ -1,6 +1,6 @@
 Partial Module main_modw
-    Friend b_grid() As Single
-    Friend m_grid() As Single
+    Friend b_grid(11) As Single
+    Friend m_grid(11) As Single
     ''' <summary>
     ''' Number of rules in use in rule_commandd, rule_layer, rule_val1 and rule_val2, which share
     ''' one index per rule.
@@ -12,17 +12,17 @@ Partial Module main_modw
     Friend rule_val2() As String
     Friend mapsett_current As Integer
     Friend mapsett_count As Integer
-    Friend error_desc() As String
-    Friend formula_math2() As String
-    Friend formula_math() As String
-    Friend formula_if1() As String
-    Friend formula_if2() As String
-    Friend formula_list_name() As String
-    Friend formula_list_desc() As String
-    Friend formula_list_desc1() As String
-    Friend formula_list_desc2() As String
-    Friend formula_list_desc3() As String
-    Friend formula_list_type() As Byte
+    Friend error_desc(8) As String
+    Friend formula_math2(12) As String
+    Friend formula_math(22) As String
+    Friend formula_if1(5) As String
+    Friend formula_if2(4) As String
+    Friend formula_list_name(34) As String
+    Friend formula_list_desc(34) As String
+    Friend formula_list_desc1(34) As String
+    Friend formula_list_desc2(34) As String
+    Friend formula_list_desc3(34) As String
+    Friend formula_list_type(34) As Byte
     Friend data_count As Integer
     Friend fields_count As Integer
     ''' <summary>

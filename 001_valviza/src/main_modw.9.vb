@@ -5,7 +5,7 @@ Partial Module main_modw
     'SOLAR APPROX FORMULAE
 
 
-    Friend clusty(,) As Short
+    Friend clusty(2, 12) As Short
     Friend nest_tally() As Integer
     Dim azi_in_rad As Double
     Dim alt_in_rad As Double

@@ -40,14 +40,6 @@ Partial Module main_modw
 End Module
 
 Partial Class Form1
-    Friend Sub alfi(code As Integer, msg As String)
-        Throw New NotImplementedException("alfi")
-    End Sub
-
-    Friend Sub do_readouttt(text As String)
-        Throw New NotImplementedException("do_readouttt")
-    End Sub
-
     Friend Sub set_map_bitmapp(index As Integer)
         Throw New NotImplementedException("set_map_bitmapp")
     End Sub
@@ -59,14 +51,6 @@ Partial Class Form1
     Friend Sub do_leng_area_readout(kind As String, closed As Boolean)
         Throw New NotImplementedException("do_leng_area_readout")
     End Sub
-
-    Friend Sub do_gps_menu_disp_and_timerr(mode As Integer)
-        Throw New NotImplementedException("do_gps_menu_disp_and_timerr")
-    End Sub
-
-    Friend Function getv() As String
-        Throw New NotImplementedException("getv")
-    End Function
 
     Friend Sub add_sketch_line()
         Throw New NotImplementedException("add_sketch_line")
@@ -87,10 +71,6 @@ Partial Class Form1
     Friend Function edit_the_fieldy(field As Integer) As Boolean
         Throw New NotImplementedException("edit_the_fieldy")
     End Function
-
-    Friend Sub load_prefs()
-        Throw New NotImplementedException("load_prefs")
-    End Sub
 
     Friend Sub add_sketch_box()
         Throw New NotImplementedException("add_sketch_box")
@@ -260,13 +240,6 @@ End Class
 Partial Class mod_form
     Friend Function mod_edit_controlar() As Boolean
         Throw New NotImplementedException("mod_edit_controlar")
-    End Function
-
-End Class
-
-Partial Class start_io
-    Friend Function getv2() As String
-        Throw New NotImplementedException("getv2")
     End Function
 
 End Class

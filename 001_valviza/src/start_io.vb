@@ -1,5 +1,9 @@
 Class start_io
 
+    Friend Function getv2() As String
+        Return progvsrrr
+    End Function
+
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         gp_return = 8
         Me.Close()
