@@ -53,7 +53,12 @@ Partial Friend Class Form1
         If Not current_index < 0 Then status_total_lab.Text = current_index + 1 & " / " & status_total_lab.Text
         ' BatteryLifePercent is a fraction that is truncated to a whole percent, so 0.476 shows
         ' 47. Below 15 is red, above 50 is green, and 15 to 50 is yellow.
-        DSB_batt = Int(CDbl(SystemInformation.PowerStatus.BatteryLifePercent.ToString) * 100)
+        ' Mono has no power status; it then shows full, as Windows does for a machine without a battery.
+        Try
+            DSB_batt = Int(CDbl(SystemInformation.PowerStatus.BatteryLifePercent.ToString) * 100)
+        Catch ex As NotImplementedException
+            DSB_batt = 100
+        End Try
         If DSB_batt < 15 Then
             batt_lab.ForeColor = Color.White
             batt_lab.BackColor = Color.Red

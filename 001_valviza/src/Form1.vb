@@ -289,7 +289,7 @@ Partial Class Form1
     ''' </summary>
     Dim hu_date As Date
     Dim tm_dateee As DateTime
-    Dim st_date As Date
+    Dim st_date As Date = Date.Now
 
     Dim row_line_masterr As Integer     'this variable represents the rows of data for all data columns
     Dim clm_field_master As Integer     'this variable represents the columns of data for set of curent data

@@ -37,6 +37,13 @@ Partial Module main_modw
         mapsett_current = 0
         mapsett_count = 0
         fields_count = 0
+        ' The arrays that chk_field_arrayyy and chk_array grow get their first size here, so their
+        ' growth checks find them dimensioned.
+        chk_field_arrayyy(5, True, 0)
+        For Each arak As String In {"cirks", "ninc", "resource", "xyz_read_diam", "flipper", "rdub", "xya_redim", "load_bitmap", "bitmap", "site", "geom", "mrpa", "varz", "ivarz", "anno", "photoholder", "photo", "layerrule", "xy_drawstak", "drawstak", "mapsett_layer", "mapsett_skomms", "mapsett_ckomms", "mapsett_komms", "mapsett", "dxf_layers", "gp", "xyz", "xyz_pick", "polycircle", "lipodk", "lipodk_text", "lipod_xy_stak", "lipod_rsc_stak", "listnum", "data", "formula", "unpack_cb", "unpack_user_cb", "unpack_combo", "unpack"}
+            chk_array(arak, 5, -1, True)
+        Next
+        klr_mapsett()
         '====================================================
         '=     generaly error message descriptions          =
         '====================================================

@@ -624,7 +624,7 @@ Partial Module main_modw
     Friend edit_field_sizerr As Short
     Friend header_stat As Short
     Friend edit_scrn_can_scroll_right As Boolean
-    Friend esdisp As Boolean
+    Friend esdisp As Boolean = True
     Friend grid_font_size_larger As Boolean
     Friend grid_size_large As Boolean
     Friend hide_dxf_hatch As Boolean
