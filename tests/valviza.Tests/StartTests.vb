@@ -5,7 +5,7 @@ Public Class StartTests
 
     ' Runs the program's start (Form1's Load on its default instance) with the modal boxes answered.
     Private Shared Function Start(answer As Func(Of Form, String, Boolean)) As List(Of String)
-        ignore_dsp_map_edit_list = True : grid_count = 0 ' as at program start (Load runs once per process)
+        ignore_dsp_map_edit_list = True : grid_count = 0 : lipoo_total = 0 ' as at program start (Load runs once per process)
         Using a As New DialogAnswerer(answer)
             Global.valviza.My.MyProject.Forms.Form1.Show()
             Return a.Seen
