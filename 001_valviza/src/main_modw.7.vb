@@ -26,7 +26,7 @@ Partial Module main_modw
     Friend data_count As Integer
     Friend fields_count As Integer
     ''' <summary>
-    ''' Fills the lookup tables. None of the arrays is sized here, so they must already hold at
+    ''' Fills the lookup tables. None of the lookup arrays is sized here, so they must already hold at
     ''' least 9 error_desc, 6 formula_if1, 5 formula_if2, 23 formula_math and 13 formula_math2
     ''' slots, 35 slots in each formula_list array and 12 grid slots. Otherwise the writes throw.
     ''' </summary>
