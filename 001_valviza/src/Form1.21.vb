@@ -489,4 +489,14 @@ Partial Friend Class Form1
         mouse_lock_typar = 0
     End Sub
 
+    ''' <summary>
+    ''' Code 0 (program reset) switches the GPS off. The GPS button shows the state and the timer
+    ''' reads the GPS only while it is on.
+    ''' </summary>
+    Friend Sub do_gps_menu_disp_and_timerr(ByVal kode As Integer)
+        If kode = 0 Then gps_enabled = False : close_com_portt()
+        If gps_enabled Then gps_but.Text = "GPS OFF" Else gps_but.Text = "GPS ON"
+        gps_timer.Enabled = gps_enabled
+    End Sub
+
 End Class

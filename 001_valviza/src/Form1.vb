@@ -289,7 +289,7 @@ Partial Class Form1
     ''' </summary>
     Dim hu_date As Date
     Dim tm_dateee As DateTime
-    Dim st_date As Date
+    Dim st_date As Date = Date.Now
 
     Dim row_line_masterr As Integer     'this variable represents the rows of data for all data columns
     Dim clm_field_master As Integer     'this variable represents the columns of data for set of curent data
@@ -353,7 +353,7 @@ Partial Class Form1
     ''' <summary>
     ''' StringFormat implements IDisposable, like the brushes and pens here.
     ''' </summary>
-    Dim annon_centre As StringFormat
+    Dim annon_centre As New StringFormat
     Dim layindex As Integer
     Dim annon_rect_main As Rectangle
     Dim annon_rect_x As Rectangle
@@ -366,7 +366,7 @@ Partial Class Form1
     Dim annon_blob As Rectangle
     Dim annon_blob_stat As Boolean
 
-    Friend arrow_capi As Pen
+    Friend arrow_capi As New Pen(Color.Black)
 
     Dim radial_measure As Boolean
     Dim symbol_drawFormat_cent As StringFormat

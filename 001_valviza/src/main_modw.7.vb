@@ -1,6 +1,6 @@
 Partial Module main_modw
-    Friend b_grid() As Single
-    Friend m_grid() As Single
+    Friend b_grid(11) As Single
+    Friend m_grid(11) As Single
     ''' <summary>
     ''' Number of rules in use in rule_commandd, rule_layer, rule_val1 and rule_val2, which share
     ''' one index per rule.
@@ -12,21 +12,21 @@ Partial Module main_modw
     Friend rule_val2(0) As String
     Friend mapsett_current As Integer
     Friend mapsett_count As Integer
-    Friend error_desc() As String
-    Friend formula_math2() As String
-    Friend formula_math() As String
-    Friend formula_if1() As String
-    Friend formula_if2() As String
-    Friend formula_list_name() As String
-    Friend formula_list_desc() As String
-    Friend formula_list_desc1() As String
-    Friend formula_list_desc2() As String
-    Friend formula_list_desc3() As String
-    Friend formula_list_type() As Byte
+    Friend error_desc(8) As String
+    Friend formula_math2(12) As String
+    Friend formula_math(22) As String
+    Friend formula_if1(5) As String
+    Friend formula_if2(4) As String
+    Friend formula_list_name(34) As String
+    Friend formula_list_desc(34) As String
+    Friend formula_list_desc1(34) As String
+    Friend formula_list_desc2(34) As String
+    Friend formula_list_desc3(34) As String
+    Friend formula_list_type(34) As Byte
     Friend data_count As Integer
     Friend fields_count As Integer
     ''' <summary>
-    ''' Fills the lookup tables. None of the arrays is sized here, so they must already hold at
+    ''' Fills the lookup tables. None of the lookup arrays is sized here, so they must already hold at
     ''' least 9 error_desc, 6 formula_if1, 5 formula_if2, 23 formula_math and 13 formula_math2
     ''' slots, 35 slots in each formula_list array and 12 grid slots. Otherwise the writes throw.
     ''' </summary>
@@ -37,6 +37,13 @@ Partial Module main_modw
         mapsett_current = 0
         mapsett_count = 0
         fields_count = 0
+        ' The arrays that chk_field_arrayyy and chk_array grow get their first size here, so their
+        ' growth checks find them dimensioned.
+        chk_field_arrayyy(5, True, 0)
+        For Each arak As String In {"cirks", "ninc", "resource", "xyz_read_diam", "flipper", "rdub", "xya_redim", "load_bitmap", "bitmap", "site", "geom", "mrpa", "varz", "ivarz", "anno", "photoholder", "photo", "layerrule", "xy_drawstak", "drawstak", "mapsett_layer", "mapsett_skomms", "mapsett_ckomms", "mapsett_komms", "mapsett", "dxf_layers", "gp", "xyz", "xyz_pick", "polycircle", "lipodk", "lipodk_text", "lipod_xy_stak", "lipod_rsc_stak", "listnum", "data", "formula", "unpack_cb", "unpack_user_cb", "unpack_combo", "unpack"}
+            chk_array(arak, 5, -1, True)
+        Next
+        klr_mapsett()
         '====================================================
         '=     generaly error message descriptions          =
         '====================================================
