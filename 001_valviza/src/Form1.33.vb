@@ -592,6 +592,12 @@ skipper:
         cms_media.Show(Cursor.Position.X - 95, Cursor.Position.Y + 70)
     End Sub
 
+    Private Sub SiteToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SiteToolStripMenuItem.Click
+        Dim sitf As New site
+        sitf.ShowDialog()
+        changez_template = True
+    End Sub
+
     Private Sub ToolStripMenuItem36_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem36.Click
         mark_all_rows()
     End Sub

@@ -10,7 +10,7 @@ Partial Module main_modw
     Friend photoHOLDER_x() As Double
     Friend photoHOLDER_y() As Double
 
-    Friend unpack_cb_parent() As String
+    Friend unpack_cb_parent(0) As String
 
     Friend xyz_pick_count As Integer
     Friend xyz_pick_array(,) As Double

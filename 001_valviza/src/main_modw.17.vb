@@ -1016,7 +1016,7 @@ HJAAAA:
 #End Region
 
 #Region "GLOBAL - from last bash, better on and out of formula file, but formula after ffg"
-  Friend VARZz_CURvalue() As String
+  Friend VARZz_CURvalue(0) As String
 
 #End Region
 

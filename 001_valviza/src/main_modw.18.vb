@@ -8,7 +8,7 @@ Partial Module main_modw
     Dim USE_TEXT_result As Boolean
     Dim TEXT_result As String  'in case formula sends result back in a string instead of a number
     Dim result_count As Integer
-    Dim result_double() As Double
+    Dim result_double(0) As Double
     Dim result_count_store As Integer
     Dim result_double_storea() As Double
     Dim result_stored As Boolean

@@ -8,7 +8,7 @@ Partial Module main_modw
 
     Public unpack_mapsett_k_diamak(,) As String
 
-    Public formula(,) As String
+    Public formula(6, 0) As String
     Public data() As String
     Public fields_data_errors_countt As Integer
     Public fields_draw_errorz_count As Integer

@@ -515,11 +515,11 @@ Partial Module main_modw
     Friend load_map_bitmap_total As Integer
     Friend current_naza As Integer
     Friend naza_count As Integer
-    Friend naza_dd() As String
-    Friend naza_tit() As String
-    Friend naza_utextt() As String
-    Friend naza_sorted() As Boolean
-    Friend naza_typa() As Short
+    Friend naza_dd(0) As String
+    Friend naza_tit(0) As String
+    Friend naza_utextt(0) As String
+    Friend naza_sorted(0) As Boolean
+    Friend naza_typa(0) As Short
     Friend geometry_closed() As Boolean
     Friend geometry_countt As Integer
     Friend geometry_rad() As Double
@@ -563,11 +563,11 @@ Partial Module main_modw
     Friend photoHOLDER_photo_id() As Integer
     Friend photoHOLDER_rot() As Single
     Friend VARZz_count As Integer
-    Friend VARZz_DEFvaluee() As String
-    Friend VARZz_desc() As String
-    Friend VARZz_name() As String
-    Friend VARZz_id() As Short
-    Friend VARZz_mult_type() As Short
+    Friend VARZz_DEFvaluee(0) As String
+    Friend VARZz_desc(0) As String
+    Friend VARZz_name(0) As String
+    Friend VARZz_id(0) As Short
+    Friend VARZz_mult_type(0) As Short
     Friend mapsett() As String
     Friend mapsett_rot_angla As Double
     Friend mapsett_rot_flagg As Boolean

@@ -444,6 +444,166 @@ Friend Class mod_form
     End Function
 
     ''' <summary>
+    ''' Opens the editor for the selected field's type (mod_table for tables, edit_combo_form for
+    ''' lists, cb_mod_form for tick box pages, edit_control_form for the rest) and writes its
+    ''' settings back. False when the editor is cancelled; the field is then left as it was.
+    ''' </summary>
+    Friend Function mod_edit_controlar() As Boolean
+        If modification_index < 0 Then Return False
+        Dim m As Integer = modification_index
+        Dim typ As Short = fields_typk(m)
+        Dim tb, etb, idb, dpf As TextBox
+        Dim cop As Boolean = False
+        edit_control_returnn = False
+        If typ = 557 Then
+            Dim mt As New mod_table
+            tb = mt.tb_tb : etb = mt.etb_tb : idb = mt.id_tb : dpf = mt.dpf_tb
+            load_edit_titlez(tb, etb, idb, dpf)
+            mt.md_rb.Checked = fields_mandatoryy(0, m)
+            mt.org_control_data = fields_controldata(m)
+            mt.ShowDialog()
+            If Not edit_control_returnn Then Return False
+            fields_mandatoryy(0, m) = mt.md_rb.Checked
+            fields_controldata(m) = mt.org_control_data
+            cop = (fields_soptionxx(m) And 1) = 1
+        ElseIf typ = 130 Or typ = 103 Then
+            Dim ecs As New edit_combo_form
+            tb = ecs.tb_tb : etb = ecs.etb_tb : idb = ecs.id_tb : dpf = ecs.dpf_tb
+            load_edit_titlez(tb, etb, idb, dpf)
+            ecs.as_cb.Checked = fields_sortedd(m)
+            ecs.cop_cb.Checked = (fields_soptionxx(m) And 1) = 1
+            ecs.simple_dd_list_rb.Checked = True
+            If typ = 103 Then ecs.multiple_dd_list_rb.Checked = True
+            unpack_combo_line_squiggleTERMy(fields_controldata(m))
+            load_listboxx(ecs.ec_lb)
+            ecs.ShowDialog()
+            If Not edit_control_returnn Then Return False
+            fields_controldata(m) = unload_listbox(ecs.ec_lb, "~")
+            fields_sortedd(m) = ecs.as_cb.Checked
+            fields_typk(m) = 130
+            If ecs.multiple_dd_list_rb.Checked Then fields_typk(m) = 103
+            cop = ecs.cop_cb.Checked
+        ElseIf typ = 120 Then
+            Dim cbm As New cb_mod_form
+            tb = cbm.tb_tb : etb = cbm.etb_tb : idb = cbm.id_tb : dpf = Nothing
+            load_edit_titlez(tb, etb, idb, dpf)
+            unpack_cb_field_datastring(fields_controldata(m))
+            cbm.ShowDialog()
+            If Not edit_control_returnn Then Return False
+            fields_controldata(m) = packup_cb_field_datastring()
+            cop = (fields_soptionxx(m) And 1) = 1
+        Else
+            Dim ecf As New edit_control_form
+            tb = ecf.tb_tb : etb = ecf.etb_tb : idb = ecf.id_tb : dpf = ecf.dpf_tb
+            load_edit_titlez(tb, etb, idb, dpf)
+            ecf.wid_tb.Text = fields_grid_width(m)
+            ecf.cop_cb.Checked = (fields_soptionxx(m) And 1) = 1
+            ecf.nfc_cb.Checked = (fields_soptionxx(m) And 4) = 4
+            ecf.lim_cb.Checked = fields_limit(m)
+            ecf.min_tb.Text = fields_min_limitt(m)
+            ecf.max_tb.Text = fields_max_limit(m)
+            load_a_unit_cb(ecf.unit_cb, fields_unitz(m))
+            ecf.ax1_tb.Text = fields_aux_option_1(m)
+            ecf.ax2_tb.Text = fields_aux_option_2(m)
+            ecf.ax1d_tb.Text = fields_aux_option_1_data(m)
+            ecf.ax2d_tb.Text = fields_aux_option_2_datar(m)
+            ecf.ax3d_tb.Text = fields_aux_option_3_data(m)
+            ecf.cd_tb.Text = fields_controldata(m)
+            ecf.cd_lab.Text = "Control Data (not used by this field type)."
+            If typ = 200 Then ecf.cd_lab.Text = "Formula: lines ended by ~, each value ended by its marker (# command, @ value, & test, $ value, % action, ! value, ^ routine)."
+            If typ = 201 Then ecf.cd_lab.Text = "0 = point count, 1 = area, 2 = length (Min = decimal places)."
+            If typ = 202 Then ecf.cd_lab.Text = "Preset: values|count (Button 1 picks the preset, Min = decimal places)."
+            If typ = 300 Then ecf.cd_lab.Text = "1st character: 0 date and time, 1 date, 2 time; 2nd S hides seconds (Min 2 = m/d/y, Max 1 = 12 hour, Use Limits stamps new rows)."
+            If typ = 555 Then ecf.cd_lab.Text = "Variable name."
+            If typ = 400 Then
+                ecf.cd_lab.Text = "Nested list: one item a line; each leading > places it one level under the item above."
+                unpack_nest_field_datastring(fields_controldata(m))
+                ecf.cd_tb.Text = get_nest_linez(-1, "")
+            End If
+            Do
+                edit_control_returnn = False
+                ecf.ShowDialog()
+                If Not edit_control_returnn Then Return False
+                If typ <> 555 Then Exit Do
+                If get_VARZ_index_from_namee(Trim(ecf.cd_tb.Text)) >= 0 Then Exit Do
+                MsgBox("Variable name not found.", MsgBoxStyle.Critical)
+            Loop
+            fields_grid_width(m) = Val(ecf.wid_tb.Text)
+            fields_limit(m) = ecf.lim_cb.Checked
+            fields_min_limitt(m) = Val(ecf.min_tb.Text)
+            fields_max_limit(m) = Val(ecf.max_tb.Text)
+            fields_unitz(m) = unload_a_unit_cb(ecf.unit_cb)
+            fields_aux_option_1(m) = Val(ecf.ax1_tb.Text)
+            fields_aux_option_2(m) = Val(ecf.ax2_tb.Text)
+            fields_aux_option_1_data(m) = ecf.ax1d_tb.Text
+            fields_aux_option_2_datar(m) = ecf.ax2d_tb.Text
+            fields_aux_option_3_data(m) = ecf.ax3d_tb.Text
+            fields_controldata(m) = Trim(ecf.cd_tb.Text)
+            If typ = 400 Then fields_controldata(m) = put_nest_linez(ecf.cd_tb.Lines)
+            fields_soptionxx(m) = fields_soptionxx(m) And Not 4
+            If ecf.nfc_cb.Checked Then fields_soptionxx(m) = fields_soptionxx(m) Or 4
+            cop = ecf.cop_cb.Checked
+        End If
+        fields_soptionxx(m) = fields_soptionxx(m) And Not 1
+        If cop Then fields_soptionxx(m) = fields_soptionxx(m) Or 1
+        fields_gridtitle(m) = Trim(tb.Text)
+        fields_edittitle(m) = Trim(etb.Text)
+        If dpf IsNot Nothing Then fields_PreFILLdatar(m) = dpf.Text
+        ' Records keep their values under the field name, so a new name is carried into them.
+        If fields_namee(m) <> Trim(idb.Text) Then
+            update_data_names(fields_namee(m), Trim(idb.Text))
+            fields_namee(m) = Trim(idb.Text)
+        End If
+        Return True
+    End Function
+
+    Private Sub load_edit_titlez(tb As TextBox, etb As TextBox, idb As TextBox, dpf As TextBox)
+        tb.Text = fields_gridtitle(modification_index)
+        etb.Text = fields_edittitle(modification_index)
+        idb.Text = fields_namee(modification_index)
+        If dpf IsNot Nothing Then dpf.Text = fields_PreFILLdatar(modification_index)
+    End Sub
+
+    ''' <summary>
+    ''' The unpacked nest (unpack_cb_id/pid/data) as lines, each child under its parent with one
+    ''' more leading ">". Example: Oak with child Red gives "Oak" and ">Red".
+    ''' </summary>
+    Private Function get_nest_linez(pid As Integer, lead As String) As String
+        Dim s As String = ""
+        For i As Integer = 0 To unpack_cb_count - 1
+            If unpack_cb_pid(i) = pid Then s &= lead & unpack_cb_data(i) & nl & get_nest_linez(unpack_cb_id(i), lead & ">")
+        Next
+        Return s
+    End Function
+
+    ''' <summary>
+    ''' Inverse of get_nest_linez: ids are given in line order from 1, and a line goes under the
+    ''' last line one level up (a deeper jump is taken as one level).
+    ''' </summary>
+    Private Function put_nest_linez(linez() As String) As String
+        Dim lvl_id(0) As Integer
+        Dim d As Integer
+        unpack_cb_count = 0
+        For Each ln As String In linez
+            d = 0
+            Do While d < ln.Length AndAlso ln(d) = ">"c
+                d += 1
+            Loop
+            If Trim(Mid(ln, d + 1)) = "" Then Continue For
+            If d > lvl_id.Length - 1 Then d = lvl_id.Length - 1
+            chk_array("unpack_cb", 5, 1, False)
+            unpack_cb_id(unpack_cb_count) = unpack_cb_count + 1
+            unpack_cb_pid(unpack_cb_count) = -1
+            If d > 0 Then unpack_cb_pid(unpack_cb_count) = lvl_id(d - 1)
+            unpack_cb_data(unpack_cb_count) = Trim(Mid(ln, d + 1))
+            ReDim Preserve lvl_id(d + 1)
+            lvl_id(d) = unpack_cb_count + 1
+            unpack_cb_count += 1
+        Next
+        Return packup_nest_field_datastring()
+    End Function
+
+    ''' <summary>
     ''' Swaps with the next field, using slot fields_count, outside the counted list, as scratch
     ''' space. Example: with 5 fields, moving field 2 down copies 2 to 5, 3 to 2 and 5 to 3, and the
     ''' selection follows to 3.

@@ -24,6 +24,11 @@ Public Class mult_pick_mod
         clone_cb.Checked = CLONE_modar
     End Sub
 
+    Private Sub read_mod_lab_Click(sender As Object, e As EventArgs) Handles read_mod_lab.Click
+        Dim stk As String = edit_a_stringy(False, -1, read_mod_lab.Text, "Enter Modification Factor", 5, False, False)
+        If stk <> "<#<cancel>#>" Then read_mod_lab.Text = stk
+    End Sub
+
     Private Sub pro_but_Click(sender As Object, e As EventArgs)
 
     End Sub

@@ -257,13 +257,6 @@ Partial Class dxf_form
 
 End Class
 
-Partial Class mod_form
-    Friend Function mod_edit_controlar() As Boolean
-        Throw New NotImplementedException("mod_edit_controlar")
-    End Function
-
-End Class
-
 Partial Class start_io
     Friend Function getv2() As String
         Throw New NotImplementedException("getv2")
@@ -277,26 +270,6 @@ End Class
 Friend Class io_form
     Inherits Form
     Friend io_tab As New TabControl
-End Class
-
-Friend Class pick_formula_command
-    Inherits Form
-    Friend typak As Integer
-End Class
-
-Friend Class edit_combo_form
-    Inherits Form
-    Friend tb_tb, etb_tb, id_tb, dpf_tb As New TextBox
-    Friend as_cb, cop_cb As New CheckBox
-    Friend simple_dd_list_rb, multiple_dd_list_rb As New RadioButton
-    Friend ec_lb As New ListBox
-    Friend doing_sitefield_screen As Boolean
-End Class
-
-Friend Class cb_mod_form
-    Inherits Form
-    Friend tb_tb, etb_tb, id_tb As New TextBox
-    Friend doing_sitefield_screen As Boolean
 End Class
 
 Friend Class mod_swop
@@ -333,14 +306,6 @@ Friend Class export_summary
 End Class
 
 Friend Class export_text
-    Inherits Form
-End Class
-
-Friend Class error_control
-    Inherits Form
-End Class
-
-Friend Class varz
     Inherits Form
 End Class
 

@@ -1050,7 +1050,7 @@ Module table_template_mod
         MsgBox("save hab - not found")
     End Sub
 
-    Private Function packup_a_template() As String
+    Friend Function packup_a_template() As String
         Dim our_line As String = ""
         For i As Short = 0 To template_count - 1
             our_line &= make_a_template_slice(template_typa(i),
