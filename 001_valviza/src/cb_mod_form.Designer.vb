@@ -30,8 +30,10 @@ Partial Class cb_mod_form
         Me.id_tb = New System.Windows.Forms.TextBox()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.cb_tb = New System.Windows.Forms.TextBox()
+        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.canbut = New System.Windows.Forms.Button()
         Me.okbut = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'Label1
@@ -101,24 +103,37 @@ Partial Class cb_mod_form
         Me.cb_tb.Size = New System.Drawing.Size(490, 320)
         Me.cb_tb.TabIndex = 7
         '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.canbut)
+        Me.Panel1.Controls.Add(Me.okbut)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 410)
+        Me.Panel1.Padding = New System.Windows.Forms.Padding(4)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(512, 45)
+        Me.Panel1.TabIndex = 8
+        '
         'canbut
         '
         Me.canbut.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.canbut.Dock = System.Windows.Forms.DockStyle.Left
         Me.canbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.canbut.Location = New System.Drawing.Point(10, 418)
+        Me.canbut.Location = New System.Drawing.Point(4, 4)
         Me.canbut.Name = "canbut"
         Me.canbut.Size = New System.Drawing.Size(119, 37)
-        Me.canbut.TabIndex = 8
+        Me.canbut.TabIndex = 9
         Me.canbut.Text = "Cancel"
         Me.canbut.UseVisualStyleBackColor = True
         '
         'okbut
         '
+        Me.okbut.Dock = System.Windows.Forms.DockStyle.Right
         Me.okbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.okbut.Location = New System.Drawing.Point(380, 418)
+        Me.okbut.Location = New System.Drawing.Point(0, 4)
         Me.okbut.Name = "okbut"
         Me.okbut.Size = New System.Drawing.Size(120, 37)
-        Me.okbut.TabIndex = 9
+        Me.okbut.TabIndex = 10
         Me.okbut.Text = "OK"
         Me.okbut.UseVisualStyleBackColor = True
         '
@@ -127,10 +142,9 @@ Partial Class cb_mod_form
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.canbut
-        Me.ClientSize = New System.Drawing.Size(512, 465)
+        Me.ClientSize = New System.Drawing.Size(512, 455)
         Me.ControlBox = False
-        Me.Controls.Add(Me.okbut)
-        Me.Controls.Add(Me.canbut)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.cb_tb)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.id_tb)
@@ -143,6 +157,7 @@ Partial Class cb_mod_form
         Me.Name = "cb_mod_form"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Tick Box Pages Field"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -155,6 +170,7 @@ Partial Class cb_mod_form
     Friend WithEvents id_tb As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents cb_tb As System.Windows.Forms.TextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents canbut As System.Windows.Forms.Button
     Friend WithEvents okbut As System.Windows.Forms.Button
 End Class

@@ -16,9 +16,9 @@ Friend Class cb_mod_form
         cb_tb.Text = ""
         For a = 0 To unpack_cb_count - 1
             If unpack_cb_parent(a) = "" Then
-                cb_tb.AppendText(unpack_cb_data(a) & nl)
+                cb_tb.AppendText(unpack_cb_data(a) & vbCrLf)
                 For b = 0 To unpack_cb_count - 1
-                    If unpack_cb_parent(b) = unpack_cb_data(a) Then cb_tb.AppendText(">" & unpack_cb_data(b) & nl)
+                    If unpack_cb_parent(b) = unpack_cb_data(a) Then cb_tb.AppendText(">" & unpack_cb_data(b) & vbCrLf)
                 Next
             End If
         Next

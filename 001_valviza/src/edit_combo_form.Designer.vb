@@ -40,8 +40,10 @@ Partial Class edit_combo_form
         Me.mu_but = New System.Windows.Forms.Button()
         Me.md_but = New System.Windows.Forms.Button()
         Me.del_but = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.canbut = New System.Windows.Forms.Button()
         Me.okbut = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'Label1
@@ -196,24 +198,37 @@ Partial Class edit_combo_form
         Me.del_but.Text = "Delete"
         Me.del_but.UseVisualStyleBackColor = True
         '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.canbut)
+        Me.Panel1.Controls.Add(Me.okbut)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 412)
+        Me.Panel1.Padding = New System.Windows.Forms.Padding(4)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(512, 45)
+        Me.Panel1.TabIndex = 18
+        '
         'canbut
         '
         Me.canbut.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.canbut.Dock = System.Windows.Forms.DockStyle.Left
         Me.canbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.canbut.Location = New System.Drawing.Point(10, 420)
+        Me.canbut.Location = New System.Drawing.Point(4, 4)
         Me.canbut.Name = "canbut"
         Me.canbut.Size = New System.Drawing.Size(119, 37)
-        Me.canbut.TabIndex = 18
+        Me.canbut.TabIndex = 19
         Me.canbut.Text = "Cancel"
         Me.canbut.UseVisualStyleBackColor = True
         '
         'okbut
         '
+        Me.okbut.Dock = System.Windows.Forms.DockStyle.Right
         Me.okbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.okbut.Location = New System.Drawing.Point(380, 420)
+        Me.okbut.Location = New System.Drawing.Point(0, 4)
         Me.okbut.Name = "okbut"
         Me.okbut.Size = New System.Drawing.Size(120, 37)
-        Me.okbut.TabIndex = 19
+        Me.okbut.TabIndex = 20
         Me.okbut.Text = "OK"
         Me.okbut.UseVisualStyleBackColor = True
         '
@@ -222,10 +237,9 @@ Partial Class edit_combo_form
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.canbut
-        Me.ClientSize = New System.Drawing.Size(512, 467)
+        Me.ClientSize = New System.Drawing.Size(512, 457)
         Me.ControlBox = False
-        Me.Controls.Add(Me.okbut)
-        Me.Controls.Add(Me.canbut)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.del_but)
         Me.Controls.Add(Me.md_but)
         Me.Controls.Add(Me.mu_but)
@@ -248,6 +262,7 @@ Partial Class edit_combo_form
         Me.Name = "edit_combo_form"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Dropdown List Field"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -270,6 +285,7 @@ Partial Class edit_combo_form
     Friend WithEvents mu_but As System.Windows.Forms.Button
     Friend WithEvents md_but As System.Windows.Forms.Button
     Friend WithEvents del_but As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents canbut As System.Windows.Forms.Button
     Friend WithEvents okbut As System.Windows.Forms.Button
 End Class

@@ -53,8 +53,10 @@ Partial Class edit_control_form
         Me.ax3d_tb = New System.Windows.Forms.TextBox()
         Me.cd_lab = New System.Windows.Forms.Label()
         Me.cd_tb = New System.Windows.Forms.TextBox()
+        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.canbut = New System.Windows.Forms.Button()
         Me.okbut = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'Label1
@@ -310,24 +312,37 @@ Partial Class edit_control_form
         Me.cd_tb.Size = New System.Drawing.Size(535, 260)
         Me.cd_tb.TabIndex = 30
         '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.canbut)
+        Me.Panel1.Controls.Add(Me.okbut)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 465)
+        Me.Panel1.Padding = New System.Windows.Forms.Padding(4)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(555, 45)
+        Me.Panel1.TabIndex = 31
+        '
         'canbut
         '
         Me.canbut.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.canbut.Dock = System.Windows.Forms.DockStyle.Left
         Me.canbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.canbut.Location = New System.Drawing.Point(10, 470)
+        Me.canbut.Location = New System.Drawing.Point(4, 4)
         Me.canbut.Name = "canbut"
         Me.canbut.Size = New System.Drawing.Size(119, 37)
-        Me.canbut.TabIndex = 31
+        Me.canbut.TabIndex = 32
         Me.canbut.Text = "Cancel"
         Me.canbut.UseVisualStyleBackColor = True
         '
         'okbut
         '
+        Me.okbut.Dock = System.Windows.Forms.DockStyle.Right
         Me.okbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.okbut.Location = New System.Drawing.Point(425, 470)
+        Me.okbut.Location = New System.Drawing.Point(0, 4)
         Me.okbut.Name = "okbut"
         Me.okbut.Size = New System.Drawing.Size(120, 37)
-        Me.okbut.TabIndex = 32
+        Me.okbut.TabIndex = 33
         Me.okbut.Text = "OK"
         Me.okbut.UseVisualStyleBackColor = True
         '
@@ -336,10 +351,9 @@ Partial Class edit_control_form
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.canbut
-        Me.ClientSize = New System.Drawing.Size(555, 517)
+        Me.ClientSize = New System.Drawing.Size(555, 510)
         Me.ControlBox = False
-        Me.Controls.Add(Me.okbut)
-        Me.Controls.Add(Me.canbut)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.cd_tb)
         Me.Controls.Add(Me.cd_lab)
         Me.Controls.Add(Me.ax3d_tb)
@@ -375,6 +389,7 @@ Partial Class edit_control_form
         Me.Name = "edit_control_form"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Field Settings"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -410,6 +425,7 @@ Partial Class edit_control_form
     Friend WithEvents ax3d_tb As System.Windows.Forms.TextBox
     Friend WithEvents cd_lab As System.Windows.Forms.Label
     Friend WithEvents cd_tb As System.Windows.Forms.TextBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents canbut As System.Windows.Forms.Button
     Friend WithEvents okbut As System.Windows.Forms.Button
 End Class

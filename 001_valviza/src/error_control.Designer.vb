@@ -24,9 +24,11 @@ Partial Class error_control
     Private Sub InitializeComponent()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.ec_clb = New System.Windows.Forms.CheckedListBox()
-        Me.res_but = New System.Windows.Forms.Button()
-        Me.clr_but = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.okbut = New System.Windows.Forms.Button()
+        Me.clr_but = New System.Windows.Forms.Button()
+        Me.res_but = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'Label1
@@ -44,36 +46,51 @@ Partial Class error_control
         Me.ec_clb.CheckOnClick = True
         Me.ec_clb.IntegralHeight = False
         Me.ec_clb.Name = "ec_clb"
-        Me.ec_clb.Size = New System.Drawing.Size(380, 340)
+        Me.ec_clb.Size = New System.Drawing.Size(380, 370)
         Me.ec_clb.TabIndex = 1
         '
-        'res_but
+        'Panel1
         '
-        Me.res_but.Location = New System.Drawing.Point(10, 378)
-        Me.res_but.Name = "res_but"
-        Me.res_but.Size = New System.Drawing.Size(185, 30)
-        Me.res_but.TabIndex = 2
-        Me.res_but.Text = "Template Defaults"
-        Me.res_but.UseVisualStyleBackColor = True
-        '
-        'clr_but
-        '
-        Me.clr_but.Location = New System.Drawing.Point(205, 378)
-        Me.clr_but.Name = "clr_but"
-        Me.clr_but.Size = New System.Drawing.Size(185, 30)
-        Me.clr_but.TabIndex = 3
-        Me.clr_but.Text = "Clear All"
-        Me.clr_but.UseVisualStyleBackColor = True
+        Me.Panel1.Controls.Add(Me.okbut)
+        Me.Panel1.Controls.Add(Me.clr_but)
+        Me.Panel1.Controls.Add(Me.res_but)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 408)
+        Me.Panel1.Padding = New System.Windows.Forms.Padding(4)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(400, 45)
+        Me.Panel1.TabIndex = 2
         '
         'okbut
         '
+        Me.okbut.Dock = System.Windows.Forms.DockStyle.Right
         Me.okbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.okbut.Location = New System.Drawing.Point(270, 416)
+        Me.okbut.Location = New System.Drawing.Point(276, 4)
         Me.okbut.Name = "okbut"
         Me.okbut.Size = New System.Drawing.Size(120, 37)
-        Me.okbut.TabIndex = 4
+        Me.okbut.TabIndex = 3
         Me.okbut.Text = "Close"
         Me.okbut.UseVisualStyleBackColor = True
+        '
+        'clr_but
+        '
+        Me.clr_but.Dock = System.Windows.Forms.DockStyle.Left
+        Me.clr_but.Location = New System.Drawing.Point(134, 4)
+        Me.clr_but.Name = "clr_but"
+        Me.clr_but.Size = New System.Drawing.Size(110, 37)
+        Me.clr_but.TabIndex = 4
+        Me.clr_but.Text = "Clear All"
+        Me.clr_but.UseVisualStyleBackColor = True
+        '
+        'res_but
+        '
+        Me.res_but.Dock = System.Windows.Forms.DockStyle.Left
+        Me.res_but.Location = New System.Drawing.Point(4, 4)
+        Me.res_but.Name = "res_but"
+        Me.res_but.Size = New System.Drawing.Size(130, 37)
+        Me.res_but.TabIndex = 5
+        Me.res_but.Text = "Template Defaults"
+        Me.res_but.UseVisualStyleBackColor = True
         '
         'error_control
         '
@@ -81,23 +98,23 @@ Partial Class error_control
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.okbut
-        Me.ClientSize = New System.Drawing.Size(400, 462)
+        Me.ClientSize = New System.Drawing.Size(400, 453)
         Me.ControlBox = False
-        Me.Controls.Add(Me.okbut)
-        Me.Controls.Add(Me.clr_but)
-        Me.Controls.Add(Me.res_but)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.ec_clb)
         Me.Controls.Add(Me.Label1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.Name = "error_control"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Set Mandatory Fields"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents ec_clb As System.Windows.Forms.CheckedListBox
-    Friend WithEvents res_but As System.Windows.Forms.Button
-    Friend WithEvents clr_but As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents okbut As System.Windows.Forms.Button
+    Friend WithEvents clr_but As System.Windows.Forms.Button
+    Friend WithEvents res_but As System.Windows.Forms.Button
 End Class

@@ -41,6 +41,18 @@ Class layer_weight
         sikkk(False, lay_col_lab, lay_aci_lab)
     End Sub
 
+    Private Sub Label41_Click(sender As Object, e As EventArgs) Handles Label41.Click
+        helpme("mset_lay_namek")
+    End Sub
+
+    Private Sub Label39_Click(sender As Object, e As EventArgs) Handles Label39.Click
+        helpme("laycol_sel")
+    End Sub
+
+    Private Sub Label71_Click(sender As Object, e As EventArgs) Handles Label71.Click
+        helpme("mset_lay_lwt")
+    End Sub
+
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         If typ = 1 Then 'annot
             layer_name_tb.Text = "Arb_Survey_Annotation"

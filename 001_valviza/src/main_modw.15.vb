@@ -20,7 +20,7 @@ Partial Module main_modw
     Friend xyz_array(,) As Double
 
     Friend unpack_combo_count As Integer
-    Friend unpack_combo_data() As String
+    Friend unpack_combo_data(0) As String
 
     Friend unpack_cb_user_count As Integer
     Friend unpack_cb_user_datar() As String

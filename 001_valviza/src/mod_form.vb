@@ -571,7 +571,7 @@ Friend Class mod_form
     Private Function get_nest_linez(pid As Integer, lead As String) As String
         Dim s As String = ""
         For i As Integer = 0 To unpack_cb_count - 1
-            If unpack_cb_pid(i) = pid Then s &= lead & unpack_cb_data(i) & nl & get_nest_linez(unpack_cb_id(i), lead & ">")
+            If unpack_cb_pid(i) = pid Then s &= lead & unpack_cb_data(i) & vbCrLf & get_nest_linez(unpack_cb_id(i), lead & ">")
         Next
         Return s
     End Function

@@ -32,8 +32,10 @@ Partial Class varz
         Me.add_but = New System.Windows.Forms.Button()
         Me.upd_but = New System.Windows.Forms.Button()
         Me.del_but = New System.Windows.Forms.Button()
+        Me.Panel1 = New System.Windows.Forms.Panel()
         Me.canbut = New System.Windows.Forms.Button()
         Me.okbut = New System.Windows.Forms.Button()
+        Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
         '
         'vz_lb
@@ -120,24 +122,37 @@ Partial Class varz
         Me.del_but.Text = "Delete Selected"
         Me.del_but.UseVisualStyleBackColor = True
         '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.canbut)
+        Me.Panel1.Controls.Add(Me.okbut)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.Panel1.Location = New System.Drawing.Point(0, 378)
+        Me.Panel1.Padding = New System.Windows.Forms.Padding(4)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(520, 45)
+        Me.Panel1.TabIndex = 10
+        '
         'canbut
         '
         Me.canbut.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.canbut.Dock = System.Windows.Forms.DockStyle.Left
         Me.canbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.canbut.Location = New System.Drawing.Point(10, 382)
+        Me.canbut.Location = New System.Drawing.Point(4, 4)
         Me.canbut.Name = "canbut"
         Me.canbut.Size = New System.Drawing.Size(119, 37)
-        Me.canbut.TabIndex = 10
+        Me.canbut.TabIndex = 11
         Me.canbut.Text = "Cancel"
         Me.canbut.UseVisualStyleBackColor = True
         '
         'okbut
         '
+        Me.okbut.Dock = System.Windows.Forms.DockStyle.Right
         Me.okbut.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.okbut.Location = New System.Drawing.Point(390, 382)
+        Me.okbut.Location = New System.Drawing.Point(396, 4)
         Me.okbut.Name = "okbut"
         Me.okbut.Size = New System.Drawing.Size(120, 37)
-        Me.okbut.TabIndex = 11
+        Me.okbut.TabIndex = 12
         Me.okbut.Text = "OK"
         Me.okbut.UseVisualStyleBackColor = True
         '
@@ -146,10 +161,9 @@ Partial Class varz
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.canbut
-        Me.ClientSize = New System.Drawing.Size(520, 429)
+        Me.ClientSize = New System.Drawing.Size(520, 423)
         Me.ControlBox = False
-        Me.Controls.Add(Me.okbut)
-        Me.Controls.Add(Me.canbut)
+        Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.del_but)
         Me.Controls.Add(Me.upd_but)
         Me.Controls.Add(Me.add_but)
@@ -164,6 +178,7 @@ Partial Class varz
         Me.Name = "varz"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.Text = "Modify Variables"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
@@ -178,6 +193,7 @@ Partial Class varz
     Friend WithEvents add_but As System.Windows.Forms.Button
     Friend WithEvents upd_but As System.Windows.Forms.Button
     Friend WithEvents del_but As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents canbut As System.Windows.Forms.Button
     Friend WithEvents okbut As System.Windows.Forms.Button
 End Class

@@ -22,6 +22,7 @@ Public Class TemplateTests
             Dim c = CType(f, edit_control_form)
             c.tb_tb.Text = title
             If c.cd_lab.Text.StartsWith("Variable") Then c.cd_tb.Text = "rate"
+            If c.cd_lab.Text.StartsWith("Nested") Then c.cd_tb.Text = "Oak" & vbCrLf & ">Red"
             c.okbut.PerformClick() : Return True
         End If
         If TypeOf f Is edit_combo_form Then
@@ -76,6 +77,7 @@ Public Class TemplateTests
         Assert.Contains("IOak~", lines)
         Assert.Contains("I#Page~|Page~^Tick~", lines)
         Assert.Contains("Irate", lines)
+        Assert.Contains("I#1~|-1~^Oak~#2~|1~^Red~", lines)
     End Sub
 
     <Fact>
