@@ -165,42 +165,7 @@ Partial Class axon
 
 End Class
 
-Partial Class mod_form
-    Friend Function mod_edit_controlar() As Boolean
-        Throw New NotImplementedException("mod_edit_controlar")
-    End Function
-
-End Class
-
-Friend Class pick_formula_command
-    Inherits Form
-    Friend typak As Integer
-End Class
-
-Friend Class edit_combo_form
-    Inherits Form
-    Friend tb_tb, etb_tb, id_tb, dpf_tb As New TextBox
-    Friend as_cb, cop_cb As New CheckBox
-    Friend simple_dd_list_rb, multiple_dd_list_rb As New RadioButton
-    Friend ec_lb As New ListBox
-    Friend doing_sitefield_screen As Boolean
-End Class
-
-Friend Class cb_mod_form
-    Inherits Form
-    Friend tb_tb, etb_tb, id_tb As New TextBox
-    Friend doing_sitefield_screen As Boolean
-End Class
-
 Friend Class move_objs
-    Inherits Form
-End Class
-
-Friend Class error_control
-    Inherits Form
-End Class
-
-Friend Class varz
     Inherits Form
 End Class
 
