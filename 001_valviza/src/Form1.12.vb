@@ -59,7 +59,7 @@ Partial Friend Class Form1
 
     End Sub
 
-    Private Function save_true_mapdata(ByVal muk As String) As Boolean
+    Friend Function save_true_mapdata(ByVal muk As String) As Boolean
         ' Nothing is written and False is returned unless map data is present and has at least one
         ' entity.
         If Not map_dxf_statass Then Return False

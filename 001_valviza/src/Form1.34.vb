@@ -357,6 +357,35 @@ Partial Friend Class Form1
         toggle_dxf_menuu()
     End Sub
 
+    Private Sub map_list_dxf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles map_list_dxf.Click, Button12.Click
+        toggle_dxf_menuu()
+    End Sub
+
+    Private Sub Label5_Click_2(ByVal sender As Object, ByVal e As EventArgs) Handles Label5.Click
+        ' Pick a snap point and show what is there (mode 88).
+        map_mode = 88
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Label19_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label19.Click
+        cms_dxf.Show(Cursor.Position.X, Cursor.Position.Y)
+    End Sub
+
+    Private Sub Label20_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label20.Click
+        Dim fta As String = edit_a_stringy(False, -1, find_text, "Find Map Text", 3, False, False)
+        If fta = "" Then Exit Sub
+        find_text = fta
+        ' A new search starts before the first match; Find Next steps on from the match shown.
+        find_text_count = -1
+        If find_dxf_textt(find_text) = False Then do_msgboz("Map text not found.", "", 1, "Find Map Text")
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Label21_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label21.Click
+        helpme("dxf_menu")
+    End Sub
+
     Private Sub Button51_Click(ByVal sender As Object, ByVal e As EventArgs) Handles sb_side_main.Click
         close_all_menus_no_upd_menus_or_scrndsp()
         disp_screens(False, False, True)
@@ -559,7 +588,7 @@ Partial Friend Class Form1
         set_cbmode_to_indezz(current_index, 0, True)
     End Sub
 
-    Private Sub Button46_Click_1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button46_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem20.Click
 
         do_msgboz(get_map_statz(True), "", 0, "Map Statistics")
 

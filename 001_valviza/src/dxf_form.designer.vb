@@ -889,6 +889,7 @@ Partial Class dxf_form
         Me.ClientSize = New System.Drawing.Size(921, 508)
         Me.Controls.Add(Me.Panel7)
         Me.MinimumSize = New System.Drawing.Size(200, 200)
+        Me.KeyPreview = True
         Me.Name = "dxf_form"
         Me.ShowIcon = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -710,6 +710,13 @@ Partial Module main_modw
     End Function
 
     ''' <summary>
+    ''' Length of the vector (dx, dy): (3, 4) gives 5.
+    ''' </summary>
+    Friend Function get_dist_from_just_lengths(ByVal dx As Double, ByVal dy As Double) As Double
+        Return Math.Sqrt(dx ^ 2 + dy ^ 2)
+    End Function
+
+    ''' <summary>
     ''' Compass bearing in degrees (0 to under 360, clockwise from north, y up) from point 1 to
     ''' point 2, as get_xy_dub takes it: x = sin, y = cos.
     ''' </summary>

@@ -41,6 +41,24 @@ Partial Module main_modw
             Exit Sub
         End If
 
+        If arak.ToLower = "fams" Then
+            If Not forceit Then
+                If family_ents.GetUpperBound(0) > family_countt + actual_needed Then
+                Else
+                    expand = family_countt + expand
+                    forceit = True
+                End If
+            End If
+            If forceit = True Then
+                ReDim Preserve family_x1(0 To expand)
+                ReDim Preserve family_y1(0 To expand)
+                ReDim Preserve family_x2(0 To expand)
+                ReDim Preserve family_y2(0 To expand)
+                ReDim Preserve family_ents(0 To expand)
+            End If
+            Exit Sub
+        End If
+
         If arak.ToLower = "ninc" Then
             If Not forceit Then
                 If Nincursion_stat.GetUpperBound(0) > Nincursion_count + actual_needed Then
@@ -750,6 +768,45 @@ Partial Module main_modw
         lipod_xy_stak_totall = 0
         lipod_rz_stak_total = 0
     End Sub
+
+    ''' <summary>
+    ''' One line per entity kind present, e.g. "Lines: 12", then the total.
+    ''' </summary>
+    Friend Function countup_ents_post_conversion() As String
+        Dim kodz() As Byte = {20, 29, 44, 10, 15, 77, 63, 30, 33, 5}
+        Dim namz() As String = {"Lines", "Polylines", "Splines", "Circles", "Donuts", "Arcs", "Text", "Points", "Solids", "Inserts"}
+        Dim kount(kodz.Length - 1) As Integer
+        Dim st As String = ""
+        For i As Integer = 0 To lipoo_total - 1
+            Dim k As Integer = Array.IndexOf(kodz, lipkode(i))
+            If k >= 0 Then kount(k) += 1
+        Next
+        For k As Integer = 0 To kodz.Length - 1
+            If kount(k) <> 0 Then st &= namz(k) & ": " & kount(k) & nl
+        Next
+        Return st & "Total Entities: " & lipoo_total
+    End Function
+
+    ''' <summary>
+    ''' Summary of the loaded map: layers, entity counts, size and units; full adds the entity
+    ''' count of each layer and the map file.
+    ''' </summary>
+    Friend Function get_map_statz(ByVal full As Boolean) As String
+        If lipoo_total = 0 Then Return "No Map Loaded."
+        Dim st As String = "Layers: " & total_nlayers & nl & countup_ents_post_conversion() & nl
+        st &= "Map Width: " & Math.Round(dxf_map_x2 - dxf_map_x1, 1) & nl
+        st &= "Map Height: " & Math.Round(dxf_map_y2 - dxf_map_y1, 1) & nl
+        st &= "Units: " & If(map_units_factor = 1, "Meters", "MM")
+        If Not full Then Return st
+        For g As Integer = 0 To total_nlayers - 1
+            Dim n As Integer = 0
+            For i As Integer = 0 To lipoo_total - 1
+                If liplayy(i) = g Then n += 1
+            Next
+            st &= nl & nlayers(g) & ": " & n & If(nlayers_stata(g), "", " (off)")
+        Next
+        Return st & nl & nl & dbase_map_pathh
+    End Function
 
     ''' <summary>
     ''' Pushes a point onto lipod_xy_stak and returns its index.

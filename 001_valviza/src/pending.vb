@@ -1,18 +1,6 @@
 ' Shells of the procedures and dialogs that the first commit calls but does not hold.
 ' Each shell is replaced by real code where its siblings live, and this file goes once empty.
 Partial Module main_modw
-    Friend Function get_map_statz(full As Boolean) As String
-        Throw New NotImplementedException("get_map_statz")
-    End Function
-
-    Friend Function countup_ents_post_conversion() As String
-        Throw New NotImplementedException("countup_ents_post_conversion")
-    End Function
-
-    Friend Function get_dist_from_just_lengths(dx As Double, dy As Double) As Double
-        Throw New NotImplementedException("get_dist_from_just_lengths")
-    End Function
-
     Friend Sub unpack_mapset(packed As String)
         Throw New NotImplementedException("unpack_mapset")
     End Sub
@@ -249,11 +237,6 @@ Partial Class axon
     Friend Sub do_sel_one_exit()
         Throw New NotImplementedException("do_sel_one_exit")
     End Sub
-
-End Class
-
-Partial Class dxf_form
-
 
 End Class
 

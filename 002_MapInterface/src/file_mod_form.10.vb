@@ -40,7 +40,7 @@ Partial Public Class file_mod_form
 
     End Function
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
 
 
         deselect_laya()
@@ -94,7 +94,7 @@ Partial Public Class file_mod_form
 
     End Sub
 
-    Private Sub Button22_Click(sender As Object, e As EventArgs)
+    Private Sub Button22_Click(sender As Object, e As EventArgs) Handles Button22.Click
 
         If lipoo_total = 0 Then Exit Sub
         dsp_alls(dxf_map_x1, dxf_map_y1, dxf_map_x2, dxf_map_y2)
@@ -171,7 +171,7 @@ Partial Public Class file_mod_form
 
     End Sub
 
-    Private Sub szc_cb_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub szc_cb_CheckedChanged(sender As Object, e As EventArgs) Handles szc_cb.CheckedChanged
         update_stats()
     End Sub
 
@@ -192,17 +192,17 @@ Partial Public Class file_mod_form
         do_lik()
     End Sub
 
-    Private Sub spb_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub spb_SizeChanged(sender As Object, e As EventArgs) Handles spb.SizeChanged
         disp_mapa_screen()
     End Sub
 
-    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         If lipoo_total = 0 Then Exit Sub
         zoomin()
         disp_mapa_screen()
     End Sub
 
-    Private Sub Button21_Click(sender As Object, e As EventArgs)
+    Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
         If lipoo_total = 0 Then Exit Sub
         zoomout()
         disp_mapa_screen()
@@ -395,7 +395,7 @@ kko:    Return (tyout)
         abox_tb.Text = "" : do_message(get_map_statz(False))
     End Sub
 
-    Private Sub UnloadMapToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub UnloadMapToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UnloadMapToolStripMenuItem.Click
 
         ' With unsaved changes, the user must confirm before the map is discarded.
         If mapa_changes AndAlso do_yesno_box("changes_smp", "") = False Then Exit Sub
@@ -432,7 +432,7 @@ kko:    Return (tyout)
     End Sub
 
 
-    Private Sub OpenDXFMapFileToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub OpenDXFMapFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenDXFMapFileToolStripMenuItem.Click
         open_dxf()
     End Sub
 
@@ -548,7 +548,9 @@ nuc:    Next i
         sfd.FileName = ""
         sfd.InitialDirectory = ""
         sfd.Filter = "DXF Files (*.dxf)|*.dxf"
-        sfd.ShowDialog()
+        If sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
+            If save_map_as_dxf(sfd.FileName) = False Then MsgBox("Export Error")
+        End If
 
     End Sub
 
@@ -560,7 +562,7 @@ nuc:    Next i
         If rmi_REG_statuss = 102 Then open_dxf()
     End Sub
 
-    Private Sub spb_Click(sender As Object, e As EventArgs)
+    Private Sub spb_Click(sender As Object, e As EventArgs) Handles spb.Click
 
     End Sub
 
@@ -580,11 +582,11 @@ nuc:    Next i
 
     End Sub
 
-    Private Sub spb_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub spb_MouseLeave(sender As Object, e As EventArgs) Handles spb.MouseLeave
 
     End Sub
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles okbut.Click
         Close()
     End Sub
 

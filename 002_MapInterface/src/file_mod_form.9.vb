@@ -118,7 +118,7 @@ Partial Public Class file_mod_form
             disp_mapa_screen()
         End If
     End Sub
-    Private Sub spb_MouseDown(sender As Object, e As MouseEventArgs)
+    Private Sub spb_MouseDown(sender As Object, e As MouseEventArgs) Handles spb.MouseDown
         scroll_modee = 0
         stop_da_mapp()
         ' A right click clears the layer selection and the limit box.
@@ -147,7 +147,7 @@ Partial Public Class file_mod_form
         scroll_start_xx = e.X
         scroll_start_yy = e.Y
     End Sub
-    Private Sub spb_MouseMove(sender As Object, e As MouseEventArgs)
+    Private Sub spb_MouseMove(sender As Object, e As MouseEventArgs) Handles spb.MouseMove
         spb.Focus()
         get_map_poza(e.X, e.Y)
         ' Map y is held negated, so it is flipped here for display.
@@ -186,7 +186,7 @@ Partial Public Class file_mod_form
         doing_mousemove = False
         spb.Focus()
     End Sub
-    Private Sub spb_MouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub spb_MouseUp(sender As Object, e As MouseEventArgs) Handles spb.MouseUp
         If dxf_mod_moda = 801 Then
             get_map_poza(e.X, e.Y)
             got_map_yy *= -1
@@ -248,7 +248,7 @@ Partial Public Class file_mod_form
             Exit Sub
         End If
     End Sub
-    Private Sub spb_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub spb_MouseWheel(sender As Object, e As MouseEventArgs) Handles spb.MouseWheel
         Dim mxx1, myy1, ppx2, ppy2 As Double
 
         If lipoo_total = 0 Then Exit Sub
@@ -665,7 +665,7 @@ jumpy:
 skipsum:
         zoom_pana.Visible = szc_cb.Checked
     End Sub
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         If lipoo_total = 0 Then Exit Sub
         abox_tb.Text = ""
         sendscrmess("Save System Map ... Please Wait.")

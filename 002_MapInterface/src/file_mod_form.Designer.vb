@@ -902,6 +902,7 @@ Partial Class file_mod_form
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1120, 539)
         Me.Controls.Add(Me.Panel7)
+        Me.KeyPreview = True
         Me.Name = "file_mod_form"
         Me.ShowIcon = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
