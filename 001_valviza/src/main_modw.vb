@@ -444,26 +444,26 @@ Partial Module main_modw
     Friend pb_txt_n8 As New Font("Microsoft Sans Serif", 8, FontStyle.Regular, GraphicsUnit.Pixel)
     Friend SB_gp As New System.Text.StringBuilder
     Friend AXIOMEDITEXT As New axomedit
-    Friend lipkode() As Byte
-    Friend liplayy() As Byte
-    Friend lipod_rz_stak_data() As Single
-    Friend lipod_rz_stak_idd() As SByte
+    Friend lipkode(0) As Byte
+    Friend liplayy(0) As Byte
+    Friend lipod_rz_stak_data(0) As Single
+    Friend lipod_rz_stak_idd(0) As SByte
     Friend lipod_rz_stak_total As Integer
     Friend lipod_xy_stak_totall As Integer
     Friend lipoo_text_total As Integer
     Friend lipoo_total As Integer
-    Friend lipod_texti() As String
-    Friend lipod_xy_stak(,) As Double
-    Friend lipodixx() As Integer
-    Friend lipodizz() As Integer
-    Friend lipstat() As Boolean
+    Friend lipod_texti(0) As String
+    Friend lipod_xy_stak(1, 0) As Double
+    Friend lipodixx(0) As Integer
+    Friend lipodizz(0) As Integer
+    Friend lipstat(0) As Boolean
     Friend current_nlayers As Integer = -1
     Friend total_nlayers As Integer
-    Friend nlayers() As String
-    Friend nlayers_cadcol() As Integer
-    Friend nlayers_prgcol() As Integer
-    Friend nlayers_ltn() As Short
-    Friend nlayers_stata() As Boolean
+    Friend nlayers(0) As String
+    Friend nlayers_cadcol(0) As Integer
+    Friend nlayers_prgcol(0) As Integer
+    Friend nlayers_ltn(0) As Short
+    Friend nlayers_stata(0) As Boolean
     Friend circy_famy() As Short
     Friend circy_rad() As Double
     Friend circy_x() As Double
