@@ -685,4 +685,17 @@ getout:
         Return True
     End Function
 
+
+    ''' <summary>
+    ''' Scripts and DXF files go to the CAD_Export folder of the work space unless the user sets
+    ''' another folder.
+    ''' </summary>
+    Friend Function get_default_autocad_script_path() As String
+        Return system_work_path & "\CAD_Export"
+    End Function
+
+    Friend Function get_default_autocad_dxf_path() As String
+        Return system_work_path & "\CAD_Export"
+    End Function
+
 End Class

@@ -1004,4 +1004,177 @@ jumpout200:
         Return True
     End Function
 
+
+    ''' <summary>
+    ''' Widens the drawing extents to take in (x, y); the first point of a build sets them.
+    ''' </summary>
+    Friend Sub update_min_max(ByVal x As Double, ByVal y As Double)
+        If Not min_stat Then
+            min_stat = True
+            x_min = x : x_max = x : y_min = y : y_max = y
+            Exit Sub
+        End If
+        If x < x_min Then x_min = x
+        If x > x_max Then x_max = x
+        If y < y_min Then y_min = y
+        If y > y_max Then y_max = y
+    End Sub
+
+    ''' <summary>
+    ''' A space ends a script answer, so a layer name holding one goes in quotes; no name is layer 0.
+    ''' </summary>
+    Friend Function MODlayername_for_script(ByVal layer As String) As String
+        If Trim(layer) = "" Then Return "0"
+        If layer.Contains(" ") Then Return """" & layer & """"
+        Return layer
+    End Function
+
+    ''' <summary>
+    ''' Makes the layer current (not with a single-layer export, which keeps the one layer made at
+    ''' the start) and sets the colour: the ACI of a colour of the colour table, else bylayer. With
+    ''' "Only Install Layers Used" a map-settings layer is made the first time it is drawn on. The
+    ''' layer's linetype scale, or the override scale, is set with it.
+    ''' </summary>
+    Friend Sub do_layer_and_colourr(ByVal layer As String, ByVal colour As String)
+        Dim i As Integer
+        If install_script_layerz <> 2 Then
+            If install_script_layerz = 1 Then
+                For i = 0 To unpack_mapsett_layer_count - 1
+                    If Not layers_installed(i) AndAlso unpack_mapsett_layer_name(i).ToUpper = layer.ToUpper Then install_a_script_layerr(i)
+                Next
+            End If
+            SSW("-layer" & nl)
+            SSW("set" & nl)
+            SSW(MODlayername_for_script(layer) & nl)
+            SSW(nl)
+            Dim lts As String = get_layer_scala(layer)
+            If smult_flaga Then lts = smult_val
+            If lts <> "" Then
+                SSW("celtscale" & nl)
+                SSW(lts & nl)
+            End If
+        End If
+        SSW("-color" & nl)
+        i = get_colour_indexx(colour & "")
+        If i < 0 Then SSW("bylayer" & nl) Else SSW(unpack_colour_k_coli(i) & nl)
+    End Sub
+
+    ''' <summary>
+    ''' Hatches the outline just drawn (the last object) when the entry's hatch is on: on the
+    ''' hatch layer and in the hatch colour when it has them, solid or with its pattern, scale
+    ''' (or the override scale) and angle, behind the outline.
+    ''' </summary>
+    Friend Sub do_hatchh(ByVal j As Integer)
+        If Not drawstak_hatch_on(j) Then Exit Sub
+        If drawstak_hatch_laya(j) <> "" Or drawstak_hatch_col_onn(j) Then
+            do_layer_and_colourr(If(drawstak_hatch_laya(j) = "", drawstak_layer(j), drawstak_hatch_laya(j)), If(drawstak_hatch_col_onn(j), drawstak_hatch_cola(j), drawstak_colour(j)))
+        End If
+        Dim sc As String = drawstak_hatch_scale(j)
+        If smult_flaga Then sc = smult_val
+        SSW("-hatch" & nl)
+        SSW("s" & nl)
+        SSW("l" & nl)
+        SSW(nl)
+        SSW("p" & nl)
+        If drawstak_hatch_name(j) = "" Or UCase(drawstak_hatch_name(j)) = "SOLID" Then
+            SSW("s" & nl)
+        Else
+            SSW(drawstak_hatch_name(j) & nl)
+            SSW(sc & nl)
+            SSW(drawstak_hatch_angle(j) & nl)
+        End If
+        SSW("dr" & nl)
+        SSW("h" & nl)
+        SSW(nl)
+    End Sub
+
+    ''' <summary>
+    ''' ELEV asks for the elevation, then the thickness.
+    ''' </summary>
+    Friend Sub set_script_elevation_to_zero()
+        SSW("elev" & nl)
+        SSW("0" & nl)
+        SSW("0" & nl)
+    End Sub
+
+    Friend Sub set_script_elevation_IF_NOT_ZERO(ByVal z As Double)
+        If z = 0 Then Exit Sub
+        SSW("elev" & nl)
+        SSW(z & nl)
+        SSW("0" & nl)
+    End Sub
+
+    ''' <summary>
+    ''' Line n (from 0) of a text whose every line ends with nl; "" past the last one.
+    ''' </summary>
+    Friend Function get_a_linea(ByVal text As String, ByVal n As Integer) As String
+        Dim lz() As String = Split(text, nl)
+        If n < lz.Length - 1 Then Return lz(n)
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' A pline through xy_drawstakk(start) to xy_drawstakk(endd - 1), with the entry's width, at
+    ''' elevation z; closed when asked or for an outline (mtypa 3).
+    ''' </summary>
+    Friend Sub draw_new_xy_array_script(ByVal start As Double, ByVal endd As Double, ByVal mtypa As Double, ByVal closed As Boolean, ByVal idx As Integer, ByVal z As Double)
+        Dim i As Integer
+        If endd - start < 2 Then Exit Sub
+        set_script_elevation_IF_NOT_ZERO(z)
+        SSW("pline" & nl)
+        For i = CInt(start) To CInt(endd) - 1
+            SSW(xy_drawstakk(0, i) & "," & xy_drawstakk(1, i) & nl)
+            If i = CInt(start) And drawstak_widx(idx) <> "" Then
+                SSW("w" & nl)
+                SSW(CDbl(drawstak_widx(idx)) * map_units_factor & nl)
+                SSW(CDbl(drawstak_widx(idx)) * map_units_factor & nl)
+            End If
+            update_min_max(xy_drawstakk(0, i), xy_drawstakk(1, i))
+        Next
+        If closed Or mtypa = 3 Then SSW("c" & nl) Else SSW(nl)
+        If z <> 0 Then set_script_elevation_to_zero()
+    End Sub
+
+    ''' <summary>
+    ''' The same points as a spline, closed for an outline (mtypa 3).
+    ''' </summary>
+    Friend Sub draw_new_xy_array_script_SPLINEe(ByVal start As Double, ByVal endd As Double, ByVal mtypa As Double)
+        Dim i As Integer
+        If endd - start < 2 Then Exit Sub
+        SSW("spline" & nl)
+        For i = CInt(start) To CInt(endd) - 1
+            SSW(xy_drawstakk(0, i) & "," & xy_drawstakk(1, i) & nl)
+            update_min_max(xy_drawstakk(0, i), xy_drawstakk(1, i))
+        Next
+        If mtypa = 3 Then SSW("c" & nl) Else SSW(nl)
+    End Sub
+
+    ''' <summary>
+    ''' Makes map-settings layer i with its colour, linetype and lineweight.
+    ''' </summary>
+    Friend Sub install_a_script_layerr(ByVal i As Integer)
+        Dim ln As String = MODlayername_for_script(unpack_mapsett_layer_name(i))
+        Dim ci As Integer = get_colour_indexx(unpack_mapsett_layer_color_name(i) & "")
+        SSW("-layer" & nl)
+        SSW("new" & nl)
+        SSW(ln & nl)
+        If ci >= 0 Then
+            SSW("color" & nl)
+            SSW(unpack_colour_k_coli(ci) & nl)
+            SSW(ln & nl)
+        End If
+        If unpack_mapsett_layer_lt(i) <> "" Then
+            SSW("ltype" & nl)
+            SSW(unpack_mapsett_layer_lt(i) & nl)
+            SSW(ln & nl)
+        End If
+        If unpack_mapsett_layer_lw(i) <> "" Then
+            SSW("lweight" & nl)
+            SSW(unpack_mapsett_layer_lw(i) & nl)
+            SSW(ln & nl)
+        End If
+        SSW(nl)
+        layers_installed(i) = True
+    End Sub
+
 End Class

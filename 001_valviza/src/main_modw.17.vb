@@ -955,7 +955,7 @@ HJAAAA:
   ''' Slot 0 holds the symbol size being queued; it is turned from outline diameter to inside size
   ''' within doa_symb_entryy.
   ''' </summary>
-  Private diams() As Double
+  Private diams(7) As Double
   Private proceed_gfx As Boolean ' in case problems with diameters, layers etc
 
 #End Region

@@ -14,13 +14,15 @@ Partial Module main_modw
     End Function
 
     ''' <summary>
-    ''' Creates the file and writes the header and the layer table, then opens the ENTITIES section.
+    ''' Creates the file and writes the header (with the base point for inserting the drawing) and
+    ''' the layer table, then opens the ENTITIES section.
     ''' A colour outside 1..255 is written as 7, since a negative one would mark the layer off.
     ''' </summary>
-    Friend Function dxf_start(ByVal pth As String, ByVal laya() As String, ByVal aci() As Integer, ByVal laycount As Integer) As Boolean
+    Friend Function dxf_start(ByVal pth As String, ByVal laya() As String, ByVal aci() As Integer, ByVal laycount As Integer, Optional ByVal base_x As Double = 0, Optional ByVal base_y As Double = 0) As Boolean
         If Not create_sw(pth) Then Return False
         dxf_w(0, "SECTION") : dxf_w(2, "HEADER")
         dxf_w(9, "$ACADVER") : dxf_w(1, "AC1015")
+        dxf_w(9, "$INSBASE") : dxf_w(10, dxf_num(base_x)) : dxf_w(20, dxf_num(base_y)) : dxf_w(30, "0")
         dxf_w(0, "ENDSEC")
         dxf_w(0, "SECTION") : dxf_w(2, "TABLES")
         dxf_w(0, "TABLE") : dxf_w(2, "LAYER") : dxf_w(70, laycount)
@@ -81,6 +83,16 @@ Partial Module main_modw
         dxf_w(40, dxf_num(hgt))
         dxf_w(1, Replace(Replace(Replace(txt & "", vbCrLf, " "), vbCr, " "), vbLf, " "))
         dxf_w(50, dxf_num(rot)) : dxf_w(100, "AcDbText")
+    End Sub
+
+    ''' <summary>
+    ''' Text of several lines (split by "\P") hanging from its top left corner at (x, y), wid wide;
+    ''' back masks what lies behind it with the drawing's background colour.
+    ''' </summary>
+    Friend Sub dxf_mtext(ByVal laya As String, ByVal x As Double, ByVal y As Double, ByVal hgt As Double, ByVal wid As Double, ByVal txt As String, ByVal back As Boolean)
+        dxf_ent("MTEXT", laya, "AcDbMText", x, y)
+        dxf_w(40, dxf_num(hgt)) : dxf_w(41, dxf_num(wid)) : dxf_w(71, "1") : dxf_w(1, txt)
+        If back Then dxf_w(90, "2") : dxf_w(45, "1.5")
     End Sub
 
     Friend Sub dxf_end()

@@ -105,14 +105,6 @@ Partial Class Form1
     End Function
 
 
-    Friend Function get_default_autocad_dxf_path() As String
-        Throw New NotImplementedException("get_default_autocad_dxf_path")
-    End Function
-
-    Friend Function get_default_autocad_script_path() As String
-        Throw New NotImplementedException("get_default_autocad_script_path")
-    End Function
-
     Friend Function save_true_template(path As String, selected_only As Boolean) As Boolean
         Throw New NotImplementedException("save_true_template")
     End Function
@@ -127,49 +119,6 @@ Partial Class Form1
 
     Friend Sub dsp_list_screenn()
         Throw New NotImplementedException("dsp_list_screenn")
-    End Sub
-
-End Class
-
-Partial Class cad_export
-    Friend Sub update_min_max(x As Double, y As Double)
-        Throw New NotImplementedException("update_min_max")
-    End Sub
-
-    Friend Function MODlayername_for_script(layer As String) As String
-        Throw New NotImplementedException("MODlayername_for_script")
-    End Function
-
-    Friend Sub do_layer_and_colourr(layer As String, colour As String)
-        Throw New NotImplementedException("do_layer_and_colourr")
-    End Sub
-
-    Friend Sub do_hatchh(drawstak_index As Integer)
-        Throw New NotImplementedException("do_hatchh")
-    End Sub
-
-    Friend Sub set_script_elevation_to_zero()
-        Throw New NotImplementedException("set_script_elevation_to_zero")
-    End Sub
-
-    Friend Sub set_script_elevation_IF_NOT_ZERO(z As Double)
-        Throw New NotImplementedException("set_script_elevation_IF_NOT_ZERO")
-    End Sub
-
-    Friend Function get_a_linea(text As String, n As Integer) As String
-        Throw New NotImplementedException("get_a_linea")
-    End Function
-
-    Friend Sub draw_new_xy_array_script(start As Double, endd As Double, height As Double, closed As Boolean, idx As Integer, extra As Double)
-        Throw New NotImplementedException("draw_new_xy_array_script")
-    End Sub
-
-    Friend Sub draw_new_xy_array_script_SPLINEe(start As Double, endd As Double, height As Double)
-        Throw New NotImplementedException("draw_new_xy_array_script_SPLINEe")
-    End Sub
-
-    Friend Sub install_a_script_layerr(i As Integer)
-        Throw New NotImplementedException("install_a_script_layerr")
     End Sub
 
 End Class
