@@ -109,10 +109,11 @@ Partial Class cad_export
 
     ''' <summary>
     ''' Writes the drawing of a script built by make_autocad_scriptt as a DXF: every layer it makes
-    ''' or sets, with its colour, then its plines, circles, donuts (as their circles), text and
-    ''' mtext, each on the layer current at that point. Hatches, 3D solids and faces and the view
-    ''' and setting commands are passed over. The basepoint is the first point drawn when the DXF
-    ''' basepoint is "First Object". A first pass gathers the layers the table needs.
+    ''' or sets, with its colour, then its plines (a spline as a pline through its points), circles,
+    ''' donuts (as their circles), text and mtext, each on the layer current at that point. Hatches,
+    ''' 3D solids and faces and the view and setting commands are passed over. The basepoint is the
+    ''' first point drawn when the DXF basepoint is "First Object". A first pass gathers the layers
+    ''' the table needs.
     ''' </summary>
     Private Function make_dxf_from_scriptt(ByVal scr As String, ByVal fname As String) As Boolean
         Dim layz As New List(Of String)
@@ -147,7 +148,7 @@ Partial Class cad_export
                             If cmd = "color" Then acis(layz.IndexOf(nam)) = aci
                         End If
                     Loop
-                ElseIf cmd = "pline" Then
+                ElseIf cmd = "pline" Or cmd = "spline" Then
                     xs.Clear()
                     ys.Clear()
                     Do

@@ -394,6 +394,8 @@ Partial Public Class file_mod_form
         Return 7
     End Function
     Private Sub dxf_form_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Every message is built with nl, which nothing else sets in this program.
+        nl = vbCrLf
         coord_lab.Text = ""
         setup_cadcolss()
         Me.Text = "Map Control Interface  v" & DXF_CONVERT_VERSION
