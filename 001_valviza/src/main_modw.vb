@@ -456,7 +456,7 @@ Partial Module main_modw
     Friend lipod_xy_stak(1, 0) As Double
     Friend lipodixx(0) As Integer
     Friend lipodizz(0) As Integer
-    Friend lipstat() As Boolean
+    Friend lipstat(0) As Boolean
     Friend current_nlayers As Integer = -1
     Friend total_nlayers As Integer
     Friend nlayers(0) As String

@@ -1,18 +1,6 @@
 ' Shells of the procedures and dialogs that the first commit calls but does not hold.
 ' Each shell is replaced by real code where its siblings live, and this file goes once empty.
 Partial Module main_modw
-    Friend Function get_map_statz(full As Boolean) As String
-        Throw New NotImplementedException("get_map_statz")
-    End Function
-
-    Friend Function countup_ents_post_conversion() As String
-        Throw New NotImplementedException("countup_ents_post_conversion")
-    End Function
-
-    Friend Function get_dist_from_just_lengths(dx As Double, dy As Double) As Double
-        Throw New NotImplementedException("get_dist_from_just_lengths")
-    End Function
-
     Friend Function edit_a_stringy(allow_cr As Boolean, col As Integer, text As String, title As String, schar As Short, allow_empty As Boolean, multiline As Boolean) As String
         Throw New NotImplementedException("edit_a_stringy")
     End Function
@@ -77,14 +65,6 @@ Partial Class Form1
     End Function
 
 
-    Friend Function get_default_autocad_dxf_path() As String
-        Throw New NotImplementedException("get_default_autocad_dxf_path")
-    End Function
-
-    Friend Function get_default_autocad_script_path() As String
-        Throw New NotImplementedException("get_default_autocad_script_path")
-    End Function
-
     Friend Sub open_photo_selector()
         Throw New NotImplementedException("open_photo_selector")
     End Sub
@@ -95,49 +75,6 @@ Partial Class Form1
 
     Friend Sub dsp_list_screenn()
         Throw New NotImplementedException("dsp_list_screenn")
-    End Sub
-
-End Class
-
-Partial Class cad_export
-    Friend Sub update_min_max(x As Double, y As Double)
-        Throw New NotImplementedException("update_min_max")
-    End Sub
-
-    Friend Function MODlayername_for_script(layer As String) As String
-        Throw New NotImplementedException("MODlayername_for_script")
-    End Function
-
-    Friend Sub do_layer_and_colourr(layer As String, colour As String)
-        Throw New NotImplementedException("do_layer_and_colourr")
-    End Sub
-
-    Friend Sub do_hatchh(drawstak_index As Integer)
-        Throw New NotImplementedException("do_hatchh")
-    End Sub
-
-    Friend Sub set_script_elevation_to_zero()
-        Throw New NotImplementedException("set_script_elevation_to_zero")
-    End Sub
-
-    Friend Sub set_script_elevation_IF_NOT_ZERO(z As Double)
-        Throw New NotImplementedException("set_script_elevation_IF_NOT_ZERO")
-    End Sub
-
-    Friend Function get_a_linea(text As String, n As Integer) As String
-        Throw New NotImplementedException("get_a_linea")
-    End Function
-
-    Friend Sub draw_new_xy_array_script(start As Double, endd As Double, height As Double, closed As Boolean, idx As Integer, extra As Double)
-        Throw New NotImplementedException("draw_new_xy_array_script")
-    End Sub
-
-    Friend Sub draw_new_xy_array_script_SPLINEe(start As Double, endd As Double, height As Double)
-        Throw New NotImplementedException("draw_new_xy_array_script_SPLINEe")
-    End Sub
-
-    Friend Sub install_a_script_layerr(i As Integer)
-        Throw New NotImplementedException("install_a_script_layerr")
     End Sub
 
 End Class
