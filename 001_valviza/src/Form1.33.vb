@@ -407,6 +407,14 @@ skipper:
         process_io_screen(97)
     End Sub
 
+    Private Sub ExportToCADToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ExportToCADToolStripMenuItem.Click
+        process_io_screen(2003)
+    End Sub
+
+    Private Sub ToolStripMenuItem15_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
+        process_io_screen(2011)
+    End Sub
+
     Private Sub OpenTemplateToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenTemplateToolStripMenuItem.Click
         process_io_screen(10)
     End Sub
