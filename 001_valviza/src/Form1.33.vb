@@ -411,7 +411,7 @@ skipper:
         process_io_screen(2003)
     End Sub
 
-    Private Sub OpenDXFMapFileShortcut_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
+    Private Sub ToolStripMenuItem15_Click_1(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
         process_io_screen(2011)
     End Sub
 
