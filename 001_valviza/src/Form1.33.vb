@@ -411,7 +411,7 @@ skipper:
         process_io_screen(2003)
     End Sub
 
-    Private Sub ToolStripMenuItem15_Click_1(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
+    Private Sub ToolStripMenuItem15_Click_2(sender As Object, e As EventArgs) Handles ToolStripMenuItem15.Click
         process_io_screen(2011)
     End Sub
 
