@@ -97,6 +97,27 @@ Partial Friend Class Form1
     End Function
 
 
+    ''' <summary>
+    ''' Loads image index into map_bitmap, the one image held in memory, unless it is already
+    ''' there (its Tag holds the path and file time it was read from, so a file rewritten by the
+    ''' crop is read again). A missing file marks the image not found, so only its box is drawn.
+    ''' </summary>
+    Friend Sub set_map_bitmapp(ByVal index As Integer)
+        If index < 0 Then Exit Sub
+        If map_bitmap_stat(index) = False Then Exit Sub
+        If File.Exists(map_bitmap_path(index)) = False Then
+            map_bitmap_stat(index) = False
+            Exit Sub
+        End If
+        Dim kee As String = map_bitmap_path(index) & "|" & File.GetLastWriteTime(map_bitmap_path(index)).Ticks
+        If map_bitmap IsNot Nothing Then
+            If CStr(map_bitmap.Tag) = kee Then Exit Sub
+            map_bitmap.Dispose()
+        End If
+        map_bitmap = New Bitmap(map_bitmap_path(index))
+        map_bitmap.Tag = kee
+    End Sub
+
     Private Sub do_bitmap_dspar(muh As Int32, disp_as_current As Boolean, doing_image_resize As Boolean)
 
         If muh < 0 Then Exit Sub

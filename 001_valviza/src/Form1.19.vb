@@ -114,6 +114,84 @@ Partial Friend Class Form1
         Next ACOTX_dec
     End Sub
     ''' <summary>
+    ''' Builds the modified root protection outline of a tree at (rx, ry) with radius rad into
+    ''' xya_plot_array: row 0 the probe bearing, rows 1 and 2 the map x and y. Each of the 72 probes
+    ''' from the centre stops at the first RPA limit line (Mrpa_xyz) it crosses, and the probes left
+    ''' free are lengthened so the outline keeps the area of the full circle. Returns 0, or -1 when
+    ''' no limit line crosses the circle, so the caller draws the plain circle instead.
+    ''' </summary>
+    Friend Function make_rpa(ByVal rx As Double, ByVal ry As Double, ByVal rad As Double) As Short
+        Const sidez As Integer = 72
+        Dim lenn(sidez - 1) As Double
+        Dim cut(sidez - 1) As Boolean
+        Dim gotcut As Boolean = False
+        Dim kk, jj, ll, nk, pass As Integer
+        Dim a2, a1, a0, fac As Double
+
+        If rad <= 0 Then Return -1
+        xya_plot_array_count = 0
+        chk_array("xya_redim", sidez, -1, True)
+        For kk = 0 To sidez - 1
+            xya_plot_array(0, kk) = kk * (360 / sidez)
+            lenn(kk) = rad
+        Next
+
+        For pass = 1 To 10
+            ' Cut back every probe that crosses a limit line within its length.
+            For jj = 0 To Mrpa_count - 1
+                decode_xyz_field_stringy(Mrpa_xyz(jj), -1)
+                For ll = 1 To xyz_count - 1
+                    For kk = 0 To sidez - 1
+                        If get_crossing_line(rx, ry, rx + get_ofst_x_dub(xya_plot_array(0, kk), lenn(kk)), ry + get_ofst_y_dub(xya_plot_array(0, kk), lenn(kk)),
+                                             xyz_array(0, ll - 1), xyz_array(1, ll - 1), xyz_array(0, ll), xyz_array(1, ll)) Then
+                            lenn(kk) = get_distance_Doublee(rx, ry, x_intersect, y_intersect)
+                            cut(kk) = True
+                            gotcut = True
+                        End If
+                    Next
+                Next
+            Next
+            If gotcut = False Then Return -1
+
+            ' The outline is a fan of triangles between neighbouring probes, each of area
+            ' len1 * len2 * sin(5 degrees) / 2. Free probes are stretched by fac, so the area is
+            ' a2 * fac^2 + a1 * fac + a0 (times the sine term), set equal to the full 72-gon's.
+            a2 = 0 : a1 = 0 : a0 = 0
+            For kk = 0 To sidez - 1
+                nk = (kk + 1) Mod sidez
+                If cut(kk) And cut(nk) Then
+                    a0 += lenn(kk) * lenn(nk)
+                ElseIf cut(kk) Or cut(nk) Then
+                    a1 += lenn(kk) * lenn(nk)
+                Else
+                    a2 += lenn(kk) * lenn(nk)
+                End If
+            Next
+            a0 -= sidez * rad * rad
+            If a2 > 0 Then
+                fac = (-a1 + Math.Sqrt(a1 * a1 - 4 * a2 * a0)) / (2 * a2)
+            ElseIf a1 > 0 Then
+                fac = -a0 / a1
+            Else
+                fac = 1
+            End If
+            If fac <= 1.0001 Then Exit For
+            For kk = 0 To sidez - 1
+                If cut(kk) = False Then lenn(kk) *= fac
+            Next
+        Next
+
+        For kk = 0 To sidez - 1
+            xya_plot_array(1, kk) = rx + get_ofst_x_dub(xya_plot_array(0, kk), lenn(kk))
+            xya_plot_array(2, kk) = ry + get_ofst_y_dub(xya_plot_array(0, kk), lenn(kk))
+            If show_test_build_rpa Then
+                If cut(kk) Then draw_spot_circle(True, False, xya_plot_array(1, kk), xya_plot_array(2, kk) * -1)
+            End If
+        Next
+        xya_plot_array_count = sidez
+        Return 0
+    End Function
+    ''' <summary>
     ''' mousex/mousey are map coordinates with y up. Every y is negated when drawn because screen y
     ''' runs down, while bearings use the un-negated values.
     ''' </summary>

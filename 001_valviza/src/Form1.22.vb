@@ -629,6 +629,321 @@ Partial Friend Class Form1
         ' handled hit exits earlier.
         mpb.Focus()
     End Sub
+    ''' <summary>
+    ''' Follows the pointer over the map: drags the stylus, previews a pan, finds the snap lock,
+    ''' moves what a held mode drags (annotation box, crop edge, stretched image, sketch vertex) and
+    ''' draws the rubber band of the mode over the snapshot c_bitt kept by the last full redraw.
+    ''' </summary>
+    Private Sub pb_main_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles mpb.MouseMove
+        ' A move that comes while the last one, or a full redraw, is still drawing is dropped.
+        If doing_mousemove Then Exit Sub
+        If map_running Then Exit Sub
+        doing_mousemove = True
+
+        event_x = e.X
+        event_y = e.Y
+
+        ' A held stylus keeps its tip at the offset taken on the press, as MouseDown does.
+        If stylus_active And stylus_moda = 1 Then
+            stylus_x = event_x + stylus_start_x
+            stylus_yy = event_y + stylus_start_y - 70
+            check_stylus_on_screen()
+            event_x = stylus_x
+            event_y = stylus_yy
+        End If
+
+        ' A drag that started on empty map pans. The snapshot follows the pointer once the drag is
+        ' past scroll_fuzz, the same 30 px that MouseUp needs before it moves the view.
+        If scroll_modee <> 0 And (e.Button = MouseButtons.Left Or e.Button = MouseButtons.Middle) Then
+            MSMM_kn = event_x - scroll_start_xx
+            MSMM_koun = event_y - scroll_start_yy
+            If Math.Abs(MSMM_kn) > scroll_fuzz Or Math.Abs(MSMM_koun) > scroll_fuzz Then scroll_modee = 2
+            If scroll_modee = 2 And c_bit_flag Then
+                If use_black_bggg Then
+                    m_gra.Clear(Color.Black)
+                Else
+                    m_gra.Clear(Color.White)
+                End If
+                m_gra.DrawImage(c_bitt, MSMM_kn, MSMM_koun)
+                mpb.Refresh()
+            End If
+            doing_mousemove = False
+            Exit Sub
+        End If
+
+        ' The lock is released first, so the pointer itself is converted and a fresh lock is
+        ' looked for. mouse_move_inccc is the lock distance in map units for mio().
+        mouse_lock_typar = 0
+        get_snap_or_map_poz(event_x, event_y)
+        mouse_move_inccc = snap_dia_div_2 * zoom_rrate
+        mouse_move_circ_inc = snap_dia * zoom_rrate
+        If snap_mode_available Or map_mode = 4407 Or map_mode = 12009 Then find_mouse_lockk()
+        get_snap_or_map_poz(event_x, event_y)
+
+        If map_mode <> 0 And hide_readoutt = False Then
+            do_readouttt("X: " & Math.Round(got_map_xx, 2) & "  Y: " & Math.Round(got_map_yy, 2))
+        End If
+
+        ' Modes that drag something change it here, so the release finds it where it was drawn.
+        If map_mode = 9800 And annotation_current >= 0 Then
+            annotation_box_x(annotation_current) = got_map_xx + scale_x1
+            annotation_box_y(annotation_current) = got_map_yy + scale_y1
+            changez_database = True
+        End If
+        If map_mode = 9811 And annotation_current >= 0 Then
+            annotation_targ_xx(annotation_current) = got_map_xx + scale_x1
+            annotation_targ_y(annotation_current) = got_map_yy + scale_y1
+            changez_database = True
+        End If
+        If map_mode = 9801 And annotation_current >= 0 Then
+            ' The box grows from its top left corner by what the pointer moved since the last move;
+            ' its size is kept in metres and never below 1 m.
+            annotation_box_w(annotation_current) += (got_map_xx - scale_x1) / map_units_factor
+            annotation_box_h(annotation_current) += (scale_y1 - got_map_yy) / map_units_factor
+            If annotation_box_w(annotation_current) < 1 Then annotation_box_w(annotation_current) = 1
+            If annotation_box_h(annotation_current) < 1 Then annotation_box_h(annotation_current) = 1
+            scale_x1 = got_map_xx
+            scale_y1 = got_map_yy
+            changez_database = True
+        End If
+        ' Each crop handle keeps the offset taken on the press.
+        If map_mode = 8881 Then cropa_ima_x = got_map_xx + scale_x1
+        If map_mode = 8882 Then cropa_ima_x2 = got_map_xx + scale_x1
+        If map_mode = 8883 Then cropa_ima_y = got_map_yy + scale_y1
+        If map_mode = 8884 Then cropa_ima_y2 = got_map_yy + scale_y1
+        If map_mode = 3951 And map_bitmapp_currentt >= 0 Then
+            ' The stretch is measured from the base point: the pointer's distance from it over the
+            ' distance of the press from it, on each axis, times the scale at the press. The image
+            ' centre is moved with the scale so the base point stays put.
+            MSMM_dist1 = stretchimage_truestart_mapx - map_bitmap_bp_x(map_bitmapp_currentt)
+            MSMM_brg1 = stretchimage_truestart_mapy - map_bitmap_bp_y(map_bitmapp_currentt)
+            If MSMM_dist1 <> 0 Then
+                MSMM_ofstx1 = stretchimage_truestart_scalex * Math.Abs((got_map_xx - map_bitmap_bp_x(map_bitmapp_currentt)) / MSMM_dist1)
+                If MSMM_ofstx1 > 0 Then
+                    map_bitmap_x(map_bitmapp_currentt) = map_bitmap_bp_x(map_bitmapp_currentt) + (map_bitmap_x(map_bitmapp_currentt) - map_bitmap_bp_x(map_bitmapp_currentt)) / map_bitmap_scale_x(map_bitmapp_currentt) * MSMM_ofstx1
+                    map_bitmap_scale_x(map_bitmapp_currentt) = MSMM_ofstx1
+                End If
+            End If
+            If MSMM_brg1 <> 0 Then
+                MSMM_ofsty1 = stretchimage_truestart_scaley * Math.Abs((got_map_yy - map_bitmap_bp_y(map_bitmapp_currentt)) / MSMM_brg1)
+                If MSMM_ofsty1 > 0 Then
+                    map_bitmap_y(map_bitmapp_currentt) = map_bitmap_bp_y(map_bitmapp_currentt) + (map_bitmap_y(map_bitmapp_currentt) - map_bitmap_bp_y(map_bitmapp_currentt)) / map_bitmap_scale_y(map_bitmapp_currentt) * MSMM_ofsty1
+                    map_bitmap_scale_y(map_bitmapp_currentt) = MSMM_ofsty1
+                End If
+            End If
+            set_bitmap_limits()
+            changez_database = True
+        End If
+        If map_mode = 12010 And geometry_current_vertice >= 0 And geometry_current_vertice < xyz_pick_count Then
+            xyz_pick_array(0, geometry_current_vertice) = got_map_xx
+            xyz_pick_array(1, geometry_current_vertice) = got_map_yy
+        End If
+        If map_mode = 13010 And Mrpa_current_vertice >= 0 And Mrpa_current_vertice < xyz_pick_count Then
+            xyz_pick_array(0, Mrpa_current_vertice) = got_map_xx
+            xyz_pick_array(1, Mrpa_current_vertice) = got_map_yy
+        End If
+        If map_mode = 14010 And xyz_pick_count > 0 Then
+            xyz_pick_array(0, 0) = got_map_xx
+            xyz_pick_array(1, 0) = got_map_yy
+        End If
+        If map_mode = 14011 And geometry_current >= 0 Then
+            decode_xyz_field_stringy(geometry_xyz(geometry_current), -1)
+            If xyz_count > 0 Then geometry_rad(geometry_current) = get_distance_Doublee(xyz_array(0, 0), xyz_array(1, 0), got_map_xx, got_map_yy)
+        End If
+
+        ' Nothing to draw over without a snapshot, and with no mode, lock, magnifier or stylus the
+        ' map stays as it is, unless the lock drawn by the last move has to go.
+        If c_bit_flag = False Or m_gra Is Nothing Then
+            doing_mousemove = False
+            Exit Sub
+        End If
+        If map_mode = 0 And mouse_lock_typar = 0 And MSMM_slap = 0 And zoom_windoww = False And stylus_moda = 0 Then
+            doing_mousemove = False
+            Exit Sub
+        End If
+
+        If map_mode = 3951 Then
+            ' As on the press: the stretched image alone, with the map laid over it.
+            If use_black_bggg Then
+                m_gra.Clear(Color.Black)
+            Else
+                m_gra.Clear(Color.White)
+            End If
+            do_bitmap_dspar(map_bitmapp_currentt, True, False)
+            copy_cbit_to_mbit(True)
+        Else
+            copy_cbit_to_mbit(False)
+        End If
+
+        Select Case map_mode
+            Case 9800, 9801, 9811
+                If annotation_current >= 0 Then do_anno_gfxx(annotation_current, True)
+            Case 9814
+                do_distance_displayyy(annotation_targ_xx(annotation_current), annotation_targ_y(annotation_current), got_map_xx, got_map_yy)
+            Case 8881 To 8884
+                disp_image_crop_box(map_bitmapp_currentt)
+            Case 334, 336, 337, 896, 3121, 3131, 3171, 3181, 3191
+                draw_build_items()
+                do_distance_displayyy(scale_x1, scale_y1, got_map_xx, got_map_yy)
+            Case 3173
+                do_distance_displayyy(scale_x3, scale_y3, got_map_xx, got_map_yy)
+            Case 12042, 12047
+                do_distance_displayyy(scale_x4, scale_y4, scale_x1, scale_y1)
+                do_distance_displayyy(scale_x4, scale_y4, got_map_xx, got_map_yy)
+            Case 12022, 12092
+                do_distance_displayyy(scale_x4, scale_y4, scale_x2, scale_y2)
+                do_distance_displayyy(scale_x4, scale_y4, got_map_xx, got_map_yy)
+            Case 1796, 12021, 12041, 12046, 12062, 12072, 12081, 12086, 12091
+                do_distance_displayyy(scale_x4, scale_y4, got_map_xx, got_map_yy)
+            Case 12032
+                draw_build_items()
+            Case 12052
+                gp_pen.Width = 3
+                gp_pen.Color = Color.Red
+                draw_circle(False, scale_x4, scale_y4 * -1, get_distance_Doublee(scale_x4, scale_y4, got_map_xx, got_map_yy), 0, 4)
+                do_distance_displayyy(scale_x4, scale_y4, got_map_xx, got_map_yy)
+            Case 1033, 1043, 1934, 1944, 1983, 1984, 11043, 12002, 13002
+                ' The next leg runs from the last pick to the pointer.
+                draw_build_items()
+                If xyz_pick_count > 0 Then do_distance_displayyy(xyz_pick_array(0, xyz_pick_count - 1), xyz_pick_array(1, xyz_pick_count - 1), got_map_xx, got_map_yy)
+            Case 12010, 13010, 14010, 14011
+                draw_build_items()
+            Case 4401, 4403
+                unpack_data_linea(data(current_index))
+                decode_xyz_field_stringy(unpack_svr_xyz_NOT_FIELDSs, -1)
+                If current_verticee >= 0 And current_verticee < xyz_count Then do_distance_displayyy(xyz_array(0, current_verticee), xyz_array(1, current_verticee), got_map_xx, got_map_yy)
+            Case 8804, 8806
+                If photoHOLDER_current >= 0 Then dsp_photo_build_itemz(True, got_map_xx, got_map_yy)
+        End Select
+
+        MSMM_slap = mouse_lock_typar
+        If mouse_lock_typar <> 0 Then
+            draw_spot_circle(False, True, mouse_lock_true_x, mouse_lock_true_y)
+            draw_lock_mess(False, mouse_lock_typar)
+        End If
+
+        ' What dspar draws after its snapshot is drawn again on top.
+        do_stylus()
+        do_warnings()
+        dsp_grid_message()
+        If zoom_windoww Then
+            ' The magnifier shows the area under the pointer, centred on its cross.
+            zoom_sorse_rect.X = event_x - zoom_sorse_rect.Width \ 2
+            zoom_sorse_rect.Y = event_y - zoom_sorse_rect.Height \ 2
+            dsp_empty_mag_frame()
+        End If
+        mpb.Refresh()
+        doing_mousemove = False
+    End Sub
+
+    ''' <summary>
+    ''' Finds the snap point nearest the pointer (got_map_xx/yy) within snap_dia_div_2 pixels and
+    ''' holds it in the mouse_lock_* fields; mouse_lock_typar stays 0 when none is near. Modes 4407
+    ''' and 12009 lock only on the edge midpoints of the record or sketch line being edited.
+    ''' </summary>
+    Private Sub find_mouse_lockk()
+        MSMM_nt_x = got_map_xx
+        MSMM_nt_y = got_map_yy
+        MSMM_got_vert_dist = -1
+
+        If map_mode = 4407 Or map_mode = 12009 Then
+            If map_mode = 4407 Then
+                If current_index < 0 Then Exit Sub
+                unpack_data_linea(data(current_index))
+                decode_xyz_field_stringy(unpack_svr_xyz_NOT_FIELDSs, -1)
+            Else
+                If geometry_current < 0 Then Exit Sub
+                decode_xyz_field_stringy(geometry_xyz(geometry_current), -1)
+            End If
+            If xyz_count < 2 Then Exit Sub
+            ' Edge n runs from vertex n to the next one, the last edge back to the first vertex.
+            For MSMM_mui = 0 To xyz_count - 1
+                MSMM_skui = MSMM_mui + 1
+                If MSMM_skui >= xyz_count Then MSMM_skui = 0
+                try_mouse_lockk(101, get_halfway(xyz_array(0, MSMM_mui), xyz_array(0, MSMM_skui)), get_halfway(xyz_array(1, MSMM_mui), xyz_array(1, MSMM_skui)), 0, 0, -1, MSMM_mui)
+            Next
+            Exit Sub
+        End If
+
+        If Show_gridd And got_grid >= 0 Then
+            ' The nearest crossing of the grid lines drawn by dsp_grid.
+            MSMM_adj_brg1 = m_grid(got_grid) * map_units_factor
+            try_mouse_lockk(99, grid_origin_x + Math.Round((MSMM_nt_x - grid_origin_x) / MSMM_adj_brg1) * MSMM_adj_brg1, grid_origin_y + Math.Round((MSMM_nt_y - grid_origin_y) / MSMM_adj_brg1) * MSMM_adj_brg1, 0, 0, -1, -1)
+        End If
+
+        If snap_mode_C Then
+            For MSMM_koun = 0 To polycircle_snap_total - 1
+                try_mouse_lockk(109, polycircle_snap_xy(0, MSMM_koun), polycircle_snap_xy(1, MSMM_koun), 0, 0, -1, -1)
+            Next
+            ' The points of the plotted objects.
+            For MSMM_koun = 0 To data_count - 1
+                unpack_data_linea(data(MSMM_koun))
+                decode_xyz_field_stringy(unpack_svr_xyz_NOT_FIELDSs, -1)
+                For MSMM_kn = 0 To xyz_count - 1
+                    try_mouse_lockk(50, xyz_array(0, MSMM_kn), xyz_array(1, MSMM_kn), xyz_array(2, MSMM_kn), 0, -1, MSMM_koun)
+                Next
+            Next
+        End If
+
+        ' The map entities: centres with snap C, ends with snap E. The point stack holds y with the
+        ' screen sign, so it is turned back here.
+        If snap_mode_C Or snap_mode_E Then
+            For MSMM_koun = 0 To lipoo_total - 1
+                If nlayers_stata(liplayy(MSMM_koun)) Then
+                    MSMM_gp_int = lipodixx(MSMM_koun)
+                    Select Case lipkode(MSMM_koun)
+                        Case 10, 15
+                            If snap_mode_C Then try_mouse_lockk(lipkode(MSMM_koun), lipod_xy_stak(0, MSMM_gp_int + 1), lipod_xy_stak(1, MSMM_gp_int + 1) * -1, 0, lipod_xy_stak(0, MSMM_gp_int) * 2, liplayy(MSMM_koun), MSMM_koun)
+                        Case 5, 30
+                            If snap_mode_C Then try_mouse_lockk(lipkode(MSMM_koun), lipod_xy_stak(0, MSMM_gp_int), lipod_xy_stak(1, MSMM_gp_int) * -1, 0, 0, liplayy(MSMM_koun), MSMM_koun)
+                        Case 20, 33
+                            ' A line has two points and a solid three: its code over ten.
+                            If snap_mode_E Then
+                                For MSMM_kn = 0 To lipkode(MSMM_koun) \ 10 - 1
+                                    try_mouse_lockk(lipkode(MSMM_koun), lipod_xy_stak(0, MSMM_gp_int + MSMM_kn), lipod_xy_stak(1, MSMM_gp_int + MSMM_kn) * -1, 0, 0, liplayy(MSMM_koun), MSMM_koun)
+                                Next
+                            End If
+                        Case 29, 44
+                            If snap_mode_E Then
+                                For MSMM_kn = 1 To CInt(lipod_xy_stak(0, MSMM_gp_int))
+                                    try_mouse_lockk(lipkode(MSMM_koun), lipod_xy_stak(0, MSMM_gp_int + MSMM_kn), lipod_xy_stak(1, MSMM_gp_int + MSMM_kn) * -1, 0, 0, liplayy(MSMM_koun), MSMM_koun)
+                                Next
+                            End If
+                    End Select
+                End If
+            Next
+        End If
+
+        ' A map entity takes its height from its resource stack, when it has one.
+        If mouse_lock_typar <> 0 And mouse_lock_laya_index >= 0 Then
+            MSMM_got_Z_rsc_index = lipodizz(mouse_lock_Vindexx)
+            If MSMM_got_Z_rsc_index >= 0 Then
+                unpackar_z_resource(MSMM_got_Z_rsc_index)
+                If resource_zz1_stat Then mouse_lock_true_zz = resource_zz1
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Takes the point (map y) as the lock when mio() finds it near the pointer and it is nearer
+    ''' than the lock held so far.
+    ''' </summary>
+    Private Sub try_mouse_lockk(ByVal typ As Short, ByVal tx As Double, ByVal ty As Double, ByVal tz As Double, ByVal dia As Double, ByVal laya As Integer, ByVal vindex As Integer)
+        xx1 = tx
+        yy1 = ty
+        If mio() = False Then Exit Sub
+        MSMM_vert_xx = get_distance_Doublee(MSMM_nt_x, MSMM_nt_y, tx, ty)
+        If MSMM_got_vert_dist >= 0 And MSMM_vert_xx >= MSMM_got_vert_dist Then Exit Sub
+        MSMM_got_vert_dist = MSMM_vert_xx
+        ' The locked y is kept with the screen sign, as get_snap_or_map_poz reads it.
+        mouse_lock_typar = typ
+        mouse_lock_true_x = tx
+        mouse_lock_true_y = ty * -1
+        mouse_lock_true_zz = tz
+        mouse_lock_diar = dia
+        mouse_lock_laya_index = laya
+        mouse_lock_Vindexx = vindex
+    End Sub
 
 #End Region
 

@@ -77,4 +77,25 @@ Partial Friend Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the length of the line held in xyz_array, in metres, and for a closed line also the
+    ''' closing edge and the enclosed area (shoelace formula), e.g. "SKETCH Length: 40  Area: 100".
+    ''' </summary>
+    Friend Sub do_leng_area_readout(ByVal kind As String, ByVal closed As Boolean)
+        Dim k, nk As Integer
+        Dim leng, area As Double
+        For k = 0 To main_modw.xyz_count - 1
+            nk = k + 1
+            If nk >= main_modw.xyz_count Then
+                If closed = False Then Exit For
+                nk = 0
+            End If
+            leng += main_modw.get_distance_Doublee(main_modw.xyz_array(0, k), main_modw.xyz_array(1, k), main_modw.xyz_array(0, nk), main_modw.xyz_array(1, nk))
+            area += main_modw.xyz_array(0, k) * main_modw.xyz_array(1, nk) - main_modw.xyz_array(0, nk) * main_modw.xyz_array(1, k)
+        Next
+        main_modw.tp = kind & " Length: " & Math.Round(leng / main_modw.map_units_factor, 1)
+        If closed Then main_modw.tp &= "  Area: " & Math.Round(Math.Abs(area / 2) / main_modw.map_units_factor / main_modw.map_units_factor, 1)
+        do_readouttt(main_modw.tp)
+    End Sub
+
 End Class

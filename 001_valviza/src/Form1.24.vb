@@ -1059,4 +1059,92 @@ Partial Friend Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Back end of the add_verti dialog: spreads count objects evenly along the line picked in mode
+    ''' 11043 (xyz_pick_array), the first and last on its ends. Mode 0 adds copies of the current
+    ''' object (include puts the current object itself first) and numbers them from start in column
+    ''' field when field is set. Mode 1 moves the existing rows start to start + count - 1 onto the
+    ''' line. Mode 2 gives the current object count points along the line as one multiple object.
+    ''' The caller reloads the list and the map.
+    ''' </summary>
+    Friend Sub convert_line_into_vertices(ByVal mode As Integer, ByVal count As Integer, ByVal field As String, ByVal start As Integer, ByVal include As Boolean)
+        If count < 1 Or xyz_pick_count < 1 Then Exit Sub
+        If mode <> 1 And current_index < 0 Then Exit Sub
+        If mode = 1 And start < 0 Then Exit Sub
+
+        Dim ptx(count - 1), pty(count - 1) As Double
+        Dim i, k As Integer
+        Dim total, dist, segl As Double
+        For k = 1 To xyz_pick_count - 1
+            total += get_distance_Doublee(xyz_pick_array(0, k - 1), xyz_pick_array(1, k - 1), xyz_pick_array(0, k), xyz_pick_array(1, k))
+        Next
+        ' Point i lies i / (count - 1) of the way along the line, walked segment by segment.
+        For i = 0 To count - 1
+            ptx(i) = xyz_pick_array(0, 0)
+            pty(i) = xyz_pick_array(1, 0)
+            If count > 1 Then
+                dist = i * total / (count - 1)
+                For k = 1 To xyz_pick_count - 1
+                    segl = get_distance_Doublee(xyz_pick_array(0, k - 1), xyz_pick_array(1, k - 1), xyz_pick_array(0, k), xyz_pick_array(1, k))
+                    If dist <= segl Or k = xyz_pick_count - 1 Then
+                        If segl > 0 Then dist /= segl
+                        ptx(i) = xyz_pick_array(0, k - 1) + (xyz_pick_array(0, k) - xyz_pick_array(0, k - 1)) * dist
+                        pty(i) = xyz_pick_array(1, k - 1) + (xyz_pick_array(1, k) - xyz_pick_array(1, k - 1)) * dist
+                        Exit For
+                    End If
+                    dist -= segl
+                Next
+            End If
+        Next
+
+        If mode = 2 Then
+            chk_array("xyz_pick", count, -1, True)
+            For i = 0 To count - 1
+                xyz_pick_array(0, i) = ptx(i)
+                xyz_pick_array(1, i) = pty(i)
+                xyz_pick_array(2, i) = 0
+            Next
+            xyz_pick_count = count
+            process_data_line(1)
+            Exit Sub
+        End If
+
+        Dim field_line As String = remove_photos(remove_xyzz(data(current_index)))
+        Dim row, j As Integer
+        For i = 0 To count - 1
+            If mode = 1 Then
+                row = start + i
+                If row >= data_count Then Exit For
+            ElseIf i = 0 And include Then
+                row = current_index
+            Else
+                chk_array("data", 3, 1, False)
+                data(data_count) = chk_any_date_set_field(field_line)
+                row = data_count
+                data_count = data_count + 1
+            End If
+            unpack_data_linea(data(row))
+            If mode = 0 And field <> "" Then
+                ' The number replaces the column's value, or is added when the row has none.
+                For j = 0 To unpack_data_count - 1
+                    If unpack_data_name(j) = field Then Exit For
+                Next
+                If j >= unpack_data_count Then
+                    chk_array("unpack", 1, 1, False)
+                    unpack_data_name(j) = field
+                    unpack_data_count += 1
+                End If
+                unpack_data_data(j) = CStr(start + i)
+            End If
+            xyz_pick_array(0, 0) = ptx(i)
+            xyz_pick_array(1, 0) = pty(i)
+            xyz_pick_array(2, 0) = 0
+            xyz_pick_count = 1
+            unpack_svr_xyz_NOT_FIELDSs = store_convert_mxyz(0, -1)
+            unpack_svr_mtypa_NOT_FIELDS = 0
+            data(row) = repack_data_line()
+            If mode = 0 Then current_index = row
+        Next
+    End Sub
+
 End Class

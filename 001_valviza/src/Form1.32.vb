@@ -537,14 +537,23 @@ Partial Friend Class Form1
 
     End Sub
 
-    Private Sub MeasureBetween2PointsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub MeasureBetween2PointsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles map_list_measure.Click
+        MeasureBetween2Points()
     End Sub
     Private Sub MeasureBetween2Points()
         set_snap_on()
 
 
         map_mode = 333
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub map_list_angle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles map_list_angle.Click
+        measure_angle()
+    End Sub
+    Private Sub measure_angle()
+        set_snap_on()
+        map_mode = 335
         disp_screens(False, False, True)
     End Sub
 

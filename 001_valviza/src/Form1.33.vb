@@ -42,6 +42,121 @@ Partial Friend Class Form1
         unload_all_imagee(True)
         Exit Sub
     End Sub
+    Private Sub ima_delcur_cms_Click(sender As Object, e As EventArgs) Handles ima_delcur_cms.Click
+        If map_bitmapp_currentt < 0 Then Exit Sub
+        If do_yesno_box("delete_one", "") = False Then Exit Sub
+        If map_bitmapp_total = 1 Then
+            unload_all_imagee(False)
+            Exit Sub
+        End If
+        ' The later images move down one place in every array chk_array "bitmap" grows.
+        Dim i As Integer
+        For i = map_bitmapp_currentt To map_bitmapp_total - 2
+            map_bitmap_stat(i) = map_bitmap_stat(i + 1)
+            map_bitmap_path(i) = map_bitmap_path(i + 1)
+            map_bitmap_scale_x(i) = map_bitmap_scale_x(i + 1)
+            map_bitmap_scale_y(i) = map_bitmap_scale_y(i + 1)
+            map_bitmap_x(i) = map_bitmap_x(i + 1)
+            map_bitmap_y(i) = map_bitmap_y(i + 1)
+            map_bitmap_ww(i) = map_bitmap_ww(i + 1)
+            map_bitmap_h(i) = map_bitmap_h(i + 1)
+            map_bitmap_rotatar(i) = map_bitmap_rotatar(i + 1)
+            map_bitmap_bp_x(i) = map_bitmap_bp_x(i + 1)
+            map_bitmap_bp_y(i) = map_bitmap_bp_y(i + 1)
+            map_bitmap_gammy(i) = map_bitmap_gammy(i + 1)
+        Next
+        map_bitmapp_total -= 1
+        map_bitmapp_currentt = -1
+        set_bitmap_limits()
+        update_work_spacee()
+        set_image_rotgam_setts()
+        changez_database = True
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ima_show_cms_Click(sender As Object, e As EventArgs) Handles ima_show_cms.Click
+        If map_bitmapp_currentt < 0 Then Exit Sub
+        show_Cimagee = Not show_Cimagee
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ima_zoom_cms_Click(sender As Object, e As EventArgs) Handles ima_zoom_cms.Click
+        If map_bitmapp_currentt < 0 Then Exit Sub
+        set_map_bitmapp(map_bitmapp_currentt)
+        set_bitmap_limits()
+        If bitmap_map_statt = False Then Exit Sub
+        dsp_allz(bitmap_map_x11, bitmap_map_y1, bitmap_map_x2, bitmap_map_y2)
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Points an image whose file was not found at a file picked by the user.
+    ''' </summary>
+    Private Sub ima_path_cms_Click(sender As Object, e As EventArgs) Handles ima_path_cms.Click
+        If map_bitmapp_currentt < 0 Then Exit Sub
+        tp = load_image_pathh(map_bitmap_path(map_bitmapp_currentt))
+        If tp = "" Then Exit Sub
+        map_bitmap_path(map_bitmapp_currentt) = tp
+        map_bitmap_stat(map_bitmapp_currentt) = True
+        set_map_bitmapp(map_bitmapp_currentt)
+        set_bitmap_limits()
+        update_work_spacee()
+        changez_database = True
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Starts crop mode 8880 with the crop frame on the edges of the current image.
+    ''' </summary>
+    Private Sub ima_crop_cms_Click(sender As Object, e As EventArgs) Handles ima_crop_cms.Click
+        If map_bitmapp_currentt < 0 Then Exit Sub
+        If map_bitmap_rotatar(map_bitmapp_currentt) <> 0 Then
+            funcuna()
+            Exit Sub
+        End If
+        xx1 = map_bitmap_ww(map_bitmapp_currentt) * map_bitmap_scale_x(map_bitmapp_currentt) / 2
+        yy1 = map_bitmap_h(map_bitmapp_currentt) * map_bitmap_scale_y(map_bitmapp_currentt) / 2
+        cropa_ima_x = map_bitmap_x(map_bitmapp_currentt) - xx1
+        cropa_ima_x2 = map_bitmap_x(map_bitmapp_currentt) + xx1
+        cropa_ima_y = map_bitmap_y(map_bitmapp_currentt) - yy1
+        cropa_ima_y2 = map_bitmap_y(map_bitmapp_currentt) + yy1
+        org_cropa_ima_x = cropa_ima_x
+        org_cropa_ima_x2 = cropa_ima_x2
+        org_cropa_ima_y = cropa_ima_y
+        org_cropa_ima_y2 = cropa_ima_y2
+        map_mode = 8880
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button47_Click_1(sender As Object, e As EventArgs) Handles Button47.Click
+        step_imagee(-1)
+    End Sub
+
+    Private Sub Button48_Click_1(sender As Object, e As EventArgs) Handles Button48.Click
+        step_imagee(1)
+    End Sub
+
+    ''' <summary>
+    ''' Makes the previous (-1) or next (1) image current, wrapping at either end.
+    ''' </summary>
+    Private Sub step_imagee(ByVal stepp As Integer)
+        If map_bitmapp_total = 0 Then Exit Sub
+        map_bitmapp_currentt += stepp
+        If map_bitmapp_currentt >= map_bitmapp_total Then map_bitmapp_currentt = 0
+        If map_bitmapp_currentt < 0 Then map_bitmapp_currentt = map_bitmapp_total - 1
+        set_map_bitmapp(map_bitmapp_currentt)
+        set_bitmap_limits()
+        update_work_spacee()
+        set_image_rotgam_setts()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub rotgam_combo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles rotgam_combo.SelectedIndexChanged
+        If ignore_rot_combo Then Exit Sub
+        rot_gam_select = rotgam_combo.SelectedIndex
+        set_image_rotgam_setts()
+        disp_screens(False, False, True)
+    End Sub
     Private Sub Button5_Click_1(sender As Object, e As EventArgs) Handles adj_vert_but.Click
         If cb_mode.SelectedIndex < 0 Then Exit Sub
         If current_index < 0 Then Exit Sub

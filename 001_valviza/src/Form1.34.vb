@@ -35,7 +35,7 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
-    Private Sub TreeRPALineMenuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TreeRPALineMenuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModRPAMenuToolStripMenuItem.Click
         toggle_rpa_menuu()
 
     End Sub
@@ -132,6 +132,75 @@ Partial Friend Class Form1
         set_snap_on()
         disp_screens(False, False, True)
 
+    End Sub
+
+    ''' <summary>
+    ''' Mode 12001 takes the first point of a new sketch line; Finished or Close Line stores it.
+    ''' </summary>
+    Private Sub add_sketch_line()
+        map_mode = 12001
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Mode 12031 takes the first corner of a new sketch box, 12032 the opposite one.
+    ''' </summary>
+    Private Sub add_sketch_box()
+        map_mode = 12031
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub sketch_del_all_cms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sketch_del_all_cms.Click
+        If geometry_countt = 0 Then Exit Sub
+        If do_yesno_box("delete_all", "") = False Then Exit Sub
+        geometry_countt = 0
+        geometry_current = -1
+        geometry_current_vertice = -1
+        changez_database = True
+        set_data_map_limitz()
+        set_to_reload_drawstak_display()
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Copies the selected sketch item's vertices to the clipboard, one "x,y" line each.
+    ''' </summary>
+    Private Sub exp_az_mi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles exp_az_mi.Click
+        If geometry_current < 0 Then Exit Sub
+        decode_xyz_field_stringy(geometry_xyz(geometry_current), -1)
+        If xyz_count = 0 Then Exit Sub
+        tp = ""
+        For i As Integer = 0 To xyz_count - 1
+            tp &= CStr(xyz_array(0, i)) & "," & CStr(xyz_array(1, i)) & nl
+        Next
+        set_clipboard_text(tp, True, "")
+    End Sub
+
+    Private Sub GeometryMenuToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeometryMenuToolStripMenuItem.Click
+        toggle_geo_menuu()
+    End Sub
+
+    Private Sub Label17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label17.Click
+        cms_sketch.Show(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
+    End Sub
+
+    Private Sub Button16_Click_2(ByVal sender As Object, ByVal e As EventArgs) Handles Button16.Click
+        reset_map_interface(True, True, True, True, True)
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Label28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label28.Click
+        helpme("rpa_menu")
+    End Sub
+
+    Private Sub map_info_lab_Q_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles map_info_lab_Q.Click
+        If q_help <> "" Then helpme(q_help)
+    End Sub
+
+    Private Sub Button43_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles Button43.Click
+        toggle_sb()
     End Sub
 
     Private Sub ToolStripMenuItem19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles sketch_move_all_cms.Click
@@ -446,6 +515,46 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
+    ''' <summary>
+    ''' Removes the current annotation; the later ones move down one place in every annotation
+    ''' array, as chk_array "anno" lists them.
+    ''' </summary>
+    Private Sub delete_annon()
+        If annotation_current < 0 Then Exit Sub
+        If do_yesno_box("delete_one", "") = False Then Exit Sub
+        Dim i As Integer
+        For i = annotation_current To annotation_countt - 2
+            annotation_desc(i) = annotation_desc(i + 1)
+            annotation_targ_xx(i) = annotation_targ_xx(i + 1)
+            annotation_targ_y(i) = annotation_targ_y(i + 1)
+            annotation_box_x(i) = annotation_box_x(i + 1)
+            annotation_box_y(i) = annotation_box_y(i + 1)
+            annotation_box_line_xx(i) = annotation_box_line_xx(i + 1)
+            annotation_box_line_y(i) = annotation_box_line_y(i + 1)
+            annotation_box_w(i) = annotation_box_w(i + 1)
+            annotation_box_h(i) = annotation_box_h(i + 1)
+            annotation_hide_leader(i) = annotation_hide_leader(i + 1)
+            annotation_hide_boxx(i) = annotation_hide_boxx(i + 1)
+            annotation_txt_heightt(i) = annotation_txt_heightt(i + 1)
+        Next
+        annotation_countt -= 1
+        annotation_current = -1
+        changez_database = True
+        set_data_map_limitz()
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Edits the text of the current annotation; its lines are kept joined by "^".
+    ''' </summary>
+    Private Sub edit_anonn()
+        If annotation_current < 0 Then Exit Sub
+        Dim stk As String = edit_a_stringy(False, -1, conv_woop_into_1310(annotation_desc(annotation_current), "^"), "Enter Annotation Text", 13, True, True)
+        If stk = "<#<cancel>#>" Then Exit Sub
+        annotation_desc(annotation_current) = Trim(conv_1310_into_woop(stk, "^"))
+        changez_database = True
+    End Sub
+
     Private Sub Button35_Click_3(ByVal sender As Object, ByVal e As EventArgs) Handles Button35.Click
 
         If annotation_countt = 0 Then Exit Sub
@@ -672,9 +781,21 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
-    Private Sub RepositionObjectsMapEtcToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles repozzy_cms.Click
+    Private Sub RepositionObjectsMapEtcToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles repozzy_cms.Click, map_list_repozmapobj.Click
         repoz_it()
     End Sub
+
+    ''' <summary>
+    ''' True when the reposition dialog has anything to move: plotted objects, sketch items,
+    ''' images, annotations, photo markers or the system map.
+    ''' </summary>
+    Private Function is_anything_repozable() As Boolean
+        If fields_count > 0 And data_count > 0 Then
+            If modify_data_file(71, 0, "", "", "", False) <> 0 Then Return True
+        End If
+        If geometry_countt > 0 Or map_bitmapp_total > 0 Or annotation_countt > 0 Or photoHOLDER_count > 0 Then Return True
+        Return map_dxf_statass
+    End Function
 
     Private Sub repoz_it()
         Dim MO As New move_objs
@@ -998,5 +1119,46 @@ Partial Friend Class Form1
         read_dia_cms.Checked = Force_read_DIAM_mode
         clone_cms.Checked = CLONE_modar
         modrpa_cms.Checked = RPA_mod_Onn
+    End Sub
+
+    Private Sub adv_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles adv_but.Click
+        cms_adv.Show(System.Windows.Forms.Cursor.Position.X, System.Windows.Forms.Cursor.Position.Y)
+    End Sub
+
+    Private Sub read_dia_cms_Click(sender As Object, e As EventArgs) Handles read_dia_cms.Click
+        Force_read_DIAM_mode = Not Force_read_DIAM_mode
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub clone_cms_Click(sender As Object, e As EventArgs) Handles clone_cms.Click
+        CLONE_modar = Not CLONE_modar
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' RPA circles are built with the draw stack, so it is rebuilt when the mode changes.
+    ''' </summary>
+    Private Sub modrpa_cms_Click(sender As Object, e As EventArgs) Handles modrpa_cms.Click
+        RPA_mod_Onn = Not RPA_mod_Onn
+        set_to_reload_drawstak_display()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub show_adv_cms_Click(sender As Object, e As EventArgs) Handles show_adv_cms.Click
+        SHOW_adv_but = False
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub adv_but_mm_cms_Click(sender As Object, e As EventArgs) Handles adv_but_mm_cms.Click
+        SHOW_adv_but = Not SHOW_adv_but
+        disp_screens(False, False, True)
+    End Sub
+
+    ''' <summary>
+    ''' Turns off the read diameter and clone pick modes, as on a new or newly loaded database.
+    ''' </summary>
+    Private Sub clr_force_read_clone()
+        Force_read_DIAM_mode = False
+        CLONE_modar = False
     End Sub
 End Class

@@ -90,6 +90,23 @@ Partial Module main_modw
     End Sub
 
     ''' <summary>
+    ''' Places circle idx of a cluster so it touches the circles a and b already placed (valers_xy
+    ''' rows 1 and 2 hold the centre, row 3 the radius). The triangle of the three centres has sides
+    ''' a-b, ra + ri and rb + ri; the cosine rule gives its angle at a, turned clockwise from the
+    ''' bearing a to b, so the pairs (1, 0) and (0, 1) put their circles on opposite sides.
+    ''' </summary>
+    Friend Sub calc_cluster_poz(ByVal a As Short, ByVal b As Short, ByVal idx As Integer)
+        Dim side_ab, side_ai, side_bi, brg As Double
+        side_ab = get_distance_Doublee(valers_xy(1, a), valers_xy(2, a), valers_xy(1, b), valers_xy(2, b))
+        side_ai = valers_xy(3, a) + valers_xy(3, idx)
+        side_bi = valers_xy(3, b) + valers_xy(3, idx)
+        brg = get_bearingd(valers_xy(1, a), valers_xy(2, a), valers_xy(1, b), valers_xy(2, b))
+        brg += get_angle_A_cosine_rulee(side_bi, side_ab, side_ai) / one_degree
+        valers_xy(1, idx) = valers_xy(1, a) + get_ofst_x_dub(brg, side_ai)
+        valers_xy(2, idx) = valers_xy(2, a) + get_ofst_y_dub(brg, side_ai)
+    End Sub
+
+    ''' <summary>
     ''' Results go only to the module fields alt_in_rad and azi_in_rad; nothing is returned.
     ''' latindec is in degrees.
     ''' </summary>

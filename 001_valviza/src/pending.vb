@@ -33,10 +33,6 @@ Partial Module main_modw
         Throw New NotImplementedException("return_cb_fieldy_as_textline_for_sitefield")
     End Function
 
-    Friend Sub calc_cluster_poz(a As Short, b As Short, idx As Integer)
-        Throw New NotImplementedException("calc_cluster_poz")
-    End Sub
-
 End Module
 
 Partial Class Form1
@@ -48,18 +44,6 @@ Partial Class Form1
         Throw New NotImplementedException("do_readouttt")
     End Sub
 
-    Friend Sub set_map_bitmapp(index As Integer)
-        Throw New NotImplementedException("set_map_bitmapp")
-    End Sub
-
-    Friend Sub convert_line_into_vertices(mode As Integer, count As Integer, field As String, start As Integer, include As Boolean)
-        Throw New NotImplementedException("convert_line_into_vertices")
-    End Sub
-
-    Friend Sub do_leng_area_readout(kind As String, closed As Boolean)
-        Throw New NotImplementedException("do_leng_area_readout")
-    End Sub
-
     Friend Sub do_gps_menu_disp_and_timerr(mode As Integer)
         Throw New NotImplementedException("do_gps_menu_disp_and_timerr")
     End Sub
@@ -67,22 +51,6 @@ Partial Class Form1
     Friend Function getv() As String
         Throw New NotImplementedException("getv")
     End Function
-
-    Friend Sub add_sketch_line()
-        Throw New NotImplementedException("add_sketch_line")
-    End Sub
-
-    Friend Sub delete_annon()
-        Throw New NotImplementedException("delete_annon")
-    End Sub
-
-    Friend Sub edit_anonn()
-        Throw New NotImplementedException("edit_anonn")
-    End Sub
-
-    Friend Sub clr_force_read_clone()
-        Throw New NotImplementedException("clr_force_read_clone")
-    End Sub
 
     Friend Function edit_the_fieldy(field As Integer) As Boolean
         Throw New NotImplementedException("edit_the_fieldy")
@@ -92,20 +60,8 @@ Partial Class Form1
         Throw New NotImplementedException("load_prefs")
     End Sub
 
-    Friend Sub add_sketch_box()
-        Throw New NotImplementedException("add_sketch_box")
-    End Sub
-
-    Friend Sub measure_angle()
-        Throw New NotImplementedException("measure_angle")
-    End Sub
-
     Friend Function import_lidar() As Boolean
         Throw New NotImplementedException("import_lidar")
-    End Function
-
-    Friend Function is_anything_repozable() As Boolean
-        Throw New NotImplementedException("is_anything_repozable")
     End Function
 
     Friend Function check_file_exits_else_do_choicebox(path As String, fname As String, what1 As String, what2 As String) As String
@@ -132,10 +88,6 @@ Partial Class Form1
     Friend Sub open_photo_selector()
         Throw New NotImplementedException("open_photo_selector")
     End Sub
-
-    Friend Function make_rpa(x As Double, y As Double, radius As Double) As Short
-        Throw New NotImplementedException("make_rpa")
-    End Function
 
     Friend Sub dsp_list_screenn()
         Throw New NotImplementedException("dsp_list_screenn")
@@ -314,10 +266,6 @@ Friend Class layer_rule_form
     Inherits Form
     Friend tran_rule_string As String
     Friend rule_edit_type As Integer
-End Class
-
-Friend Class move_objs
-    Inherits Form
 End Class
 
 Friend Class import_form
