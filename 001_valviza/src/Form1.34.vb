@@ -711,6 +711,46 @@ Partial Friend Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Splits the current multiple object into single objects: the row keeps its first point and
+    ''' each other point becomes a new row with the same fields, without positions or photos.
+    ''' </summary>
+    Private Sub explode_cms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles explode_cms.Click
+        If current_index < 0 Then Exit Sub
+        unpack_data_linea(data(current_index))
+        If unpack_svr_mtypa_NOT_FIELDS <> 1 Then Exit Sub
+        decode_xyz_field_stringy(unpack_svr_xyz_NOT_FIELDSs, -1)
+        If xyz_count < 2 Then Exit Sub
+        If do_yesno_box("operation", "") = False Then Exit Sub
+
+        changez_database = True
+        edit_changes_mada = True
+        backup_dddbase(False)
+        Dim field_line As String = remove_photos(remove_xyzz(data(current_index)))
+        Dim first_row As Integer = current_index
+        copy_xyz_to_pickxyz()
+        Dim pts(,) As Double = CType(xyz_pick_array.Clone(), Double(,))
+        Dim cnt As Integer = xyz_pick_count
+        For i As Integer = 0 To cnt - 1
+            If i > 0 Then
+                chk_array("data", 3, 1, False)
+                data(data_count) = chk_any_date_set_field(field_line)
+                current_index = data_count
+                data_count = data_count + 1
+            End If
+            xyz_pick_array(0, 0) = pts(0, i)
+            xyz_pick_array(1, 0) = pts(1, i)
+            xyz_pick_array(2, 0) = pts(2, i)
+            xyz_pick_count = 1
+            process_data_line(0)
+        Next
+        current_index = first_row
+        loadup_cb_comboxx()
+        set_to_reload_drawstak_display()
+        set_data_map_limitz()
+        set_cbmode_to_indezz(current_index, 0, True)
+    End Sub
+
     Private Sub ToolStripMenuItem14_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles map_list_deleteall_cms.Click
 
         If do_yesno_box("delete_all", "") = False Then Exit Sub
@@ -900,6 +940,7 @@ Partial Friend Class Form1
         If use_xy_as_disp Then
             xx1 = xq
             yy1 = yq
+            zz1 = 0
             modify_data_file(30, 0, "", "", "", False)
             changez_database = True
             edit_changes_mada = True

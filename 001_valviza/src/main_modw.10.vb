@@ -9,7 +9,7 @@ Partial Module main_modw
     ''' Only the sign is used, to pick the checkbox size in get_a_cb_cbb.
     ''' </summary>
     Friend axiom_cb_size As Short
-    Friend global_warningzz() As Short
+    Friend global_warningzz(2) As Short
     Friend unpack_mapsett_t1, unpack_mapsett_t2 As String
     Friend unpack_mapsett_t3, unpack_mapsett_name, unpack_mapsett_desc As String
     Friend unpack_mapsett_layer_count As Integer

@@ -143,7 +143,7 @@ Partial Friend Class Form1
         End If
 
         If map_mode = 4401 Then
-            If hold_event_x_mousedown = event_x And hold_event_x_mousedown = event_x Then
+            If hold_event_x_mousedown = event_x And hold_event_y_mousedown = event_y Then
 
             Else
                 get_snap_or_map_poz(event_x, event_y)
