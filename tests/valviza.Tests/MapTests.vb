@@ -80,6 +80,12 @@ Public Class MapTests
         End Try
     End Sub
 
+    ''' <summary>Answers every box the map jobs open with Yes.</summary>
+    Private Shared Function Yes(d As Form, t As String) As Boolean
+        d.DialogResult = DialogResult.Yes
+        Return True
+    End Function
+
     Private Shared Function Xyz(row As Integer) As String
         unpack_data_linea(data(row))
         Return unpack_svr_xyz_NOT_FIELDSs
@@ -113,7 +119,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Plot_and_move_vertex_write_the_record()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             SetMode(f, 95)
             Pick(f, 7, 8)
             Assert.Equal("7x8y0z", Xyz(0))
@@ -128,7 +134,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Add_copy_delete_and_explode_change_the_rows()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             SetMode(f, 1095)
             Pick(f, 1, 1)
             Assert.Equal(3, data_count)
@@ -138,20 +144,15 @@ Public Class MapTests
             Assert.Equal(4, data_count)
             unpack_data_linea(data(3))
             Assert.Equal("B", unpack_data_data(0))
-            Using New DialogAnswerer(Function(d, t)
-                                         d.DialogResult = DialogResult.Yes
-                                         Return True
-                                     End Function)
-                current_index = 1
-                Click(f.explode_cms)
-                Assert.Equal(6, data_count)
-                Assert.Equal("10x0y0z", Xyz(1))
-                Assert.Equal("30x0y0z", Xyz(5))
-                unpack_data_linea(data(5))
-                Assert.Equal(0, unpack_svr_mtypa_NOT_FIELDS)
-                current_index = 0
-                Click(f.map_list_delete_cms)
-            End Using
+            current_index = 1
+            Click(f.explode_cms)
+            Assert.Equal(6, data_count)
+            Assert.Equal("10x0y0z", Xyz(1))
+            Assert.Equal("30x0y0z", Xyz(5))
+            unpack_data_linea(data(5))
+            Assert.Equal(0, unpack_svr_mtypa_NOT_FIELDS)
+            current_index = 0
+            Click(f.map_list_delete_cms)
             Assert.Equal(5, data_count)
             Assert.Equal("10x0y0z", Xyz(0))
         End Using
@@ -159,7 +160,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Line_converted_into_numbered_copies_spread_evenly()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             xyz_pick_array(0, 0) = 0 : xyz_pick_array(1, 0) = 0
             xyz_pick_array(0, 1) = 30 : xyz_pick_array(1, 1) = 0
             xyz_pick_array(0, 2) = 30 : xyz_pick_array(1, 2) = 30
@@ -219,7 +220,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Sketch_line_and_box_are_stored()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             Click(f.Button36)
             Pick(f, 0, 0) : Pick(f, 10, 0) : Pick(f, 10, 5)
             Click(f.map_ml_fin_but)
@@ -235,7 +236,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Annotation_is_added_dragged_resized_and_deleted()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             Click(f.Label34)
             Pick(f, 0, 0)
             Pick(f, 10, 0)
@@ -249,20 +250,15 @@ Public Class MapTests
             Mouse(f, "Down", 35, 30) : Mouse(f, "Move", 40, 33) : Mouse(f, "Up", 40, 33)
             Assert.Equal(25.0, annotation_box_w(0))
             Assert.Equal(13.0, annotation_box_h(0))
-            Using New DialogAnswerer(Function(d, t)
-                                         d.DialogResult = DialogResult.Yes
-                                         Return True
-                                     End Function)
-                f.annotation_current = 0
-                Click(f.delitem_anno_cms)
-            End Using
+            f.annotation_current = 0
+            Click(f.delitem_anno_cms)
             Assert.Equal(0, annotation_countt)
         End Using
     End Sub
 
     <Fact>
     Public Sub Rpa_line_cuts_the_tree_circle_and_keeps_its_area()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             Click(f.Button17)
             Pick(f, 3, -20) : Pick(f, 3, 20)
             Click(f.map_ml_fin_but)
@@ -281,7 +277,7 @@ Public Class MapTests
 
     <Fact>
     Public Sub Mouse_move_pans_and_locks_on_map_centres_and_edge_midpoints()
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             ' A pan drag past 30 px moves the view on release.
             Mouse(f, "Down", 100, 100) : Mouse(f, "Move", 160, 100) : Mouse(f, "Up", 160, 100)
             Assert.Equal(-60.0, pview_x)
@@ -314,7 +310,7 @@ Public Class MapTests
         Using b As New Bitmap(200, 100)
             b.Save(path, Imaging.ImageFormat.Png)
         End Using
-        Using f = NewMap()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
             map_bitmap_path(0) = path : map_bitmap_stat(0) = True
             map_bitmap_x(0) = 100 : map_bitmap_y(0) = 50 : map_bitmap_bp_x(0) = 0 : map_bitmap_bp_y(0) = 0
             map_bitmap_scale_x(0) = 1 : map_bitmap_scale_y(0) = 1 : map_bitmap_ww(0) = 200 : map_bitmap_h(0) = 100
@@ -336,12 +332,7 @@ Public Class MapTests
             SetMode(f, 8881) : scale_x1 = 0
             Mouse(f, "Move", 130, 0) : Mouse(f, "Up", 130, 0)
             Assert.Equal(8880, Mode(f))
-            Using New DialogAnswerer(Function(d, t)
-                                         d.DialogResult = DialogResult.Yes
-                                         Return True
-                                     End Function)
-                Click(f.m4_butt)
-            End Using
+            Click(f.m4_butt)
             Assert.Equal(0, Mode(f))
         End Using
         Using b As New Bitmap(path)
