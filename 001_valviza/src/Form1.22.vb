@@ -629,6 +629,7 @@ Partial Friend Class Form1
         ' handled hit exits earlier.
         mpb.Focus()
     End Sub
+
     ''' <summary>
     ''' Follows the pointer over the map: drags the stylus, previews a pan, finds the snap lock,
     ''' moves what a held mode drags (annotation box, crop edge, stretched image, sketch vertex) and
@@ -639,7 +640,15 @@ Partial Friend Class Form1
         If doing_mousemove Then Exit Sub
         If map_running Then Exit Sub
         doing_mousemove = True
+        ' The flag is lowered however the move ends, so one failed move cannot stop the next.
+        Try
+            move_map_mousee(e)
+        Finally
+            doing_mousemove = False
+        End Try
+    End Sub
 
+    Private Sub move_map_mousee(ByVal e As System.Windows.Forms.MouseEventArgs)
         event_x = e.X
         event_y = e.Y
 
@@ -667,7 +676,6 @@ Partial Friend Class Form1
                 m_gra.DrawImage(c_bitt, MSMM_kn, MSMM_koun)
                 mpb.Refresh()
             End If
-            doing_mousemove = False
             Exit Sub
         End If
 
@@ -754,11 +762,9 @@ Partial Friend Class Form1
         ' Nothing to draw over without a snapshot, and with no mode, lock, magnifier or stylus the
         ' map stays as it is, unless the lock drawn by the last move has to go.
         If c_bit_flag = False Or m_gra Is Nothing Then
-            doing_mousemove = False
             Exit Sub
         End If
         If map_mode = 0 And mouse_lock_typar = 0 And MSMM_slap = 0 And zoom_windoww = False And stylus_moda = 0 Then
-            doing_mousemove = False
             Exit Sub
         End If
 
@@ -833,7 +839,6 @@ Partial Friend Class Form1
             dsp_empty_mag_frame()
         End If
         mpb.Refresh()
-        doing_mousemove = False
     End Sub
 
     ''' <summary>
