@@ -2,7 +2,7 @@ Partial Module main_modw
 
     Friend IuserVARZz_count As Integer
     Friend IuserVARZz_namee(), IuserVARZz_FIELDitem(), IuserVARZz_FIELDvalue() As String, IuserVARZz_FIELDmoda() As Short
-    Private SB_repack_line As System.Text.StringBuilder
+    Private SB_repack_line As New System.Text.StringBuilder
     Friend Function chk_id_titz(ByVal idd As String, ByVal gtit As String, ByVal etit As String) As Boolean
         ' tp is shared with text_chkKr. When several texts are empty, the last check wins, so the
         ' message names Edit Title before Grid Title before Id Name.

@@ -2,7 +2,7 @@ Partial Module main_modw
     Public tp As String
     Public tp2 As String
     Public get_true_or_field_value_return_index As Integer
-    Public nl As String
+    Public nl As String = vbCrLf
     Public the_text_dump As String
     Public unpack_mapsett_k_descr() As String
 

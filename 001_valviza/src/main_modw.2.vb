@@ -35,6 +35,27 @@ Partial Module main_modw
         Return Trim(CStr(Math.Round(Val(AXIOMM.ret_texti(0)), precision)))
     End Function
 
+    ''' <summary>
+    ''' Shows the text dialog and returns its text, or "&lt;#&lt;cancel&gt;#&gt;" when it is cancelled.
+    ''' allow_cr offers field col's drop-down items in the dialog.
+    ''' </summary>
+    Friend Function edit_a_stringy(ByVal allow_cr As Boolean, ByVal col As Integer, ByVal text As String, ByVal title As String, ByVal schar As Short, ByVal allow_empty As Boolean, ByVal multiline As Boolean) As String
+        With AXIOMEDITEXT
+            .atb_tb.Text = text
+            .New_kodee = -4
+            If multiline Then .New_kodee = -3
+            .Spec_chaz = schar
+            .Allow_nothingg = allow_empty
+            .Allow_multiLine = multiline
+            .Allow_dropdownn = allow_cr
+            .Idf_index = col
+            .Text = title
+            .ShowDialog()
+            If .axiom_return_status < 0 Then Return "<#<cancel>#>"
+            Return .atb_tb.Text
+        End With
+    End Function
+
     Friend Const C_geometry_layerr As String = "Brarevia_Sketch_lines"
 
 
@@ -43,7 +64,7 @@ Partial Module main_modw
     Friend C_Annon_export_cad_colr As Integer
 
     Friend stop_ffs As Boolean
-    Friend AXIOMM As axon
+    Friend AXIOMM As New axon
 
     Friend ignore_dsp_map_edit_list As Boolean = True
 
@@ -94,7 +115,7 @@ Partial Module main_modw
     End Sub
 
     Friend unpack_listval_countt As Integer
-    Friend unpack_listval() As String
+    Friend unpack_listval(5) As String
 
 
     Friend Annon_export_layer_namee As String
