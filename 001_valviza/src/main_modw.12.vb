@@ -555,7 +555,7 @@ Partial Module main_modw
     ''' Only the name is blanked. The slot, its data and unpack_data_count remain, and lookups by
     ''' that name then miss.
     ''' </summary>
-    Private Sub clear_field_from_unpstak(ByVal fnam As String)
+    Friend Sub clear_field_from_unpstak(ByVal fnam As String)
         If unpack_data_count = 0 Then Return
         For zz = 0 To unpack_data_count - 1
             If fnam = unpack_data_name(zz) Then unpack_data_name(zz) = ""

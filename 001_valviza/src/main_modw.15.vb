@@ -10,7 +10,7 @@ Partial Module main_modw
     Friend photoHOLDER_x() As Double
     Friend photoHOLDER_y() As Double
 
-    Friend unpack_cb_parent() As String
+    Friend unpack_cb_parent(5) As String
 
     Friend xyz_pick_count As Integer
     Friend xyz_pick_array(,) As Double
@@ -20,11 +20,11 @@ Partial Module main_modw
     Friend xyz_array(,) As Double
 
     Friend unpack_combo_count As Integer
-    Friend unpack_combo_data() As String
+    Friend unpack_combo_data(5) As String
 
     Friend unpack_cb_user_count As Integer
-    Friend unpack_cb_user_datar() As String
-    Friend unpack_cb_user_parent() As String
+    Friend unpack_cb_user_datar(5) As String
+    Friend unpack_cb_user_parent(5) As String
 
     Friend Sub modify_photo_data_file(ByVal Kont As Short)
         Dim counta As Integer
@@ -151,6 +151,36 @@ Partial Module main_modw
         Next
 
         Return TAB
+    End Function
+
+    ''' <summary>
+    ''' Builds one AXIOMM check-box page per top-level entry of controldata and ticks the boxes named
+    ''' in currline ("parent^data~" entries).
+    ''' </summary>
+    Friend Sub loadup_cb_fieldyy(ByVal site As Boolean, ByVal idf As Integer, ByVal currline As String, ByVal controldata As String)
+        Dim counta, countb As Integer
+        unpack_cb_field_datastring(controldata)
+        AXIOMM.cb_taba.TabPages.Clear()
+        cb_count = 0
+        ReDim cb_controll(unpack_cb_count)
+        ReDim cb_control_parent(unpack_cb_count)
+        For counta = 0 To unpack_cb_count - 1
+            If unpack_cb_parent(counta) = "" Then AXIOMM.cb_taba.TabPages.Add(add_a_tabpagbe(counta))
+        Next
+        unpack_cb_user_line(currline)
+        For counta = 0 To unpack_cb_user_count - 1
+            For countb = 0 To cb_count - 1
+                If cb_control_parent(countb) = unpack_cb_user_parent(counta) And cb_controll(countb).Text = unpack_cb_user_datar(counta) Then
+                    cb_controll(countb).Checked = True
+                    cb_controll(countb).BackColor = Color.Yellow
+                    cb_controll(countb).Parent.Parent.Text = cb_controll(countb).Parent.Parent.Text.ToUpper
+                End If
+            Next
+        Next
+    End Sub
+
+    Friend Function return_cb_fieldy_as_textline_for_sitefield() As String
+        Return AXIOMM.return_cb_fieldy(-3)
     End Function
 
     ''' <summary>
