@@ -439,6 +439,14 @@ Partial Friend Class Form1
         doing_resizee = False
     End Sub
 
+    Private Sub header_pana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles header_pana.Click
+
+    End Sub
+
+    Private Sub header_pana_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles header_pana.Paint
+
+    End Sub
+
     Friend Sub set_note_butcol()
         ' Orange flags that user notes exist. Otherwise the button matches the other buttons'
         ' colour.

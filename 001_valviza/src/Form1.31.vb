@@ -7,6 +7,192 @@ Partial Class Form1
     Inherits System.Windows.Forms.Form
 
 
+    ''' <summary>
+    ''' Draws the record list into lpb: a header of grid titles (list_header_factorr rows high), a
+    ''' first column with the row header text (field 0, or fields 0 and 1), then the fields from
+    ''' clm_field_master on, one row per record from row_line_masterr on, and the scroll bars unless
+    ''' hide_sbarzz. It sets the row height, rows on screen, column count, first column width and
+    ''' slider rectangles that the mouse code reads.
+    ''' </summary>
+    Friend Sub dsp_list_screenn()
+        If ignore_dsp_list_screen Then Exit Sub
+        DLS_LIST_SCR_W = lpb.Width
+        DLS_LIST_SCR_H = lpb.Height
+        If DLS_LIST_SCR_W <= 10 Or DLS_LIST_SCR_H <= 10 Then Exit Sub
+        list_scrn_row_hgtt = 20
+        If grid_size_large Then list_scrn_row_hgtt = 30
+        list_scrn_text_hgtt = 11
+        If grid_font_size_larger Then list_scrn_text_hgtt = 15
+        DLS_LIST_headerHGT = CInt(list_scrn_row_hgtt * list_header_factorr)
+        list_scrn_clm_toty = fields_count
+        If first_column_width < 70 Then first_column_width = 70
+        If first_column_width > 200 Then first_column_width = 200
+        ' The scroll bars take 30 px at the right and the bottom.
+        sliderz_live = 0
+        If hide_sbarzz = False Then
+            sliderz_live = -1
+            DLS_LIST_SCR_W -= 30
+            DLS_LIST_SCR_H -= 30
+        End If
+        list_scrn_row_tot = Int((DLS_LIST_SCR_H - DLS_LIST_headerHGT) / list_scrn_row_hgtt)
+        If slider_pen Is Nothing Then
+            slider_pen = New Pen(Color.Gray, 1)
+            slider_brush_main = New SolidBrush(Color.Gainsboro)
+            slider_brush_ends = New SolidBrush(Color.Silver)
+            first_column_arrow_brush = New SolidBrush(Color.Blue)
+        End If
+
+        Dim l_bit As New Bitmap(lpb.Width, lpb.Height)
+        Dim l_gra As Graphics = Graphics.FromImage(l_bit)
+        l_gra.Clear(Color.White)
+        Dim l_fnt As New Font("Microsoft Sans Serif", list_scrn_text_hgtt, GraphicsUnit.Pixel)
+        Dim i, j, y As Integer
+        gp_pen.Color = Color.Gray
+        gp_pen.Width = 1
+        DLS_sel_x = -1
+        DLS_max_x = first_column_width
+        DLS_max_y = DLS_LIST_headerHGT
+        If fields_count = 0 Then GoTo dls_done
+
+        For i = 0 To list_scrn_row_tot - 1
+            If row_line_masterr + i >= data_count Then Exit For
+            update_fields_userdatar(row_line_masterr + i, 1, False)
+            y = DLS_LIST_headerHGT + i * list_scrn_row_hgtt
+            ' Rows of a block selection are blue and the current row yellow; disabled rows are grey.
+            DLS_flg = list_select_stat_startt And list_select_stat_end And row_line_masterr + i >= list_select_start And row_line_masterr + i <= list_select_end
+            cell_bg_col.Color = Color.White
+            If fields_svr_disabledd Then cell_bg_col.Color = Color.LightGray
+            If DLS_flg Then cell_bg_col.Color = Color.LightSkyBlue
+            If row_line_masterr + i = current_index Then cell_bg_col.Color = fld_scell_bg_col
+            l_gra.FillRectangle(cell_bg_col, 0, y, DLS_LIST_SCR_W, list_scrn_row_hgtt)
+            cell_txt_col.Color = Color.Black
+            If fields_svr_disabledd Then cell_txt_col.Color = Color.DimGray
+            ' First column: marked rows green, disabled rows pink, an arrow on the current row.
+            drawRect = New Rectangle(0, y, first_column_width, list_scrn_row_hgtt)
+            If fields_svr_marked Then l_gra.FillRectangle(Brushes.LightGreen, drawRect)
+            If fields_svr_disabledd Then l_gra.FillRectangle(Brushes.LightPink, drawRect)
+            If row_line_masterr + i = current_index Then
+                l_gra.FillPolygon(first_column_arrow_brush, New Point() {New Point(2, y + 4), New Point(10, y + list_scrn_row_hgtt \ 2), New Point(2, y + list_scrn_row_hgtt - 4)})
+            End If
+            format_modablee = New StringFormat
+            format_modablee.Trimming = StringTrimming.EllipsisCharacter
+            format_modablee.LineAlignment = StringAlignment.Center
+            tp = get_list_edit_screen_usertext(0, False)
+            If list_screen_row_header And fields_count > 1 Then tp = tp & "  " & get_list_edit_screen_usertext(1, False)
+            drawRect.X = 12
+            drawRect.Width = first_column_width - 12
+            l_gra.DrawString(tp, l_fnt, cell_txt_col, drawRect, format_modablee)
+            l_gra.DrawRectangle(gp_pen, 0, y, first_column_width, list_scrn_row_hgtt)
+            DLS_max_x = first_column_width
+            For j = clm_field_master To fields_count - 1
+                If DLS_max_x >= DLS_LIST_SCR_W Then Exit For
+                drawRect = New Rectangle(DLS_max_x, y, fields_grid_width(j), list_scrn_row_hgtt)
+                ' Errors show as on the edit screen: red, or light salmon for worked-out fields.
+                If fields_data_error(j) >= 0 Then
+                    cell_bg_col.Color = Color.Red
+                    If fields_typk(j) = 200 Or fields_typk(j) = 201 Or fields_typk(j) = 202 Or fields_typk(j) = 555 Then cell_bg_col.Color = Color.LightSalmon
+                    l_gra.FillRectangle(cell_bg_col, drawRect)
+                End If
+                format_modablee = New StringFormat
+                format_modablee.Trimming = StringTrimming.EllipsisCharacter
+                format_modablee.LineAlignment = StringAlignment.Center
+                tp = get_list_edit_screen_usertext(j, False)
+                l_gra.DrawString(tp, l_fnt, cell_txt_col, drawRect, format_modablee)
+                l_gra.DrawRectangle(gp_pen, drawRect)
+                If row_line_masterr + i = current_index And j = current_field And cell_select_stat >= 0 Then
+                    gp_pen.Color = Color.DarkViolet
+                    gp_pen.Width = 2
+                    l_gra.DrawRectangle(gp_pen, drawRect)
+                    gp_pen.Color = Color.Gray
+                    gp_pen.Width = 1
+                End If
+                DLS_max_x += fields_grid_width(j)
+            Next
+            DLS_max_y = y + list_scrn_row_hgtt
+        Next
+        ' The rows above leave the current record's values in fields_userdata, as other code expects.
+        If current_index >= 0 And current_index < data_count Then update_fields_userdatar(current_index, 1, False)
+
+        ' Header: record count over the first column, then the grid titles; the selected column is
+        ' orange and framed down to the last row.
+        If DLS_LIST_headerHGT > 0 Then
+            Dim h_fnt As New Font("Microsoft Sans Serif", list_scrn_text_hgtt * list_header_factorr, GraphicsUnit.Pixel)
+            cell_txt_col.Color = Color.Black
+            drawRect = New Rectangle(0, 0, first_column_width, DLS_LIST_headerHGT)
+            l_gra.FillRectangle(Brushes.Silver, drawRect)
+            l_gra.DrawString(CStr(data_count), h_fnt, cell_txt_col, drawRect, format_centree)
+            l_gra.DrawRectangle(gp_pen, drawRect)
+            drawRect.X = first_column_width
+            For j = clm_field_master To fields_count - 1
+                If drawRect.X >= DLS_LIST_SCR_W Then Exit For
+                drawRect.Width = fields_grid_width(j)
+                cell_bg_col.Color = Color.Gainsboro
+                If j = selected_grid_column Then
+                    cell_bg_col.Color = Color.Orange
+                    DLS_sel_x = drawRect.X
+                    DLS_sel_w = drawRect.Width
+                End If
+                l_gra.FillRectangle(cell_bg_col, drawRect)
+                l_gra.DrawString(fields_gridtitle(j), h_fnt, cell_txt_col, drawRect, format_centree)
+                l_gra.DrawRectangle(gp_pen, drawRect)
+                drawRect.X += drawRect.Width
+            Next
+        End If
+        If DLS_sel_x >= 0 Then
+            gp_pen.Color = Color.Orange
+            gp_pen.Width = 2
+            l_gra.DrawRectangle(gp_pen, DLS_sel_x, 0, DLS_sel_w, DLS_max_y)
+            gp_pen.Color = Color.Gray
+            gp_pen.Width = 1
+        End If
+dls_done:
+        ' Scroll bars: 40 px end buttons, the puck at the top row (or first column) in proportion
+        ' to data_count (or fields_count), as npb_MouseMove reads it back.
+        If sliderz_live = -1 Then
+            i = lpb.Width
+            y = lpb.Height
+            vert_slider_up = New Rectangle(i - 30, 0, 30, 40)
+            vert_slider = New Rectangle(i - 30, 40, 30, y - 110)
+            vert_slider_dwn = New Rectangle(i - 30, y - 70, 30, 40)
+            hoz_slider_left = New Rectangle(0, y - 30, 40, 30)
+            hoz_slider = New Rectangle(40, y - 30, i - 110, 30)
+            hoz_slider_right = New Rectangle(i - 70, y - 30, 40, 30)
+            slider_blank = New Rectangle(i - 30, y - 30, 30, 30)
+            If vert_slider_puck_stat = False Then
+                vert_slider_puck = New Rectangle(i - 30, 40, 30, vert_slider.Height)
+                If data_count > list_scrn_row_tot Then
+                    vert_slider_puck.Height = Math.Max(20, CInt(list_scrn_row_tot * vert_slider.Height / data_count))
+                    vert_slider_puck.Y = Math.Min(40 + CInt(row_line_masterr * vert_slider.Height / data_count), vert_slider.Bottom - vert_slider_puck.Height)
+                End If
+            End If
+            If hoz_slider_puck_stat = False Then
+                hoz_slider_puck = New Rectangle(40, y - 30, hoz_slider.Width, 30)
+                If fields_count > 1 Then
+                    hoz_slider_puck.Width = Math.Max(20, CInt(hoz_slider.Width / fields_count))
+                    hoz_slider_puck.X = Math.Min(40 + CInt(clm_field_master * hoz_slider.Width / fields_count), hoz_slider.Right - hoz_slider_puck.Width)
+                End If
+            End If
+            l_gra.FillRectangle(slider_brush_main, vert_slider)
+            l_gra.FillRectangle(slider_brush_main, hoz_slider)
+            l_gra.FillRectangle(slider_brush_ends, vert_slider_up)
+            l_gra.FillRectangle(slider_brush_ends, vert_slider_dwn)
+            l_gra.FillRectangle(slider_brush_ends, hoz_slider_left)
+            l_gra.FillRectangle(slider_brush_ends, hoz_slider_right)
+            l_gra.FillRectangle(slider_brush_ends, slider_blank)
+            l_gra.FillRectangle(Brushes.DimGray, vert_slider_puck)
+            l_gra.FillRectangle(Brushes.DimGray, hoz_slider_puck)
+            l_gra.DrawString("^", pb_txt20, Brushes.Black, vert_slider_up, format_centree)
+            l_gra.DrawString("v", pb_txt20, Brushes.Black, vert_slider_dwn, format_centree)
+            l_gra.DrawString("<", pb_txt20, Brushes.Black, hoz_slider_left, format_centree)
+            l_gra.DrawString(">", pb_txt20, Brushes.Black, hoz_slider_right, format_centree)
+            l_gra.DrawRectangle(slider_pen, vert_slider)
+            l_gra.DrawRectangle(slider_pen, hoz_slider)
+        End If
+        l_gra.Dispose()
+        If lpb.Image IsNot Nothing Then lpb.Image.Dispose()
+        lpb.Image = l_bit
+    End Sub
+
     Private Sub npb_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lpb.MouseUp
         Dim irgt As Int16 = 0
         If e.Button = Windows.Forms.MouseButtons.Left Then
@@ -1024,6 +1210,157 @@ Partial Class Form1
         disp_screens(True, True, False)
 
     End Sub
+    ''' <summary>
+    ''' Opens the editor that field fieldy's type calls for on the current record and stores the
+    ''' value back as "name#value~". Returns True when the record changed. Drop-down fields (130)
+    ''' open axon_strip instead, whose click (process_aiomclickk) stores the pick and redraws.
+    ''' </summary>
+    Friend Function edit_the_fieldy(ByVal fieldy As Integer) As Boolean
+        If current_index < 0 Then Return False
+        update_fields_userdatar(current_index, 1, False)
+        Dim org As String = fields_userdata(fieldy)
+        Dim nu As String = org
+        Dim j As Integer
+        Select Case fields_typk(fieldy)
+            Case 101, 102
+                ' A text box keeps its line breaks as "^".
+                tp = org
+                If fields_typk(fieldy) = 102 Then tp = conv_woop_into_1310(org, "^")
+                tp = edit_a_stringy(False, fieldy, tp, fields_edittitle(fieldy), IIf(fields_typk(fieldy) = 102, 13, 3), True, fields_typk(fieldy) = 102)
+                If tp = "<#<cancel>#>" Then Return False
+                nu = Trim(tp)
+                If fields_typk(fieldy) = 102 Then
+                    nu = conv_1310_into_woop(tp, "^")
+                    Do While nu.EndsWith("^")
+                        nu = Trim(Mid(nu, 1, Len(nu) - 1))
+                    Loop
+                End If
+            Case 103
+                ' A multi-pick value is a comma list; it is edited as the list of picked names.
+                AXIOMM.eli_lb.Items.Clear()
+                AXIOMM.aztb.Text = ""
+                unpack_list_stringss(org, ",")
+                For j = 0 To unpack_listval_countt - 1
+                    If Trim(unpack_listval(j)) <> "" Then AXIOMM.eli_lb.Items.Add(Trim(unpack_listval(j)))
+                Next
+                If AXIOMM.eli_lb.Items.Count = 1 Then AXIOMM.aztb.Text = AXIOMM.eli_lb.Items(0)
+                AXIOMM.az_pana.Visible = fields_sortedd(fieldy)
+                AXIOMM.eli_cb.Sorted = fields_sortedd(fieldy)
+                If Not show_axiomm(fieldy) Then Return False
+                nu = ""
+                For j = 0 To AXIOMM.eli_lb.Items.Count - 1
+                    If j <> 0 Then nu = nu & ","
+                    nu = nu & AXIOMM.eli_lb.Items(j)
+                Next
+            Case 105, 106, 107, 108
+                ' Multiple-number types (107, 108) hold a comma list, edited in the multiple list.
+                AXIOMM.numbox.Text = org
+                AXIOMM.mnum_lb.Items.Clear()
+                AXIOMM.use_mn_cb.Checked = False
+                If fields_typk(fieldy) = 107 Or fields_typk(fieldy) = 108 Then
+                    unpack_list_stringss(org, ",")
+                    If unpack_listval_countt > 1 Then
+                        For j = 0 To unpack_listval_countt - 1
+                            AXIOMM.mnum_lb.Items.Add(unpack_listval(j))
+                        Next
+                        AXIOMM.numbox.Text = ""
+                        AXIOMM.use_mn_cb.Checked = True
+                    End If
+                End If
+                AXIOMM.start_vali = fields_qpik_start(fieldy)
+                AXIOMM.start_valinc = fields_qpik_inc(fieldy)
+                AXIOMM.allow_text_with_number_on_exit = ((fields_soptionxx(fieldy) And 4) = 4)
+                If Not show_axiomm(fieldy) Then Return False
+                nu = ""
+                For j = 0 To AXIOMM.ret_text_count - 1
+                    If j <> 0 Then nu = nu & ","
+                    nu = nu & AXIOMM.ret_texti(j)
+                Next
+            Case 120
+                AXIOMM.currline = org
+                loadup_cb_fieldyy(False, fieldy, org, fields_controldata(fieldy))
+                If Not show_axiomm(fieldy) Then Return False
+                nu = AXIOMM.return_cb_fieldy(fieldy)
+                If nu = org Then Return False
+                ' Each ticked box is its own "name#parent^item~" entry of the record.
+                unpack_data_linea(data(current_index))
+                clear_field_from_unpstak(fields_namee(fieldy))
+                unpack_cb_user_line(nu)
+                For j = 0 To unpack_cb_user_count - 1
+                    chk_array("unpack", 5, 1, False)
+                    unpack_data_name(unpack_data_count) = fields_namee(fieldy)
+                    unpack_data_data(unpack_data_count) = unpack_cb_user_parent(j) & "^" & unpack_cb_user_datar(j)
+                    unpack_data_count += 1
+                Next
+                data(current_index) = repack_data_line()
+                changez_database = True
+                edit_changes_mada = True
+                Return True
+            Case 130
+                axon_strip.Items.Clear()
+                unpack_combo_line_squiggleTERMy(fields_controldata(fieldy))
+                For j = 0 To unpack_combo_count - 1
+                    axon_strip.Items.Add(unpack_combo_data(j))
+                Next
+                jolak = org
+                axom_strip_field_index = fieldy
+                axon_strip.Show(Cursor.Position.X - 20, Cursor.Position.Y - 5)
+                Return False
+            Case 300, 400
+                AXIOMM.ret_texti(0) = org
+                AXIOMM.currline = org
+                If Not show_axiomm(fieldy) Then Return False
+                nu = AXIOMM.ret_texti(0)
+            Case 100
+                ' The points and line type are the record's SVX and SVM entries.
+                unpack_data_linea(data(current_index))
+                AXIOMM.currline = unpack_svr_xyz_NOT_FIELDSs
+                If Not show_axiomm(fieldy) Then Return False
+                unpack_data_linea(data(current_index))
+                If unpack_svr_xyz_NOT_FIELDSs = AXIOMM.ret_texti(0) And unpack_svr_mtypa_NOT_FIELDS = Val(AXIOMM.ret_texti(1)) Then Return False
+                unpack_svr_xyz_NOT_FIELDSs = AXIOMM.ret_texti(0)
+                unpack_svr_mtypa_NOT_FIELDS = Val(AXIOMM.ret_texti(1))
+                data(current_index) = repack_data_line()
+                changez_database = True
+                edit_changes_mada = True
+                Return True
+            Case 500
+                Dim fts As New axom_tree_shape
+                fts.shapa = Val(org)
+                fts.Text = fields_edittitle(fieldy)
+                fts.ShowDialog()
+                If fts.axiom_return_status < 0 Then Return False
+                nu = CStr(fts.shapa)
+            Case 557
+                Dim fat As New axom_table
+                fat.myfnama = fields_namee(fieldy)
+                fat.org_user_data = org
+                fat.org_control_datar = fields_controldata(fieldy)
+                fat.Text = fields_edittitle(fieldy)
+                fat.ShowDialog()
+                If fat.axiom_return_status < 0 Then Return False
+                nu = fat.org_user_data
+            Case Else
+                ' Worked-out types (200, 201, 202, 555) are not typed in.
+                Return False
+        End Select
+        If nu = org Then Return False
+        unpack_data_linea(data(current_index))
+        repack_field_into_unpstak(fields_namee(fieldy), nu)
+        data(current_index) = repack_data_line()
+        changez_database = True
+        edit_changes_mada = True
+        Return True
+    End Function
+
+    Private Function show_axiomm(ByVal fieldy As Integer) As Boolean
+        AXIOMM.new_kode = fields_typk(fieldy)
+        AXIOMM.idf_index = fieldy
+        AXIOMM.Text = fields_edittitle(fieldy)
+        AXIOMM.ShowDialog()
+        Return AXIOMM.axiom_return_status >= 0
+    End Function
+
     Private Sub do_cms_list_show()
 
         do_clm_meny()
@@ -1044,6 +1381,10 @@ Partial Class Form1
 
     End Sub
 
+
+    Private Sub epb_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles epb.Click
+
+    End Sub
 
     Private Sub Label6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label6.Click
 

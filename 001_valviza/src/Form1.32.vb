@@ -573,6 +573,18 @@ Partial Friend Class Form1
         If current_index < 0 Then Exit Sub
         do_cms_list_show()
     End Sub
+
+    Private Sub Label15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label15.Click
+        cms_clm_xyz_list.Show(Cursor.Position.X - 20, Cursor.Position.Y - 5)
+    End Sub
+
+    Private Sub Label9_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label9.Click
+        helpme("list_screen")
+    End Sub
+
+    Private Sub find_next_but_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles find_next_but.Click
+        If find_dxf_textt(find_text) = False Then do_msgboz("No further map text [" & find_text & "] found.", "", 0, "Find Map Text")
+    End Sub
     Private Sub ExtractNumberFromTextToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cms_clm_list_efnft.Click
 
         do_a_meniah(9)
@@ -588,8 +600,17 @@ Partial Friend Class Form1
         set_cbmode_to_indezz(current_index, 0, True)
     End Sub
 
-    Private Sub ToolStripMenuItem13_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub ToolStripMenuItem13_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem13.Click
+        ' Notes mode (-1): the dialog loads and keeps notes_user_notes and the show-on-open flag.
+        AXIOMEDITEXT.Allow_multiLine = True
+        AXIOMEDITEXT.New_kodee = -1
+        AXIOMEDITEXT.Spec_chaz = -1
+        AXIOMEDITEXT.Allow_nothingg = True
+        AXIOMEDITEXT.Allow_dropdownn = False
+        AXIOMEDITEXT.Idf_index = -1
+        AXIOMEDITEXT.Text = "Notes"
+        AXIOMEDITEXT.ShowDialog()
+        set_note_butcol()
     End Sub
 
     Private Sub Label8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label8.Click

@@ -17,20 +17,8 @@ Partial Module main_modw
         Throw New NotImplementedException("unpack_mapset")
     End Sub
 
-    Friend Function edit_a_stringy(allow_cr As Boolean, col As Integer, text As String, title As String, schar As Short, allow_empty As Boolean, multiline As Boolean) As String
-        Throw New NotImplementedException("edit_a_stringy")
-    End Function
-
     Friend Function repack_mapsett() As String
         Throw New NotImplementedException("repack_mapsett")
-    End Function
-
-    Friend Sub loadup_cb_fieldyy(site As Boolean, idf As Integer, currline As String, controldata As String)
-        Throw New NotImplementedException("loadup_cb_fieldyy")
-    End Sub
-
-    Friend Function return_cb_fieldy_as_textline_for_sitefield() As String
-        Throw New NotImplementedException("return_cb_fieldy_as_textline_for_sitefield")
     End Function
 
     Friend Sub calc_cluster_poz(a As Short, b As Short, idx As Integer)
@@ -84,10 +72,6 @@ Partial Class Form1
         Throw New NotImplementedException("clr_force_read_clone")
     End Sub
 
-    Friend Function edit_the_fieldy(field As Integer) As Boolean
-        Throw New NotImplementedException("edit_the_fieldy")
-    End Function
-
     Friend Sub load_prefs()
         Throw New NotImplementedException("load_prefs")
     End Sub
@@ -136,10 +120,6 @@ Partial Class Form1
     Friend Function make_rpa(x As Double, y As Double, radius As Double) As Short
         Throw New NotImplementedException("make_rpa")
     End Function
-
-    Friend Sub dsp_list_screenn()
-        Throw New NotImplementedException("dsp_list_screenn")
-    End Sub
 
 End Class
 
@@ -225,29 +205,6 @@ Partial Class map_settings
 
     Friend Sub extract_layers_from_a_mapset(packed As String)
         Throw New NotImplementedException("extract_layers_from_a_mapset")
-    End Sub
-
-End Class
-
-Partial Class axon
-    Friend Sub do_xyz_menu()
-        Throw New NotImplementedException("do_xyz_menu")
-    End Sub
-
-    Friend Sub dsp_xyz_list()
-        Throw New NotImplementedException("dsp_xyz_list")
-    End Sub
-
-    Friend Function return_cb_fieldy(idf As Integer) As String
-        Throw New NotImplementedException("return_cb_fieldy")
-    End Function
-
-    Friend Sub load_reset_xyz()
-        Throw New NotImplementedException("load_reset_xyz")
-    End Sub
-
-    Friend Sub do_sel_one_exit()
-        Throw New NotImplementedException("do_sel_one_exit")
     End Sub
 
 End Class
@@ -346,15 +303,6 @@ End Class
 
 Friend Class adv_mapsett
     Inherits Form
-End Class
-
-Friend Class axomedit
-    Inherits Form
-    Friend atb_tb As New TextBox
-    Friend New_kodee, Spec_chaz As Short
-    Friend Allow_nothingg, Allow_multiLine, Allow_dropdownn As Boolean
-    Friend Idf_index As Integer
-    Friend axiom_return_status As Integer
 End Class
 
 Friend Class comport

@@ -1,0 +1,148 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports System.Windows.Forms
+
+Public Class ListEditTests
+    ''' <summary>
+    ''' A four-field database (text, positive number, crown shape, table) with four records on the
+    ''' program's own Form1 (the module code draws on that instance); record 2 is disabled.
+    ''' </summary>
+    Private Shared Function db() As Form1
+        Dim f As Form1 = valviza.My.MyProject.Forms.Form1
+        klr_mapsett()
+        chk_field_arrayyy(9, True, 0)
+        Dim nam() As String = {"name", "h", "cs", "tab"}
+        Dim typ() As Short = {101, 106, 500, 557}
+        For i As Integer = 0 To 3
+            preset_blank_fields(i)
+            fields_namee(i) = nam(i)
+            fields_gridtitle(i) = nam(i).ToUpper
+            fields_edittitle(i) = nam(i)
+            fields_typk(i) = typ(i)
+            fields_grid_width(i) = 60
+        Next
+        fields_controldata(3) = "<T1~"
+        fields_count = 4
+        chk_array("data", 10, -1, True)
+        data(0) = "name#Oak~h#12~"
+        data(1) = "name#Ash~h#7~"
+        data(2) = "SVD#t~name#Elm~"
+        data(3) = "name#Yew~"
+        data_count = 4
+        current_index = 0
+        Return f
+    End Function
+
+    Private Shared Function pf(f As Form1, n As String) As Object
+        Return GetType(Form1).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+    End Function
+
+    <Fact>
+    Public Sub List_draws_rows_and_columns_the_mouse_code_reads()
+        Dim f As Form1 = db()
+        current_index = 1
+        hide_sbarzz = False
+        list_header_factorr = 1
+        f.dsp_list_screenn()
+        Assert.Equal(20, pf(f, "list_scrn_row_hgtt"))
+        Assert.Equal(CInt(Int((f.lpb.Height - 30 - 20) / 20)), pf(f, "list_scrn_row_tot"))
+        Assert.Equal(4, pf(f, "list_scrn_clm_toty"))
+        Dim x0 As Integer = pf(f, "first_column_width")
+        Dim bmp As Bitmap = f.lpb.Image
+        Assert.Equal(fld_scell_bg_col.ToArgb, bmp.GetPixel(x0 + 57, 50).ToArgb)
+        Assert.Equal(Color.LightGray.ToArgb, bmp.GetPixel(x0 + 57, 70).ToArgb)
+        ' A click on the second title selects that column, and the redraw shows it orange.
+        Dim ev As New MouseEventArgs(MouseButtons.Left, 1, x0 + 65, 10, 0)
+        ignore_dsp_map_edit_list = False
+        Try
+            GetType(Form1).GetMethod("npb_MouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.lpb, ev})
+            GetType(Form1).GetMethod("npb_MouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.lpb, ev})
+        Finally
+            ignore_dsp_map_edit_list = True
+        End Try
+        Assert.Equal(1, pf(f, "selected_grid_column"))
+        Assert.Equal(Color.Orange.ToArgb, CType(f.lpb.Image, Bitmap).GetPixel(x0 + 63, 3).ToArgb)
+    End Sub
+
+    <Fact>
+    Public Sub Text_field_is_stored_through_the_text_dialog_and_cancel_keeps_it()
+        Dim f As Form1 = db()
+        Using a As New DialogAnswerer(Function(w, t)
+                                          CType(w, axomedit).atb_tb.Text = "Beech"
+                                          CType(w, axomedit).ok_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(0))
+        End Using
+        Assert.Equal("name#Beech~h#12~", data(0))
+        Using a As New DialogAnswerer(Function(w, t)
+                                          CType(w, axomedit).atb_tb.Text = "Pine"
+                                          CType(w, axomedit).can_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.False(f.edit_the_fieldy(0))
+        End Using
+        Assert.Equal("name#Beech~h#12~", data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Number_field_is_stored_through_the_keypad()
+        Dim f As Form1 = db()
+        Using a As New DialogAnswerer(Function(w, t)
+                                          Dim ax As axon = CType(w, axon)
+                                          ax.Button14.PerformClick()
+                                          ax.Button33.PerformClick()
+                                          ax.Button28.PerformClick()
+                                          ax.ok_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(1))
+        End Using
+        Assert.Equal("name#Oak~h#15~", data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Table_and_crown_shape_fields_store_their_values()
+        Dim f As Form1 = db()
+        Using a As New DialogAnswerer(Function(w, t)
+                                          CType(w, axom_table).score_lab.Text = "7"
+                                          CType(w, axom_table).ok_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(3))
+        End Using
+        Using a As New DialogAnswerer(Function(w, t)
+                                          CType(w, axom_tree_shape).ima_3_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(2))
+        End Using
+        Assert.Equal("name#Oak~h#12~tab#&7^~cs#3~", data(0))
+    End Sub
+
+    <Fact>
+    Public Sub User_notes_are_kept_and_shown_again()
+        Dim f As Form1 = db()
+        f.notes_user_notes = ""
+        Using a As New DialogAnswerer(Function(w, t)
+                                          CType(w, axomedit).atb_tb.Text = "one" & vbCrLf & "two"
+                                          CType(w, axomedit).notes_cb.Checked = True
+                                          CType(w, axomedit).ok_but.PerformClick()
+                                          Return True
+                                      End Function)
+            f.ToolStripMenuItem13.PerformClick()
+        End Using
+        Assert.Equal("one^two", f.notes_user_notes)
+        Assert.True(f.notes_user_dispp)
+        Dim shown As String = ""
+        Using a As New DialogAnswerer(Function(w, t)
+                                          shown = CType(w, axomedit).atb_tb.Text
+                                          CType(w, axomedit).can_but.PerformClick()
+                                          Return True
+                                      End Function)
+            f.ToolStripMenuItem13.PerformClick()
+        End Using
+        Assert.Equal("one" & vbCrLf & "two", shown)
+        Assert.Equal("one^two", f.notes_user_notes)
+    End Sub
+End Class
