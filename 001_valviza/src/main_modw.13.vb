@@ -174,9 +174,8 @@ Partial Module main_modw
         Return False
     End Function
     ''' <summary>
-    ''' SB_repack_line must already be constructed, because it is cleared here without being
-    ''' created. Flags and non-zero or non-empty settings are written only when set, so absent
-    ''' entries reload as their defaults.
+    ''' Flags and non-zero or non-empty settings are written only when set, so absent entries
+    ''' reload as their defaults.
     ''' </summary>
     ''' <summary>
     ''' Inverse of repack_data_line: the SVD/SVK/SVM/SVX/SVI flags go into the unpack_svr_*

@@ -10,7 +10,7 @@ Partial Module main_modw
     Friend photoHOLDER_x() As Double
     Friend photoHOLDER_y() As Double
 
-    Friend unpack_cb_parent(5) As String
+    Friend unpack_cb_parent(0) As String
 
     Friend xyz_pick_count As Integer
     Friend xyz_pick_array(,) As Double
@@ -20,11 +20,11 @@ Partial Module main_modw
     Friend xyz_array(,) As Double
 
     Friend unpack_combo_count As Integer
-    Friend unpack_combo_data(5) As String
+    Friend unpack_combo_data(0) As String
 
     Friend unpack_cb_user_count As Integer
-    Friend unpack_cb_user_datar(5) As String
-    Friend unpack_cb_user_parent(5) As String
+    Friend unpack_cb_user_datar(0) As String
+    Friend unpack_cb_user_parent(0) As String
 
     Friend Sub modify_photo_data_file(ByVal Kont As Short)
         Dim counta As Integer

@@ -115,7 +115,7 @@ Partial Module main_modw
     End Sub
 
     Friend unpack_listval_countt As Integer
-    Friend unpack_listval(5) As String
+    Friend unpack_listval(0) As String
 
 
     Friend Annon_export_layer_namee As String

@@ -11,9 +11,9 @@ Partial Module main_modw
     Dim alt_in_rad As Double
     Dim dt_angle_rad As Double
     Friend unpack_cb_count As Integer
-    Friend unpack_cb_data(5) As String
-    Friend unpack_cb_id(5) As Short
-    Friend unpack_cb_pid(5) As Short
+    Friend unpack_cb_data(0) As String
+    Friend unpack_cb_id(0) As Short
+    Friend unpack_cb_pid(0) As Short
 
     ''' <summary>
     ''' All field arrays must keep the same upper bound, so a new field array needs a line here.

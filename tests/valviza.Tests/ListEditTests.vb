@@ -4,16 +4,16 @@ Imports System.Windows.Forms
 
 Public Class ListEditTests
     ''' <summary>
-    ''' A four-field database (text, positive number, crown shape, table) with four records on the
+    ''' A five-field database (text, positive number, crown shape, table, tick boxes) with four records on the
     ''' program's own Form1 (the module code draws on that instance); record 2 is disabled.
     ''' </summary>
     Private Shared Function db() As Form1
         Dim f As Form1 = valviza.My.MyProject.Forms.Form1
         klr_mapsett()
         chk_field_arrayyy(9, True, 0)
-        Dim nam() As String = {"name", "h", "cs", "tab"}
-        Dim typ() As Short = {101, 106, 500, 557}
-        For i As Integer = 0 To 3
+        Dim nam() As String = {"name", "h", "cs", "tab", "ticks"}
+        Dim typ() As Short = {101, 106, 500, 557, 120}
+        For i As Integer = 0 To 4
             preset_blank_fields(i)
             fields_namee(i) = nam(i)
             fields_gridtitle(i) = nam(i).ToUpper
@@ -22,9 +22,10 @@ Public Class ListEditTests
             fields_grid_width(i) = 60
         Next
         fields_controldata(3) = "<T1~"
-        fields_count = 4
+        fields_controldata(4) = "#Defects~#Pests~|Defects~^Cavity~|Defects~^Deadwood~|Pests~^Aphids~"
+        fields_count = 5
         chk_array("data", 10, -1, True)
-        data(0) = "name#Oak~h#12~"
+        data(0) = "name#Oak~h#12~ticks#Defects^Cavity~"
         data(1) = "name#Ash~h#7~"
         data(2) = "SVD#t~name#Elm~"
         data(3) = "name#Yew~"
@@ -46,7 +47,7 @@ Public Class ListEditTests
         f.dsp_list_screenn()
         Assert.Equal(20, pf(f, "list_scrn_row_hgtt"))
         Assert.Equal(CInt(Int((f.lpb.Height - 30 - 20) / 20)), pf(f, "list_scrn_row_tot"))
-        Assert.Equal(4, pf(f, "list_scrn_clm_toty"))
+        Assert.Equal(5, pf(f, "list_scrn_clm_toty"))
         Dim x0 As Integer = pf(f, "first_column_width")
         Dim bmp As Bitmap = f.lpb.Image
         Assert.Equal(fld_scell_bg_col.ToArgb, bmp.GetPixel(x0 + 57, 50).ToArgb)
@@ -74,7 +75,7 @@ Public Class ListEditTests
                                       End Function)
             Assert.True(f.edit_the_fieldy(0))
         End Using
-        Assert.Equal("name#Beech~h#12~", data(0))
+        Assert.Equal("name#Beech~h#12~ticks#Defects^Cavity~", data(0))
         Using a As New DialogAnswerer(Function(w, t)
                                           CType(w, axomedit).atb_tb.Text = "Pine"
                                           CType(w, axomedit).can_but.PerformClick()
@@ -82,7 +83,7 @@ Public Class ListEditTests
                                       End Function)
             Assert.False(f.edit_the_fieldy(0))
         End Using
-        Assert.Equal("name#Beech~h#12~", data(0))
+        Assert.Equal("name#Beech~h#12~ticks#Defects^Cavity~", data(0))
     End Sub
 
     <Fact>
@@ -98,7 +99,7 @@ Public Class ListEditTests
                                       End Function)
             Assert.True(f.edit_the_fieldy(1))
         End Using
-        Assert.Equal("name#Oak~h#15~", data(0))
+        Assert.Equal("name#Oak~h#15~ticks#Defects^Cavity~", data(0))
     End Sub
 
     <Fact>
@@ -117,7 +118,22 @@ Public Class ListEditTests
                                       End Function)
             Assert.True(f.edit_the_fieldy(2))
         End Using
-        Assert.Equal("name#Oak~h#12~tab#&7^~cs#3~", data(0))
+        Assert.Equal("name#Oak~h#12~ticks#Defects^Cavity~tab#&7^~cs#3~", data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Tick_box_field_keeps_one_entry_per_ticked_box()
+        Dim f As Form1 = db()
+        Using a As New DialogAnswerer(Function(w, t)
+                                          cb_controll(0).Checked = False
+                                          cb_controll(1).Checked = True
+                                          cb_controll(2).Checked = True
+                                          CType(w, axon).okbut.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(4))
+        End Using
+        Assert.Equal("name#Oak~h#12~ticks#Defects^Deadwood~ticks#Pests^Aphids~", data(0))
     End Sub
 
     <Fact>
