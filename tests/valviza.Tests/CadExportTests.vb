@@ -47,6 +47,8 @@ Public Class CadExportTests
         photoHOLDER_count = 1 : photoHOLDER_photo_id(0) = 9 : photoHOLDER_x(0) = 40 : photoHOLDER_y(0) = 40
         photo_layer_name = "PHOTOS" : photo_export_acii = "3" : photo_export_lw = "default"
         install_script_layerz = 0
+        ' The dialog starts from these preferences, which other tests' runs may have changed.
+        mtextt_flagg = False : spline_flagg = False : symOL_flagg = False : osnap_flag = False : smult_flaga = False : rpa_flag = False
     End Sub
 
     ''' <summary>Shows the dialog, sets its options as a user would and presses a button.</summary>

@@ -29,12 +29,17 @@ Friend NotInheritable Class DialogAnswerer
     End Function
 
     Private Sub tick(sender As Object, e As EventArgs)
+        ' A form that has closed may be shown again (the program reuses some dialogs).
+        answered.RemoveWhere(Function(x) x.IsDisposed OrElse Not x.Visible)
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f) Then
                 answered.Add(f)
                 Dim txt = TextOf(f)
                 Seen.Add(f.GetType().Name & ": " & f.Text & ": " & txt)
-                If answer Is Nothing OrElse Not answer(f, txt) Then f.DialogResult = DialogResult.OK
+                ' Answered after this tick returns, so a box the answer opens is answered too.
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    If answer Is Nothing OrElse Not answer(f, txt) Then f.DialogResult = DialogResult.OK
+                                                End Sub))
                 Exit For
             End If
         Next
