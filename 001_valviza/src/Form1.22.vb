@@ -143,6 +143,13 @@ Partial Friend Class Form1
                 End If
             End If
 
+            ' In the placeholder direction modes the press starts the drag that the release ends
+            ' (8804 after placing, 8806 when rotating).
+            If (8803 = map_mode) Or (8805 = map_mode) Then
+                map_mode += 1
+                Exit Sub
+            End If
+
             If (8880 = map_mode) Then
                 If (resize_rect_stat = True) Then
                     If (resize_rect_x.Contains(event_x, event_y)) Then

@@ -412,6 +412,205 @@ Partial Friend Class Form1
         disp_screens(False, False, True)
     End Sub
 
+    Private Sub PhotoMenuToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PhotoMenuToolStripMenuItem.Click
+        toggle_photo_menu()
+    End Sub
+
+    Private Sub Button40_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles Button40.Click
+        ' The click plots a new placeholder (8813), then its direction is set (8803).
+        map_mode = 8813
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ph_plot_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ph_plot_but.Click
+        If photoHOLDER_current < 0 Then Exit Sub
+        map_mode = 8808
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ph_rot_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ph_rot_but.Click
+        If photoHOLDER_current < 0 Then Exit Sub
+        map_mode = 8805
+        set_snap_on()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ph_cam_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ph_cam_but.Click
+        open_photo_selector()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub ph_del_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ph_del_but.Click
+        If photoHOLDER_current < 0 Then Exit Sub
+        If do_yesno_box("delete_one", "") = False Then Exit Sub
+        Dim i As Integer
+        For i = photoHOLDER_current To photoHOLDER_count - 2
+            photoHOLDER_photo_id(i) = photoHOLDER_photo_id(i + 1)
+            photoHOLDER_x(i) = photoHOLDER_x(i + 1)
+            photoHOLDER_y(i) = photoHOLDER_y(i + 1)
+            photoHOLDER_rot(i) = photoHOLDER_rot(i + 1)
+        Next
+        photoHOLDER_count -= 1
+        photoHOLDER_current = -1
+        changez_database = True
+        set_data_map_limitz()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button39_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles Button39.Click
+        If photoHOLDER_count = 0 Then Exit Sub
+        ' Steps to the next placeholder and wraps to the first.
+        If photoHOLDER_current >= photoHOLDER_count - 1 Then photoHOLDER_current = -1
+        photoHOLDER_current += 1
+        map_mode = 0
+        set_snap_off()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button38_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles Button38.Click
+        If photoHOLDER_count = 0 Then Exit Sub
+        ' Steps to the previous placeholder and wraps to the last.
+        If photoHOLDER_current <= 0 Then photoHOLDER_current = photoHOLDER_count
+        photoHOLDER_current -= 1
+        map_mode = 0
+        set_snap_off()
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button28_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button28.Click
+        ' The preview keeps to the 150 to 600 sizes that clicking it cycles through.
+        If zoom_photo_rect.Width > 150 Then zoom_photo_rect.Width -= 150 : zoom_photo_rect.Height -= 150
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button32_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button32.Click
+        If zoom_photo_rect.Width < 600 Then zoom_photo_rect.Width += 150 : zoom_photo_rect.Height += 150
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Button30_Click_1(ByVal sender As Object, ByVal e As EventArgs) Handles Button30.Click
+        reset_map_interface(True, True, True, True, True)
+        disp_screens(False, False, True)
+    End Sub
+
+    Private Sub Label18_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Label18.Click
+        helpme("photo_menu")
+    End Sub
+
+    ''' <summary>
+    ''' Map mode 8804 and "Select Photo": the current placeholder shows a photo chosen from the
+    ''' photo folder. Cancel leaves it as it was.
+    ''' </summary>
+    Friend Sub open_photo_selector()
+        If photoHOLDER_current < 0 Then Exit Sub
+        Dim ids As List(Of Integer) = pick_photoss("Select Photo", False)
+        If ids.Count = 0 Then Exit Sub
+        photoHOLDER_photo_id(photoHOLDER_current) = ids(0)
+        changez_database = True
+    End Sub
+
+    ''' <summary>
+    ''' Chooses image files in the photo folder (asking for the folder first when there is none)
+    ''' and returns their photo list ids, adding files not listed yet. A file from elsewhere is
+    ''' copied into the folder first, since the list keeps names within it.
+    ''' </summary>
+    Private Function pick_photoss(ByVal tit As String, ByVal multi As Boolean) As List(Of Integer)
+        Dim ids As New List(Of Integer)
+        If photo_Mainpath = "" OrElse Not IO.Directory.Exists(photo_Mainpath) Then set_photo_folderr()
+        If photo_Mainpath = "" OrElse Not IO.Directory.Exists(photo_Mainpath) Then Return ids
+        ofd.Title = tit
+        ofd.Filter = "BMP,GIF,JPG,PNG,TIF Files [*.*]|*.*"
+        ofd.InitialDirectory = photo_Mainpath
+        ofd.FileName = ""
+        ofd.Multiselect = multi
+        Dim okk As Boolean = (ofd.ShowDialog = DialogResult.OK)
+        ofd.Multiselect = False
+        If Not okk Then Return ids
+        For Each fl As String In ofd.FileNames
+            tp = IO.Path.Combine(photo_Mainpath, IO.Path.GetFileName(fl))
+            If Not IO.File.Exists(tp) Then IO.File.Copy(fl, tp)
+            Dim pid As Integer = add_photo_to_listt(IO.Path.GetFileName(fl))
+            If pid >= 0 Then ids.Add(pid)
+        Next
+        Return ids
+    End Function
+
+    ''' <summary>
+    ''' Photographs: sets the database's photo folder, kept in its q line. A folder that has gone
+    ''' missing is browsed for again (or left); otherwise photo_path_form chooses it. Images
+    ''' already in the chosen folder are added to the photo list, kept, or erased, and the folder's
+    ''' file list is rewritten to System\photo_log.axr.
+    ''' </summary>
+    Friend Sub set_photo_folderr()
+        Dim cf As choice_form
+        If photo_Mainpath <> "" And Not IO.Directory.Exists(photo_Mainpath) Then
+            cf = New choice_form
+            cf.choice_control = 1
+            cf.foldi = photo_Mainpath
+            cf.ShowDialog()
+            If cf.ret_statt <> 1 Then Exit Sub
+            fbd.Description = "Set Database Photograph Folder."
+            fbd.SelectedPath = ""
+            If fbd.ShowDialog = DialogResult.Cancel Then Exit Sub
+            photo_Mainpath = fbd.SelectedPath
+        Else
+            Dim pf As New photo_path_form
+            pf.ShowDialog()
+            If pf.ret_stat = False Then Exit Sub
+            photo_Mainpath = pf.temp_path
+        End If
+        changez_database = True
+
+        Dim imz As New List(Of String)
+        For Each fl As String In IO.Directory.GetFiles(photo_Mainpath)
+            If IO.Path.GetExtension(fl).ToUpper <> ".AIT" Then If check_image_is_valid_file(fl) Then imz.Add(fl)
+        Next
+        If imz.Count <> 0 Then
+            cf = New choice_form
+            cf.choice_control = 0
+            cf.foldi = photo_Mainpath
+            cf.kounti = imz.Count
+            cf.ShowDialog()
+            If cf.ret_statt = 1 Then
+                For Each fl As String In imz
+                    add_photo_to_listt(IO.Path.GetFileName(fl))
+                Next
+            End If
+            If cf.ret_statt = 3 Then
+                If do_yesno_box("photo1") Then
+                    For Each fl As String In imz
+                        IO.File.Delete(fl)
+                        If IO.File.Exists(fl & ".ait") Then IO.File.Delete(fl & ".ait")
+                    Next
+                End If
+            End If
+        End If
+        create_photo_folder_list(False)
+    End Sub
+
+    Private Sub ToolStripMenuItem18_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem18.Click
+        set_photo_folderr()
+    End Sub
+
+    ''' <summary>
+    ''' Adds images from the photo folder to the current record's photo ids (SVI), once each.
+    ''' </summary>
+    Private Sub add_image_edit_but_Click(ByVal sender As Object, ByVal e As EventArgs) Handles add_image_edit_but.Click
+        If current_index < 0 Or data_count = 0 Then Exit Sub
+        For Each pid As Integer In pick_photoss("Add Images", True)
+            ' Asked only to report, the check leaves the record's id list unpacked.
+            If delete_ima_in_tree_list(0, pid, current_index) = False Then
+                unpack_svr_ima_NOT_FIELDS = repack_list_strings("|", CStr(pid))
+                data(current_index) = repack_data_line()
+            End If
+        Next
+        changez_database = True
+        edit_changes_mada = True
+        disp_screens(False, True, False)
+    End Sub
+
     Private Sub Label34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label34.Click
         map_mode = 9813
         set_snap_on()

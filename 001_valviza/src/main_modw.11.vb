@@ -540,6 +540,37 @@ Partial Module main_modw
         Catch
         End Try
     End Sub
+    ''' <summary>
+    ''' Returns the photo list id of fname, a file in photo_Mainpath. A file not listed yet is
+    ''' added with the next free id, its name as tag and a thumbnail beside it (fname & ".ait", a
+    ''' JPEG that photo_log.axr leaves out). -1 when the file is not a valid image.
+    ''' </summary>
+    Friend Function add_photo_to_listt(ByVal fname As String) As Integer
+        Dim k As Integer
+        For k = 0 To photo_countt - 1
+            If photo_pathh(k) = fname Then Return photo_id(k)
+        Next
+        Dim fulp As String = IO.Path.Combine(photo_Mainpath, fname)
+        If check_image_is_valid_file(fulp) = False Then Return -1
+        chk_array("photo", 5, 1, False)
+        photo_id(photo_countt) = 0
+        For k = 0 To photo_countt - 1
+            If photo_id(k) >= photo_id(photo_countt) Then photo_id(photo_countt) = photo_id(k) + 1
+        Next
+        photo_pathh(photo_countt) = fname
+        photo_Thpath(photo_countt) = fname & ".ait"
+        photo_tag(photo_countt) = IO.Path.GetFileNameWithoutExtension(fname)
+        photo_desc(photo_countt) = ""
+        ' The thumbnail fits 250 x 250, the largest tile the edit screen draws.
+        Using bm As New Bitmap(fulp)
+            Dim r As Rectangle = get_targ_rect(0, 0, bm.Width, bm.Height, 250, 250)
+            Using th As New Bitmap(bm, r.Width, r.Height)
+                th.Save(IO.Path.Combine(photo_Mainpath, photo_Thpath(photo_countt)), Imaging.ImageFormat.Jpeg)
+            End Using
+        End Using
+        photo_countt += 1
+        Return photo_id(photo_countt - 1)
+    End Function
 
 
     ''' <summary>

@@ -129,10 +129,6 @@ Partial Class Form1
         Throw New NotImplementedException("save_true_template")
     End Function
 
-    Friend Sub open_photo_selector()
-        Throw New NotImplementedException("open_photo_selector")
-    End Sub
-
     Friend Function make_rpa(x As Double, y As Double, radius As Double) As Short
         Throw New NotImplementedException("make_rpa")
     End Function
