@@ -428,6 +428,13 @@ Partial Friend Class Form1
         process_aiomclickk(e.ClickedItem.Text)
     End Sub
 
+    Private Sub axon_strip_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles axon_strip.Opening
+        ' The field's present value (jolak) stands out in bold.
+        For Each itm As ToolStripItem In axon_strip.Items
+            itm.Font = New Font(axon_strip.Font, If(itm.Text = jolak, FontStyle.Bold, FontStyle.Regular))
+        Next
+    End Sub
+
     Friend Sub process_aiomclickk(ByVal ipo As String)
         ' A negative index means no field is targeted. The index is reset after a completed click
         ' so the next click cannot write to a stale field.
