@@ -227,7 +227,7 @@ Partial Module main_modw
     ''' </summary>
     Friend Function screen_field(avoid_table As Boolean, avoid_var As Boolean, avoid_xyz As Boolean, avoid_frm As Boolean, avoid_cb As Boolean, avoid_dt As Boolean, fidx As Integer) As Boolean
         If avoid_xyz = True And fields_typk(fidx) = 100 Then Return False
-        If avoid_frm = True And fields_typk(fidx) = 202 Then Return False
+        If avoid_frm = True And fields_typk(fidx) = 200 Then Return False
         If avoid_frm = True And fields_typk(fidx) = 202 Then Return False
         If avoid_var = True And fields_typk(fidx) = 555 Then Return False
         If avoid_table = True And fields_typk(fidx) = 557 Then Return False

@@ -200,4 +200,14 @@ Public Class ColumnOpsTests
             Assert.Equal("b~a~c~", main_modw.fields_controldata(3))
         End Using
     End Sub
+    <Fact>
+    Public Sub Column_targets_leave_out_formula_variable_table_xyz_tick_and_date_fields()
+        main_modw.chk_field_arrayyy(9, True, 0)
+        Dim typs() As Short = {100, 200, 202, 555, 557, 120, 300, 101, 105}
+        For i = 0 To typs.Length - 1
+            main_modw.fields_typk(i) = typs(i)
+        Next
+        Dim offered = Enumerable.Range(0, typs.Length).Where(Function(i) main_modw.screen_field(True, True, True, True, True, True, i)).Select(Function(i) typs(i))
+        Assert.Equal(New Short() {101, 105}, offered.ToArray())
+    End Sub
 End Class
