@@ -38,6 +38,7 @@ Friend NotInheritable Class DialogAnswerer
                 Seen.Add(f.GetType().Name & ": " & f.Text & ": " & txt)
                 ' Answered after this tick returns, so a box the answer opens is answered too.
                 f.BeginInvoke(New MethodInvoker(Sub()
+                                                    If f.IsDisposed OrElse Not f.Visible Then Return
                                                     If answer Is Nothing OrElse Not answer(f, txt) Then f.DialogResult = DialogResult.OK
                                                 End Sub))
                 Exit For
