@@ -197,10 +197,11 @@ Partial Class Form1
         zoom_gps_rect.Width = 80
         zoom_gps_rect.Height = 80
 
+        ' Half the target's size, so the magnifier shows the area under the pointer at twice its size.
         zoom_sorse_rect.X = 0
         zoom_sorse_rect.Y = 0
-        zoom_sorse_rect.Width = 160
-        zoom_sorse_rect.Height = 160
+        zoom_sorse_rect.Width = 80
+        zoom_sorse_rect.Height = 80
 
         setup()
 
@@ -437,6 +438,15 @@ Partial Class Form1
         End If
 
         set_snap_mode_button_CE_gridd()
+    End Sub
+
+    ''' <summary>
+    ''' The user is asked before the program closes, and No keeps it open. A close from Form1_Load
+    ''' (no work folder) is not asked.
+    ''' </summary>
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
+        If doing_form_load Then Exit Sub
+        If Not do_yesno_box("close") Then e.Cancel = True
     End Sub
 
     Private Sub do_ex_mess(ByVal ett As Exception, ByVal kode As Short)

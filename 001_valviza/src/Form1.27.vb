@@ -245,6 +245,7 @@ Partial Friend Class Form1
                 ' only the first pane's size is set.
                 main_1_pana.Dock = new_dock_a
                 mp1_split.Dock = new_dock_a
+                mp1_split.Size = New Size(13, 13) ' Mono keeps the old size when the dock changes
                 main_2_pana.Dock = Windows.Forms.DockStyle.Fill
 
                 ' The first pane keeps between 15 and 85 percent, leaving the second pane at least
@@ -381,8 +382,10 @@ Partial Friend Class Form1
                 ' Only main_3_pana fills; the rest dock to the same edge in z-order.
                 main_1_pana.Dock = new_dock_a
                 mp1_split.Dock = new_dock_a
+                mp1_split.Size = New Size(13, 13)
                 main_2_pana.Dock = new_dock_a
                 mp2_split.Dock = new_dock_a
+                mp2_split.Size = New Size(13, 13)
                 main_3_pana.Dock = Windows.Forms.DockStyle.Fill
 
                 ' Docking is laid out from the back of the z-order forward, so sending main_1_pana

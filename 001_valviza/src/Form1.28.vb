@@ -503,7 +503,7 @@ block_err:
         Else
 
             Dim iData As IDataObject = Clipboard.GetDataObject()
-            If iData.GetDataPresent(GetType(System.Drawing.Bitmap)) Then 'okay
+            If iData IsNot Nothing AndAlso iData.GetDataPresent(GetType(System.Drawing.Bitmap)) Then 'okay
 
                 If map_bitmap IsNot Nothing Then map_bitmap.Dispose()
                 map_bitmap = CType(iData.GetData(GetType(System.Drawing.Bitmap)), Bitmap)
@@ -663,9 +663,9 @@ block_err:
             map_bitmap = bmp
             hide_image = False
             map_bitmap_path(map_bitmapp_total) = png
-            map_bitmap_x(map_bitmapp_total) = min_x * map_units_factor
-            ' Y is stored negated, as for a loaded image: the top edge is the highest y.
-            map_bitmap_y(map_bitmapp_total) = max_y * map_units_factor * -1
+            ' Placed by its centre, y not negated, as for a loaded image.
+            map_bitmap_x(map_bitmapp_total) = (min_x + max_x) / 2 * map_units_factor
+            map_bitmap_y(map_bitmapp_total) = (min_y + max_y) / 2 * map_units_factor
             map_bitmap_bp_x(map_bitmapp_total) = map_bitmap_x(map_bitmapp_total)
             map_bitmap_bp_y(map_bitmapp_total) = map_bitmap_y(map_bitmapp_total)
             map_bitmap_scale_x(map_bitmapp_total) = pix * map_units_factor
@@ -684,9 +684,17 @@ block_err:
         End Try
     End Function
 
+    ''' <summary>
+    ''' An empty clipboard gives no data object, and reading one can fail (Mono's X11 clipboard):
+    ''' both count as no bitmap.
+    ''' </summary>
     Private Function is_clipboard_a_bitmap() As Boolean
-        Dim iData As IDataObject = Clipboard.GetDataObject()
-        Return iData.GetDataPresent(GetType(System.Drawing.Bitmap))
+        Try
+            Dim iData As IDataObject = Clipboard.GetDataObject()
+            Return iData IsNot Nothing AndAlso iData.GetDataPresent(GetType(System.Drawing.Bitmap))
+        Catch
+            Return False
+        End Try
     End Function
 
 

@@ -11,11 +11,12 @@ Partial Class Form1
     ''' Draws the record list into lpb: a header of grid titles (list_header_factorr rows high), a
     ''' first column with the row header text (field 0, or fields 0 and 1), then the fields from
     ''' clm_field_master on, one row per record from row_line_masterr on, and the scroll bars unless
-    ''' hide_sbarzz. It sets the row height, rows on screen, column count, first column width and
-    ''' slider rectangles that the mouse code reads.
+    ''' hide_sbarzz; the list tool bar is hidden with hide_listTBAR. It sets the row height, rows on
+    ''' screen, column count, first column width and slider rectangles that the mouse code reads.
     ''' </summary>
     Friend Sub dsp_list_screenn()
         If ignore_dsp_list_screen Then Exit Sub
+        lpb_menu_pana.Visible = Not hide_listTBAR
         DLS_LIST_SCR_W = lpb.Width
         DLS_LIST_SCR_H = lpb.Height
         If DLS_LIST_SCR_W <= 10 Or DLS_LIST_SCR_H <= 10 Then Exit Sub
@@ -1340,6 +1341,12 @@ dls_done:
                 fat.ShowDialog()
                 If fat.axiom_return_status < 0 Then Return False
                 nu = fat.org_user_data
+            Case 559
+                ' A colour is kept as its ARGB value, picked in the program's colour picker.
+                Dim colab As New Label
+                If org <> "" Then colab.BackColor = Color.FromArgb(CInt(Val(org)))
+                If Not sikkk(True, colab, colab) Then Return False
+                nu = CStr(colab.BackColor.ToArgb)
             Case Else
                 ' Worked-out types (200, 201, 202, 555) are not typed in.
                 Return False

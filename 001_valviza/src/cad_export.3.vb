@@ -120,7 +120,7 @@ Partial Class cad_export
         Dim acis As New List(Of Integer)
         Dim xs As New List(Of Double)
         Dim ys As New List(Of Double)
-        Dim cmd, nam, cur, txt As String
+        Dim cmd, nam, cur, txt, jus As String
         Dim hgt, wid, rot As Double
         Dim aci As Integer
         Dim bx As Double = Double.NaN
@@ -189,22 +189,25 @@ Partial Class cad_export
                     End If
                 ElseIf cmd = "text" Then
                     cmd = scr_next()
-                    If cmd.ToLower = "j" Then scr_next() : cmd = scr_next()
+                    jus = ""
+                    If cmd.ToLower = "j" Then jus = scr_next() : cmd = scr_next()
                     scr_point(cmd)
                     hgt = Val(scr_next())
                     rot = Val(scr_next())
                     txt = scr_next()
-                    If pas = 1 Then dxf_text(cur, xx1, yy1, hgt, rot, txt)
+                    If pas = 1 Then dxf_text(cur, xx1, yy1, hgt, rot, txt, jus)
                 ElseIf cmd = "-mtext" Then
                     scr_point(scr_next())
                     hgt = 1
                     wid = 0
+                    jus = ""
                     Do
                         cmd = scr_next()
                         Select Case cmd.ToLower
                             Case "h" : hgt = Val(scr_next())
                             Case "w" : wid = Val(scr_next())
-                            Case "j", "c", "r", "l", "s" : scr_next()
+                            Case "j" : jus = scr_next()
+                            Case "c", "r", "l", "s" : scr_next()
                             Case Else : Exit Do
                         End Select
                     Loop
@@ -214,7 +217,7 @@ Partial Class cad_export
                         If cmd = "" Then Exit Do
                         txt &= "\P" & cmd
                     Loop
-                    If pas = 1 Then dxf_mtext(cur, xx1, yy1, hgt, wid, txt, Form1.mtextb_flagg)
+                    If pas = 1 Then dxf_mtext(cur, xx1, yy1, hgt, wid, txt, Form1.mtextb_flagg, jus)
                 End If
             Loop
         Next

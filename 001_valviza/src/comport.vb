@@ -50,7 +50,7 @@ Friend Class comport
     ''' returns True; one without a fix sets status -1. Any other line changes nothing.
     ''' </summary>
     Friend Function read_nmea_line(ByVal lin As String) As Boolean
-        lin = Trim(lin)
+        lin = lin.Trim()
         If Not (lin.StartsWith("$GPGGA,") Or lin.StartsWith("$GNGGA,")) Then Return False
         Dim star As Integer = lin.IndexOf("*"c)
         If star > 0 Then

@@ -41,8 +41,9 @@ Class export_summary
         Form1.sfd.FileName = ""
         Form1.sfd.Filter = "Text Files (*.txt)|*.txt"
         If Form1.sfd.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        Dim txt As String = build_text_summaryy(get_checked_fieldz(), zero_cb.Checked)
         If Not create_sw(Form1.sfd.FileName) Then Exit Sub
-        sw.Write(build_text_summaryy(get_checked_fieldz(), zero_cb.Checked))
+        sw.Write(txt)
         sw.Close()
         MsgBox("File Saved")
     End Sub

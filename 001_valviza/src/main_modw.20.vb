@@ -76,22 +76,39 @@ Partial Module main_modw
     End Sub
 
     ''' <summary>
-    ''' A TEXT holds one line, so line breaks become spaces.
+    ''' A script justification "tl" .. "br" (top, middle, bottom; left, centre, right) as the
+    ''' MTEXT attachment point 1 .. 9; anything else as 1, top left.
     ''' </summary>
-    Friend Sub dxf_text(ByVal laya As String, ByVal x As Double, ByVal y As Double, ByVal hgt As Double, ByVal rot As Double, ByVal txt As String)
+    Private Function dxf_just(ByVal just As String) As Integer
+        Dim r As Integer = "tmb".IndexOf(Left(just.ToLower & " ", 1))
+        Dim c As Integer = "lcr".IndexOf(Mid(just.ToLower & "  ", 2, 1))
+        If just.Length <> 2 Or r < 0 Or c < 0 Then Return 1
+        Return r * 3 + c + 1
+    End Function
+
+    ''' <summary>
+    ''' A TEXT holds one line, so line breaks become spaces. A justification ("mc" ...) puts the
+    ''' text's alignment point, not its baseline start, at (x, y).
+    ''' </summary>
+    Friend Sub dxf_text(ByVal laya As String, ByVal x As Double, ByVal y As Double, ByVal hgt As Double, ByVal rot As Double, ByVal txt As String, Optional ByVal just As String = "")
+        Dim a As Integer = dxf_just(just) - 1
         dxf_ent("TEXT", laya, "AcDbText", x, y)
         dxf_w(40, dxf_num(hgt))
         dxf_w(1, Replace(Replace(Replace(txt & "", vbCrLf, " "), vbCr, " "), vbLf, " "))
-        dxf_w(50, dxf_num(rot)) : dxf_w(100, "AcDbText")
+        dxf_w(50, dxf_num(rot))
+        If just <> "" Then dxf_w(72, a Mod 3) : dxf_w(11, dxf_num(x)) : dxf_w(21, dxf_num(y)) : dxf_w(31, "0")
+        dxf_w(100, "AcDbText")
+        If just <> "" Then dxf_w(73, 3 - a \ 3)
     End Sub
 
     ''' <summary>
-    ''' Text of several lines (split by "\P") hanging from its top left corner at (x, y), wid wide;
-    ''' back masks what lies behind it with the drawing's background colour.
+    ''' Text of several lines (split by "\P") attached at (x, y) by its justification (top left
+    ''' when none is given), wid wide; back masks what lies behind it with the drawing's
+    ''' background colour.
     ''' </summary>
-    Friend Sub dxf_mtext(ByVal laya As String, ByVal x As Double, ByVal y As Double, ByVal hgt As Double, ByVal wid As Double, ByVal txt As String, ByVal back As Boolean)
+    Friend Sub dxf_mtext(ByVal laya As String, ByVal x As Double, ByVal y As Double, ByVal hgt As Double, ByVal wid As Double, ByVal txt As String, ByVal back As Boolean, Optional ByVal just As String = "")
         dxf_ent("MTEXT", laya, "AcDbMText", x, y)
-        dxf_w(40, dxf_num(hgt)) : dxf_w(41, dxf_num(wid)) : dxf_w(71, "1") : dxf_w(1, txt)
+        dxf_w(40, dxf_num(hgt)) : dxf_w(41, dxf_num(wid)) : dxf_w(71, dxf_just(just)) : dxf_w(1, txt)
         If back Then dxf_w(90, "2") : dxf_w(45, "1.5")
     End Sub
 
@@ -102,7 +119,7 @@ Partial Module main_modw
 
     ''' <summary>
     ''' Writes the loaded map as a DXF: its layers, then each line, polyline (splines and solids as
-    ''' polylines), circle (a donut as its two circles), arc and text. The map holds y negated, so
+    ''' polylines), circle (a donut as its two circles), arc, point and text. The map holds y negated, so
     ''' it is turned back here. False when there is no map or the file cannot be created.
     ''' </summary>
     Friend Function save_map_as_dxf(ByVal pth As String) As Boolean
@@ -134,6 +151,8 @@ Partial Module main_modw
                     If lipkode(i) = 15 AndAlso lipod_xy_stak(1, b) > 0 Then dxf_circle(la, lipod_xy_stak(0, b + 1), -lipod_xy_stak(1, b + 1), lipod_xy_stak(1, b))
                 Case 77
                     dxf_arc(la, lipod_xy_stak(0, b + 2), -lipod_xy_stak(1, b + 2), lipod_xy_stak(0, b), lipod_xy_stak(0, b + 1), lipod_xy_stak(1, b + 1))
+                Case 30
+                    dxf_ent("POINT", la, "AcDbPoint", lipod_xy_stak(0, b), -lipod_xy_stak(1, b))
                 Case 63
                     dxf_text(la, lipod_xy_stak(0, b + 2), -lipod_xy_stak(1, b + 2), lipod_xy_stak(0, b), lipod_xy_stak(1, b), lipod_texti(CInt(lipod_xy_stak(0, b + 1))))
             End Select

@@ -605,7 +605,7 @@ Partial Module main_modw
     Friend sort_array_Psing(,) As Single
     Friend sort_array_Ssing() As Single
     Friend sort_xy_array(,) As Double
-    Friend valers_xy(,) As Double
+    Friend valers_xy(3, 0) As Double
     Friend xy_drawstakk(1, 0) As Double
     Friend xyz_read_diam(0) As Double
     Friend Nincursion_ang_diff(0) As Single

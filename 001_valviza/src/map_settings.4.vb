@@ -50,9 +50,16 @@ Partial Class map_settings
     End Sub
 
     Private Sub Button5_Click_1(sender As System.Object, e As System.EventArgs) Handles L_imp_but.Click
-        Dim clip_data As IDataObject = Clipboard.GetDataObject()
+        Dim clip_data As IDataObject
+        Try
+            clip_data = Clipboard.GetDataObject()
+        Catch
+            ' A clipboard that can not be read (another program holds it) has none of the
+            ' program's text.
+            clip_data = New DataObject(DataFormats.Text, "")
+        End Try
         ' Without text on the clipboard the import stops before any prompt.
-        If Not (clip_data.GetDataPresent(DataFormats.Text)) Then
+        If clip_data Is Nothing OrElse Not (clip_data.GetDataPresent(DataFormats.Text)) Then
             do_a_message(4, 1, "", True)
             Exit Sub
         End If
@@ -671,15 +678,15 @@ Partial Class map_settings
     ''' <summary>
     ''' The text of a Text Line function is a rule of up to five sections per line (field names
     ''' and the separators between them). It is edited one line per text line, sections split by
-    ''' "|".
+    ''' "\", which the text check (13) accepts.
     ''' </summary>
     Private Sub set_text_but_Click(sender As Object, e As EventArgs) Handles set_text_but.Click
-        Dim stk As String = d4_cb.Text.Replace("ÁÓ", vbCrLf).Replace("Á", "|")
-        stk = edit_a_stringy(False, -1, stk, "Set Text (sections split by |)", 13, True, True)
+        Dim stk As String = d4_cb.Text.Replace("ÁÓ", vbCrLf).Replace("Á", "\")
+        stk = edit_a_stringy(False, -1, stk, "Set Text (sections split by \)", 13, True, True)
         If stk = "<#<cancel>#>" Then Exit Sub
         Dim rr As String = ""
         For Each ln As String In Split(stk.Replace(vbCr, ""), vbLf)
-            If Trim(ln) <> "" Then rr = rr & ln.Replace("|", "Á") & "ÁÓ"
+            If Trim(ln) <> "" Then rr = rr & ln.Replace("\", "Á") & "ÁÓ"
         Next
         d4_cb.Text = rr
     End Sub

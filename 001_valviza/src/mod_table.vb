@@ -434,7 +434,7 @@ Partial Public Class mod_table
     End Sub
 
     Private Sub sr_but_Click(sender As Object, e As EventArgs) Handles sr_but.Click
-        Dim rul As String = do_TABLE_edit_screen(0, False, zaxa_ruler, "Enter Result Rules")
+        Dim rul As String = do_TABLE_edit_screen(-1, False, zaxa_ruler, "Enter Result Rules")
         If rul = "TeXtAbOrTeD" Then Return
         rul = rul.Replace(vbCr, "").Replace(vbLf, "")
         If rul.Contains("~") Then MsgBox("The ~ character is not permitted.", MsgBoxStyle.Critical) : Return

@@ -98,7 +98,7 @@ Module table_template_mod
                                     ' File names use the zero-based record index, while text
                                     ' export numbers rows from 1. Example: field title "Survey",
                                     ' table "Oak", first record gives "Survey_Oak_0.png".
-                                    If export_flop_as_imagea(pathORfilename & "\" & fields_gridtitle(i) & "_" & fname & "_" & cno & ".png", fields_namee(i), fname, haba, 800, lodo) < 0 Then
+                                    If export_flop_as_imagea(IO.Path.Combine(pathORfilename, fields_gridtitle(i) & "_" & fname & "_" & cno & ".png"), fields_namee(i), fname, haba, 800, lodo) < 0 Then
                                         n_im += 1
                                     Else
                                         m_im += 1
@@ -220,7 +220,7 @@ Module table_template_mod
         Try
 
             Dim bmp As New Bitmap(flop.Width, flop.Height)
-            flop.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            draw_to_bitmapp(flop, bmp, 0, 0)
 
 
             If filenamea = "" Then
@@ -242,6 +242,22 @@ Module table_template_mod
         Return fq
 
     End Function
+
+    ''' <summary>
+    ''' Mono's DrawToBitmap paints the control alone, without its children or its border, so each
+    ''' child is drawn in turn at its offset within the top control and the cell borders are added.
+    ''' </summary>
+    Private Sub draw_to_bitmapp(c As Control, bmp As Bitmap, x As Integer, y As Integer)
+        c.DrawToBitmap(bmp, New Rectangle(x, y, c.Width, c.Height))
+        If TypeOf c Is Label AndAlso CType(c, Label).BorderStyle = BorderStyle.FixedSingle Then
+            Using g As Graphics = Graphics.FromImage(bmp)
+                ControlPaint.DrawBorder(g, New Rectangle(x, y, c.Width, c.Height), SystemColors.WindowFrame, ButtonBorderStyle.Solid)
+            End Using
+        End If
+        For Each k As Control In c.Controls
+            draw_to_bitmapp(k, bmp, x + k.Left, y + k.Top)
+        Next
+    End Sub
 
     Private Function get_image_lab(tux As String) As Label
         Dim label_texta As New Label

@@ -95,6 +95,9 @@ Partial Public Class file_mod_form
             deselect_laya()
             sendscrmess("Opening DXF File ... Please Wait.")
             lock_unlock_for_dxfmap(False, True)
+            ' Locking the panels takes the focus from a button on them; the form takes it so that ESC
+            ' still reaches dxf_form_KeyDown during the conversion.
+            Me.Focus()
             ' On failure the controls must be unlocked before the no-map reset, or the form stays
             ' disabled.
             If load_dxf_filee(ofd.FileName) = False Then

@@ -104,7 +104,10 @@ Public Class CadExportTests
         SmallDatabase()
         Dim p As String = DxfTests.TempFile(".dxf")
         Build("Button11", p, Sub(f) f.dxf_t1_rb.Checked = True)
-        Assert.True(Has(File.ReadAllLines(p), "$INSBASE", "10", "1", "20", "2"))
+        Dim d() As String = File.ReadAllLines(p)
+        Assert.True(Has(d, "$INSBASE", "10", "1", "20", "2"))
+        ' The annotation, centred in its box by the script ("j mc"), is attached at its middle centre.
+        Assert.True(Has(d, "71", "5", "1", "Big Oak"))
         Using f As New dxf_form
             Assert.True(CBool(DxfTests.Inv(f, "load_dxf_filee", p)))
         End Using

@@ -2,7 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 
 Public Class DxfTests
-    ' Two layers; a line and a closed square polyline on Walls, a circle, an arc and a text on Trees.
+    ' Two layers; a line, a closed square polyline and a point on Walls, a circle, an arc and a text on Trees.
     Private Const SmallDxf As String = "0;SECTION;2;HEADER;9;$ACADVER;1;AC1015;0;ENDSEC;" &
         "0;SECTION;2;TABLES;0;TABLE;2;LAYER;70;2;" &
         "0;LAYER;100;AcDbLayerTableRecord;2;Walls;70;0;62;1;" &
@@ -10,6 +10,7 @@ Public Class DxfTests
         "0;SECTION;2;ENTITIES;" &
         "0;LINE;100;AcDbEntity;8;Walls;100;AcDbLine;10;0;20;0;30;0;11;10;21;0;31;0;" &
         "0;LWPOLYLINE;100;AcDbEntity;8;Walls;100;AcDbPolyline;90;4;70;1;10;0;20;20;10;8;20;20;10;8;20;28;10;0;20;28;" &
+        "0;POINT;100;AcDbEntity;8;Walls;100;AcDbPoint;10;20;20;5;30;0;" &
         "0;CIRCLE;100;AcDbEntity;8;Trees;100;AcDbCircle;10;5;20;5;30;0;40;2;" &
         "0;ARC;100;AcDbEntity;8;Trees;100;AcDbCircle;10;20;20;20;30;0;40;3;100;AcDbArc;50;0;51;90;" &
         "0;TEXT;100;AcDbEntity;8;Trees;100;AcDbText;10;1;20;1;30;0;40;0.5;1;Oak;50;0;" &
@@ -67,11 +68,11 @@ Public Class DxfTests
         Return axm
     End Function
 
-    ''' <summary>Entity kinds, sorted, one letter each: Line, Polyline, Circle, Arc, Text.</summary>
+    ''' <summary>Entity kinds, sorted, one letter each: Line, Polyline, Circle, Arc, Text, pOint.</summary>
     Private Shared Function Kinds() As String
         Dim s As String = ""
         For i As Integer = 0 To main_modw.lipoo_total - 1
-            s &= "LPCAT"(Array.IndexOf(New Byte() {20, 29, 10, 77, 63}, main_modw.lipkode(i)))
+            s &= "LPCATO"(Array.IndexOf(New Byte() {20, 29, 10, 77, 63, 30}, main_modw.lipkode(i)))
         Next
         Return String.Concat(s.OrderBy(Function(c) c)) & " " & Join(main_modw.nlayers.Take(main_modw.total_nlayers).ToArray(), ",")
     End Function
@@ -90,14 +91,14 @@ Public Class DxfTests
     Public Sub Dxf_converts_exports_and_reads_back_in_both_programs()
         For Each f As Form In New Form() {New dxf_form, New Map_Interface.file_mod_form}
             Dim axm As String = OpenSmallDxf(f)
-            Assert.Equal("ACLPT WALLS,TREES", Kinds())
+            Assert.Equal("ACLOPT WALLS,TREES", Kinds())
             Assert.True(File.Exists(axm))
             Assert.Contains("TREES: 3", main_modw.get_map_statz(True))
             Dim back As String = TempFile(".dxf")
             Click(f, "ExportMapAsDXFToolStripMenuItem", back)
             main_modw.reset_dxf_countz()
             Click(f, "OpenDXFMapFileToolStripMenuItem", back, TempFile(".axm"))
-            Assert.Equal("ACLPT WALLS,TREES", Kinds())
+            Assert.Equal("ACLOPT WALLS,TREES", Kinds())
             Assert.Equal("5,5 r2;", Circles())
             f.Dispose()
         Next
@@ -112,7 +113,7 @@ Public Class DxfTests
             Assert.Equal(0, main_modw.lipoo_total)
             f.Show()
             Click(f, "Button5", axm)
-            Assert.Equal("ACLPT WALLS,TREES", Kinds())
+            Assert.Equal("ACLOPT WALLS,TREES", Kinds())
             Assert.Equal(axm, main_modw.dbase_map_pathh)
         End Using
     End Sub
@@ -152,14 +153,14 @@ Public Class DxfTests
             Inv(f.spb, "OnMouseDown", px(-1, 8))
             Inv(f.spb, "OnMouseUp", px(8, -1))
             Click(f, "erase_is_but")
-            Assert.Equal("ALP WALLS,TREES", Kinds())
+            Assert.Equal("ALOP WALLS,TREES", Kinds())
             ' The 8 x 8 square on Walls becomes a circle of its centre and mean half side.
             f.laya_cb.SelectedIndex = 0
             Click(f, "ConvertPolylinesIntoCirclesToolStripMenuItem")
             Assert.Equal("4,24 r4;", Circles())
             f.laya_cb.SelectedIndex = 1
             Click(f, "RemoveLayerEntitiesToolStripMenuItem")
-            Assert.Equal("CL WALLS,TREES", Kinds())
+            Assert.Equal("CLO WALLS,TREES", Kinds())
         End Using
     End Sub
 End Class

@@ -222,6 +222,24 @@ Public Class FileJobTests
     End Sub
 
     <Fact>
+    Public Sub Summary_export_to_file_writes_the_summary_of_the_selected_filter()
+        Fresh("AXtmt_901_01", "res", "CCat", "BCategory", "D101", "~")
+        AddRecords("Cat#A~", "Cat#A~")
+        main_modw.system_work_path = IO.Path.GetTempPath().TrimEnd("/"c) & "/vt_io_ws_" & Guid.NewGuid().ToString("N")
+        Directory.CreateDirectory(main_modw.system_work_path & "/Active")
+        File.WriteAllLines(main_modw.system_work_path & "/Active/text_sexport_filters.axr", {"#Cat", "Cat"})
+        Dim outp As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim save_as = DxfTests.Answers(outp)
+        Using a As New DialogAnswerer(Function(d, t)
+                                          If TypeOf d Is export_summary Then CType(d, export_summary).file_but.PerformClick() : Return False
+                                          Return save_as(d, t)
+                                      End Function)
+            Call New export_summary().ShowDialog()
+        End Using
+        Assert.Equal("Category" & vbCrLf & "A" & vbTab & "2" & vbCrLf & vbCrLf, File.ReadAllText(outp))
+    End Sub
+
+    <Fact>
     Public Sub Table_export_offers_the_table_fields()
         Fresh("AXtmt_901_01", "res", "CTag", "D101", "~", "CSurvey", "D557", "~")
         Dim listed As String = ""
@@ -234,6 +252,37 @@ Public Class FileJobTests
         End Using
         Assert.Equal("Survey", listed)
     End Sub
+
+    <Fact>
+    Public Sub Table_images_are_saved_inside_the_chosen_folder_and_show_the_table()
+        Fresh("AXtmt_901_01", "res", "BSurvey", "Chab", "D557", "I<Table1~", "~", "*RnTable1", "*Rfhab", "*Rt557",
+              "*Ra^1#:A#|Text#?100#&0#@#", "*Rd&AAAAA~?Hcore1~&AAAAA~?Ncore2~")
+        AddRecords("hab#&5^+Table1^!A2^%Oak^~")
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_io_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Using a As New DialogAnswerer()
+            table_template_mod.export_table_as_text_image(2, "hab", dir)
+        End Using
+        Using img As New System.Drawing.Bitmap(IO.Path.Combine(dir, "Survey_Table1_0.png"))
+            ' The title label's colour, inside the 1-pixel black border.
+            Assert.Equal(System.Drawing.Color.Lavender.ToArgb(), img.GetPixel(10, 10).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Image_bar_menu_and_paste_take_an_empty_clipboard_as_no_bitmap()
+        Clipboard.Clear()
+        Dim seen As List(Of String)
+        Using a As New DialogAnswerer()
+            Run("Label12_Click", Nothing, EventArgs.Empty)
+            F.cms_image.Close()
+            Assert.True(Run("load_paste_image", 2009S))
+            seen = a.Seen
+        End Using
+        Assert.False(F.ima_paste_cms.Enabled)
+        Assert.Contains(seen, Function(s) s.Contains("Clipboard is empty"))
+    End Sub
+
     <Fact>
     Public Sub Lidar_points_become_a_height_image_at_their_extent()
         ' A LAS 1.2 file: 227-byte header, three format-0 points (20 bytes each), scale 0.01.
@@ -259,8 +308,9 @@ Public Class FileJobTests
         Dim before As Integer = main_modw.map_bitmapp_total
         Assert.True(F.import_lidar(las))
         Assert.Equal(before + 1, main_modw.map_bitmapp_total)
-        Assert.Equal(10.0, main_modw.map_bitmap_x(before))
-        Assert.Equal(-105.0, main_modw.map_bitmap_y(before))
+        ' Placed by the centre of the points' extent (x 10..20, y 100..105).
+        Assert.Equal(15.0, main_modw.map_bitmap_x(before))
+        Assert.Equal(102.5, main_modw.map_bitmap_y(before))
         Assert.Equal(0.01, main_modw.map_bitmap_scale_x(before), 6)
         Using img As New System.Drawing.Bitmap(IO.Path.ChangeExtension(las, ".png"))
             Assert.Equal(1000, img.Width)

@@ -17,6 +17,9 @@ Public Class GpsTests
         Assert.Equal(-33.86, main_modw.Latitude_doublee, 4)
         Assert.Equal(-151.205, main_modw.Longitude_double, 4)
         Assert.Equal(10S, main_modw.satellites)
+        ' A receiver's line ends in CR LF; the reader hands on the line up to its LF.
+        Assert.True(rdr.read_nmea_line("$GPGGA,123519,4807.038,N,01131.000,E,1,08,0.9,545.4,M,46.9,M,,*47" & vbCr))
+        Assert.Equal(48.1173, main_modw.Latitude_doublee, 4)
         ' No fix: connected without data.
         Assert.False(rdr.read_nmea_line("$GPGGA,123519,,,,,0,00,,,M,,M,,*6B"))
         Assert.Equal(-1, main_modw.gps_read_statuss)

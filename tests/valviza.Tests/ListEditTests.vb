@@ -122,6 +122,36 @@ Public Class ListEditTests
     End Sub
 
     <Fact>
+    Public Sub Colour_field_stores_the_colour_picked_in_the_colour_picker()
+        Dim f As Form1 = db()
+        fields_typk(1) = 559
+        current_index = 3
+        Dim picked As Integer
+        Using a As New DialogAnswerer(Function(w, t)
+                                          Dim c = CType(w, cci)
+                                          GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c.lb_5, {EventArgs.Empty})
+                                          picked = c.dsc_lab.BackColor.ToArgb
+                                          c.Button1.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(1))
+        End Using
+        Assert.Equal(Color.Blue.ToArgb, picked)
+        Assert.Equal("name#Yew~h#" & picked & "~", data(3))
+    End Sub
+
+    <Fact>
+    Public Sub List_tool_bar_hides_when_the_option_is_set()
+        Dim f As Form1 = db()
+        hide_listTBAR = True
+        f.dsp_list_screenn()
+        Assert.Equal(f.list_pana.ClientSize.Height, f.lpb.Height)
+        hide_listTBAR = False
+        f.dsp_list_screenn()
+        Assert.Equal(f.list_pana.ClientSize.Height - f.lpb_menu_pana.Height, f.lpb.Height)
+    End Sub
+
+    <Fact>
     Public Sub Tick_box_field_keeps_one_entry_per_ticked_box()
         Dim f As Form1 = db()
         Using a As New DialogAnswerer(Function(w, t)

@@ -102,6 +102,34 @@ Public Class MapSettingsTests
     End Sub
 
     <Fact>
+    Public Sub Text_line_sections_are_typed_split_by_backslash_and_kept()
+        setup()
+        Dim shown As New List(Of String)
+        Using a As New DialogAnswerer(Function(d, t)
+                                          Dim r = TryCast(d, axomedit)
+                                          If r Is Nothing Then Return yes(d, t)
+                                          shown.Add(r.atb_tb.Text)
+                                          If r.atb_tb.Text = "" Then r.atb_tb.Text = "TAG\ - \SPECIES" & vbCrLf & "HEIGHT"
+                                          r.ok_but.PerformClick()
+                                          If r.Visible Then r.can_but.PerformClick()
+                                          Return True
+                                      End Function), f As New map_settings
+            f.Show()
+            f.aja_add_but.PerformClick()
+            f.funct_cb.SelectedIndex = f.funct_cb.FindStringExact("Text Line")
+            f.set_text_but.PerformClick()
+            Assert.Equal("TAGÁ - ÁSPECIESÁÓHEIGHTÁÓ", f.d4_cb.Text)
+            ' Opened again, the stored sections show split by "\" and are confirmed unchanged (the
+            ' answerer first sees the reused dialog closed).
+            For i As Integer = 1 To 10 : Application.DoEvents() : Threading.Thread.Sleep(20) : Next
+            f.set_text_but.PerformClick()
+            Assert.Equal("TAG\ - \SPECIES" & vbCrLf & "HEIGHT" & vbCrLf, shown(1))
+            Assert.Equal("TAGÁ - ÁSPECIESÁÓHEIGHTÁÓ", f.d4_cb.Text)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Symbols_and_colours_added_edited_copied_and_deleted_reach_the_drawing()
         setup()
         Using a As New DialogAnswerer(AddressOf yes), f As New map_settings

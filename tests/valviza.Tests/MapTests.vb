@@ -305,6 +305,22 @@ Public Class MapTests
     End Sub
 
     <Fact>
+    Public Sub Circle_function_draws_each_record_at_its_own_height()
+        Using f = NewMap()
+            preset_blank_fields(2)
+            fields_namee(2) = "Height" : fields_typk(2) = 106 : fields_count = 3
+            data(0) = "SVX#0x0y0z~Tag#A~Height#4~"
+            data(1) = "SVX#10x0y0z~Tag#B~Height#6~"
+            unpack_colour_packk(False, "ared~bRed~c-65536~d1~")
+            unpack_mapset("aTrees~3TREES~Idefault~t0~JCONTINUOUS~L1~K~4Red~" &
+                "f1~gtrunks~hUsElAyErRuLe~i~jTrue~kFalse~l~mTREES~n~o~AHeight~B~C~D~E~F~G~H~p1~qTrue~rTrue~sFalse~u~v~w~x~ySOLID~z~M~")
+            drawstak_reboot_flagg = False
+            f.build_drawstak()
+            Assert.Equal({"1 4 TREES", "1 6 TREES"}, Enumerable.Range(0, drawstak_count).Select(Function(i) drawstak_type(i) & " " & drawstak_diam(0, i) & " " & drawstak_layer(i)).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Image_is_scaled_by_four_picks_and_cropped_to_file()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_ima_" & Guid.NewGuid().ToString("N") & ".png")
         Using b As New Bitmap(200, 100)

@@ -68,6 +68,19 @@ Public Class StartTests
             ' The demo never becomes the live database, and each record's position is drawn on the map.
             Assert.Equal("", database_LIVE_Npath)
             Assert.Equal(6, drawstak_count)
+            ' Closing the window asks first: No keeps it open, Yes closes it.
+            Dim f As Form1 = Global.valviza.My.MyProject.Forms.Form1
+            For Each answer In {DialogResult.No, DialogResult.Yes}
+                Dim r As DialogResult = answer
+                Using a As New DialogAnswerer(Function(d, txt)
+                                                  d.DialogResult = r
+                                                  Return True
+                                              End Function)
+                    f.Close()
+                    Assert.Contains(a.Seen, Function(s) s.Contains("Close"))
+                End Using
+                Assert.Equal(answer = DialogResult.No, f.Visible)
+            Next
         Finally
             Finish(ws)
         End Try

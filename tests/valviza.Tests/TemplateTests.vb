@@ -92,12 +92,21 @@ Public Class TemplateTests
         main_modw.modification_index = 0
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "vt_tab_" & Guid.NewGuid().ToString("N") & ".txt")
         Using a As New DialogAnswerer(Function(f, txt)
+                                          If TypeOf f Is axomedit Then
+                                              ' Result rules typed as free text; a refused text is given up.
+                                              Dim r = CType(f, axomedit)
+                                              r.atb_tb.Text = "%&Good^"
+                                              r.ok_but.PerformClick()
+                                              If r.Visible Then r.can_but.PerformClick()
+                                              Return True
+                                          End If
                                           If Not TypeOf f Is mod_table Then Return False
                                           Dim t = CType(f, mod_table)
                                           t.add_nt_but.PerformClick()
                                           t.Button5.PerformClick()
                                           t.YesNoColumnToolStripMenuItem.PerformClick()
                                           t.ani_but.PerformClick()
+                                          t.sr_but.PerformClick()
                                           t.Button3.PerformClick()
                                           t.okbut.PerformClick()
                                           Return True
@@ -110,6 +119,7 @@ Public Class TemplateTests
             table_template_mod.export_table_as_text_image(1, "hab", path)
         End Using
         Assert.Equal("<Table1~", main_modw.fields_controldata(0))
+        Assert.StartsWith("$%&Good^~", table_template_mod.RESOURCE_datar(0))
         Dim outp As String = File.ReadAllText(path)
         File.Delete(path)
         Assert.Contains("Text" & vbTab & "Column B" & vbTab, outp)
