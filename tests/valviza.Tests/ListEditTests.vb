@@ -103,6 +103,32 @@ Public Class ListEditTests
     End Sub
 
     <Fact>
+    Public Sub Keypad_paste_keeps_the_value_without_clipboard_text_and_pastes_text()
+        Dim f As Form1 = db()
+        Dim kept As String = Nothing
+        Dim err As Exception = Nothing
+        Using a As New DialogAnswerer(Function(w, t)
+                                          Dim ax As axon = CType(w, axon)
+                                          Try
+                                              Clipboard.Clear()
+                                              ax.cms_clika_cls.PerformClick()
+                                              kept = ax.numbox.Text
+                                              Clipboard.SetText("12.5")
+                                              ax.cms_clika_cls.PerformClick()
+                                          Catch ex As Exception
+                                              err = ex
+                                          End Try
+                                          ax.ok_but.PerformClick()
+                                          Return True
+                                      End Function)
+            Assert.True(f.edit_the_fieldy(1))
+        End Using
+        Assert.Null(err)
+        Assert.Equal("12", kept)
+        Assert.Equal("name#Oak~h#12.5~ticks#Defects^Cavity~", data(0))
+    End Sub
+
+    <Fact>
     Public Sub Table_and_crown_shape_fields_store_their_values()
         Dim f As Form1 = db()
         Using a As New DialogAnswerer(Function(w, t)
