@@ -200,9 +200,17 @@ On Error GoTo narks
         Return True
 narks:
 
+        close_sw_quietly()
         do_msgboz("Unknown File Error - Aborting Save", "", -1, "")
         Return False
     End Function
+
+    Private Sub close_sw_quietly()
+        Try
+            If sw IsNot Nothing Then sw.Close()
+        Catch
+        End Try
+    End Sub
 
     Private Sub save_dbase_raw(ByVal just_data As Boolean)
         Dim t As Integer
