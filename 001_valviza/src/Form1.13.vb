@@ -417,6 +417,7 @@ Partial Friend Class Form1
                 tp = Trim(lipod_texti(lipod_xy_stak(0, lipodixx(gp_mint) + 1)))
                 sx1 = lipod_xy_stak(0, lipodixx(gp_mint)) / zoom_rrate
                 If sx1 < 5 Or sx1 > 1000 Then Exit Sub
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", sx1, GraphicsUnit.Pixel)
                 xx1 = (lipod_xy_stak(0, lipodixx(gp_mint) + 2) - view_xx) / zoom_rrate
                 yy1 = (lipod_xy_stak(1, lipodixx(gp_mint) + 2) - view_yy) / zoom_rrate
