@@ -68,6 +68,7 @@ Partial Friend Class Form1
             If map_bitmap_stat(duh) = False Then
 
                 anno_tsize = (3 * map_units_factor) / zoom_rrate
+                If anno_txta IsNot Nothing Then anno_txta.Dispose()
                 anno_txta = New Font("Microsoft Sans Serif", anno_tsize, GraphicsUnit.Pixel)
                 ' The warning is drawn only while the font is between 6 and 175 pixels, so it is
                 ' skipped when unreadable or oversized.
