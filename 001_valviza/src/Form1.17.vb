@@ -664,7 +664,7 @@ Partial Friend Class Form1
             D_hyp_tx2 = CSng(D_hyp_tx * 1.3)
             D_hyp_ty2 = CSng(D_hyp_ty * 1.3)
 
-            If D_hyp_ty >= 0 Then sy1 = 22
+            If D_hyp_ty >= 0 Then sy1 = sy1 - 10
 
             m_gra.DrawEllipse(gp_pen, sx1 - 10, sy1 - 10, 20, 20)
             m_gra.DrawEllipse(gp_pen, sx1 - 12, sy1 - 12, 24, 24)
