@@ -102,6 +102,7 @@ Partial Friend Class Form1
         If do_tranparent_white Then
 
             CCTM_imageRectangle = New Rectangle(0, 0, c_bitt.Width, c_bitt.Height)
+            If CCTM_mImageAttributes IsNot Nothing Then CCTM_mImageAttributes.Dispose()
             CCTM_mImageAttributes = New Imaging.ImageAttributes
 
             ' The colour key drops the background colour of c_bitt, black or white, so the layers
