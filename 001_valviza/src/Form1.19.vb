@@ -524,6 +524,7 @@ jumpout:
             If annotation_hide_boxx(indu) = False Then m_gra.DrawRectangle(gp_pen, sx1, sy1, sx2, sy2)
         End If
         anno_tsize = annotation_txt_heightt(indu) * map_units_factor / zoom_rrate
+        If anno_txta IsNot Nothing Then anno_txta.Dispose()
         anno_txta = New Font("Microsoft Sans Serif", anno_tsize, System.Drawing.GraphicsUnit.Pixel)
         ' Text under 2 px tall is not drawn; the plain outline is drawn instead for boxes that are
         ' not current.
@@ -549,6 +550,7 @@ jumpout:
                 m_gra.DrawRectangle(penU, annon_rect_t)
 
                 anno_tsize = 12
+                If pb_txta IsNot Nothing Then pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", anno_tsize, System.Drawing.GraphicsUnit.Pixel)
                 format_modablee = New System.Drawing.StringFormat()
                 format_modablee.Trimming = StringTrimming.None
@@ -570,8 +572,10 @@ jumpout:
                 m_gra.DrawLine(p1, annon_rect_s.X + offdoog, annon_rect_s.Y + offdoog, annon_rect_s.X + annon_rect_x.Width - offdoog, annon_rect_s.Y + annon_rect_x.Height - offdoog)
                 ' draw the little move icon
                 draw_anno_move_symm(annon_rect_m)
+                p1.Dispose()
             End If
         End If
+        penU.Dispose()
     End Sub
 
 End Class
