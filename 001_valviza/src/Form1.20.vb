@@ -26,6 +26,7 @@ Partial Friend Class Form1
 
         m_gra.DrawLine(mypen, arect.X + mn_b, arect.Y + arect.Height - mn_c, arect.X + mn_b + mn_a, arect.Y + arect.Height - mn_c - mn_a)
         m_gra.DrawLine(mypen, arect.X + mn_b, arect.Y + arect.Height - mn_c, arect.X + mn_b - mn_a, arect.Y + arect.Height - mn_c - mn_a)
+        mypen.Dispose()
     End Sub
 
     Friend Sub draw_lineae(ByVal peno As Pen, ByVal txx1 As Double, ByVal tyy1 As Double, ByVal txx2 As Double, ByVal tyy2 As Double)
@@ -127,6 +128,7 @@ herr0:
 		tsize = tsize * map_units_factor / zoom_rrate
 		'note, this is the text size in pixels, not the text height, which is used for other text
 		If tsize < 5 Then Exit Sub
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
 		xx1 = (xx1 - view_xx) / zoom_rrate
 		yy1 = (yy1 - view_yy) / zoom_rrate
@@ -140,6 +142,7 @@ herr0:
 	Friend Sub draw_tag_text(ByVal hide_bg As Boolean, ByVal naz As String, ByVal xx1 As Double, ByVal yy1 As Double, ByVal tsize As Single)
 		tsize = tsize * map_units_factor / zoom_rrate
 		If tsize < 5 Then Exit Sub
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", tsize, GraphicsUnit.Pixel)
 		xx1 = (xx1 - view_xx) / zoom_rrate
 		yy1 = (yy1 - view_yy) / zoom_rrate
@@ -165,6 +168,7 @@ herr0:
 		' that moves the text up by its own height, so the order of these lines matters.
 		ny1 = 1 * map_units_factor / zoom_rrate
 		If ny1 < 5 Then Exit Sub
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", ny1, GraphicsUnit.Pixel)
 		xx1 = (xx1 - view_xx) / zoom_rrate
 		yy1 = (yy1 - view_yy) / zoom_rrate
@@ -227,6 +231,7 @@ herr0:
 		If drawstak_hatch_name(indyex).ToLower = "solid" Then
 			process_hatcha = 0
 		Else
+			If hatchBrush IsNot Nothing Then hatchBrush.Dispose()
 			hatchBrush = New HatchBrush(HatchStyle.DottedDiamond, gp_brush.Color, Color.Transparent)
 			process_hatcha = 1
 		End If
@@ -301,9 +306,9 @@ herr0:
 		End If
 		If nw1 < 2 Then Exit Sub
 		If xx1 + nw1 < 0 Then Exit Sub
-		If xx1 > mpb.Width Then Exit Sub
+		If xx1 - nw1 > mpb.Width Then Exit Sub
 		If yy1 + nw1 < 0 Then Exit Sub
-		If yy1 > mpb.Height Then Exit Sub
+		If yy1 - nw1 > mpb.Height Then Exit Sub
 		If xx1 < 0 And xx1 + nw1 > mpb.Width And yy1 < 0 And yy1 + nw1 > mpb.Height Then Exit Sub
 		nx1 = Convert.ToSingle(xx1)
 		ny1 = Convert.ToSingle(yy1)
@@ -378,7 +383,7 @@ herr0:
 		If xx1 - nw1 > mpb.Width Then draw_circle = -1 : Exit Function
 		If yy1 + nw1 < 0 Then draw_circle = -1 : Exit Function
 		If yy1 - nw1 > mpb.Height Then draw_circle = -1 : Exit Function
-		If xx1 - nw1 < 0 And xx1 + nw1 > mpb.Width And yy1 - nw1 < 0 And yy1 + nw1 > mpb.Height Then draw_circle = -1 : Exit Function
+		If (Math.Max(Math.Abs(xx1), Math.Abs(xx1 - mpb.Width)) ^ 2 + Math.Max(Math.Abs(yy1), Math.Abs(yy1 - mpb.Height)) ^ 2) < nw1 ^ 2 Then draw_circle = -1 : Exit Function
 		nx1 = Convert.ToSingle(xx1)
 		ny1 = Convert.ToSingle(yy1)
 		If filly Then m_gra.FillEllipse(gp_brush, nx1 - nw1, ny1 - nw1, nw1 * 2, nw1 * 2)
