@@ -175,6 +175,7 @@ Partial Friend Class Form1
                 m_gra.DrawRectangle(tx1neww, annon_blob_m)
                 draw_anno_move_symm(annon_blob_m)
             End If
+            tx1neww.Dispose()
         End If
     End Sub
 
