@@ -1081,7 +1081,7 @@ Partial Friend Class Form1
                 gp_pen.DashStyle = Drawing2D.DashStyle.Dash
                 gp_pen.Color = DME_hold_main_col
                 DME_sizk = 0.7 * map_units_factor
-                Call draw_circle(False, xyz_array(0, DME_gp_mint), xyz_array(1, DME_gp_mint) * -1, DME_sizk, 30, 0)
+                Call draw_circle(False, xyz_array(0, 0), xyz_array(1, 0) * -1, DME_sizk, 30, 0)
                 gp_pen.DashStyle = Drawing2D.DashStyle.Solid
             End If
         Else
@@ -1138,6 +1138,7 @@ Partial Friend Class Form1
 
         For DME_gp_mint = 0 To xyz_count - 1
             gp_pen.Color = DME_hold_main_col
+            gp_pen.Width = 2.0
             DME_sizk = 0.7 * map_units_factor
             ' The first vertex is drawn larger in dark green and the last smaller in gray. The
             ' others are 0.7 units in the main colour.
