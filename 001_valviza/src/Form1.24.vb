@@ -528,6 +528,10 @@ Partial Friend Class Form1
                                             End If
                                         Next
 
+                                        If htxt <> "" Then
+                                            itxt = itxt & htxt
+                                        End If
+
                                     End If
                                 End If
 
@@ -651,7 +655,7 @@ Partial Friend Class Form1
                                     End If
                                     If Trim(strb_Name) <> "" Then
                                         strNew = strNew & Trim(unpack_array(index))
-                                        If unpack_listval(index) <> "" Then
+                                        If Trim(strName) <> "" AndAlso unpack_listval(index) <> "" Then
 
                                             strNew = strNew & " (" & Trim(unpack_listval(index)) & ")"
 
@@ -690,10 +694,49 @@ Partial Friend Class Form1
             ' The last entry has no following marker to store it, so it is stored here.
             If strNew <> "" Then
 
-                If strName <> "" Or strb_Name <> "" Then
+                If Trim(strName) <> "" Or Trim(strb_Name) <> "" Then
 
-                    strNew = strNew & "name#"
-                    strNew = strNew & strb_Name & " (" & strName & ")~"
+                    If Trim(strb_Name) <> "" Then
+                        unpack_list_stringss(Trim(strb_Name), ",")
+                        If unpack_listval_countt <> 0 Then
+                            unpack_num = unpack_listval_countt
+                            ReDim unpack_array(unpack_num)
+                            For index = 0 To unpack_listval_countt - 1
+                                unpack_array(index) = unpack_listval(index)
+                            Next
+                        End If
+                    End If
+
+                    If Trim(strName) <> "" Then
+                        unpack_list_stringss(Trim(strName), ",")
+                        If Trim(strb_Name) = "" Then
+                            unpack_num = unpack_listval_countt
+                        End If
+                        If unpack_listval_countt = 0 Or unpack_num <> unpack_listval_countt Then
+                            ReDim unpack_listval(unpack_num)
+                            For index = 0 To unpack_num - 1
+                                unpack_listval(index) = ""
+                            Next
+                        End If
+                    End If
+
+                    If unpack_num <> 0 Then
+                        strNew = strNew & "name#"
+                        For index = 0 To unpack_num - 1
+                            If index <> 0 Then
+                                strNew = strNew & ","
+                            End If
+                            If Trim(strb_Name) <> "" Then
+                                strNew = strNew & Trim(unpack_array(index))
+                                If Trim(strName) <> "" AndAlso unpack_listval(index) <> "" Then
+                                    strNew = strNew & " (" & Trim(unpack_listval(index)) & ")"
+                                End If
+                            Else
+                                strNew = strNew & Trim(unpack_listval(index))
+                            End If
+                        Next
+                        strNew = strNew & "~"
+                    End If
 
                 End If
 
@@ -850,7 +893,7 @@ Partial Friend Class Form1
                             If xyz_pick_count <> 0 Then
                                 ' Each pick needs its own diameter. If the counts differ, no row
                                 ' is added, but the mode still ends below.
-                                If xyz_pick_count = xyz_read_diam_count Then
+                                If Force_read_DIAM_mode = False OrElse xyz_pick_count = xyz_read_diam_count Then
 
                                     ' Picks are copied to xyz_array because xyz_pick_array is
                                     ' reused below as a one-point list for each new row.
