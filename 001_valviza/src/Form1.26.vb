@@ -359,7 +359,7 @@ Partial Friend Class Form1
 
             bit_st = io_but.Top + io_but.Height + 5
             mbox_but.Top = mbox_but.Top - (mbox_but.Height + 5)
-            note_but.Top = mbox_but.Top - (note_but.Width + 5)
+            note_but.Top = mbox_but.Top - (note_but.Height + 5)
             bit_end2 = mbox_but.Top - 5
             bit_end2 = bit_end2 - bit_st
             bit_end2 = bit_end2 / 2
