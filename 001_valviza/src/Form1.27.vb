@@ -9,8 +9,8 @@ Partial Friend Class Form1
     ''' </summary>
     Friend Sub set_screen_layoutt(ByVal ignore_save_sizes As Boolean, ByVal new_orien_hoz As Boolean, ByVal wn1 As Int16, Optional ByVal wn2 As Int16 = -1, Optional ByVal wn3 As Int16 = -1)
 
-        ' Hidden while views are reparented and resized, and shown again only at the end of the
-        ' Try.
+        ' Hidden while views are reparented and resized, and shown again at the end of the Try
+        ' or in the Catch.
         main_pana.Visible = False
         Call set_note_butcol()
         ' Held True while panes move and cleared after the Try, so the flags are reset even when
@@ -405,6 +405,7 @@ Partial Friend Class Form1
 
             main_pana.Visible = True
         Catch ex As Exception
+            main_pana.Visible = True
             ' Any layout failure ends here with a message and no rethrow.
             Call do_msgboz("Layout display Error", "", -1, "")
         End Try
