@@ -465,10 +465,12 @@ Partial Friend Class Form1
                 sfd.InitialDirectory = ""
                 sfd.Filter = "JPG files (*.jpg)|*.jpg"
                 If sfd.ShowDialog = DialogResult.OK Then
-                    If IO.File.Exists(sfd.FileName) Then
-                        IO.File.Delete(sfd.FileName)
+                    If Not String.Equals(Path.GetFullPath(sfd.FileName), Path.GetFullPath(loaded_ima_pathh), StringComparison.OrdinalIgnoreCase) Then
+                        If IO.File.Exists(sfd.FileName) Then
+                            IO.File.Delete(sfd.FileName)
+                        End If
+                        FileCopy(loaded_ima_pathh, sfd.FileName)
                     End If
-                    FileCopy(loaded_ima_pathh, sfd.FileName)
                     ' The copy becomes the image path, so later dialogs start in its folder.
                     loaded_ima_pathh = sfd.FileName
                 Else
@@ -482,7 +484,7 @@ Partial Friend Class Form1
         Return loaded_ima_pathh
 block_err:
         do_msgboz("Error on load bitmap - Check not in use and is a valid image file.",, -1, "Error")
-        Return True
+        Return ""
     End Function
 
     ''' <summary>
