@@ -572,7 +572,7 @@ dls_done:
                         If row_line_masterr + list_scrn_row_vert - 1 < list_select_start Then
                             list_select_start = row_line_masterr + list_scrn_row_vert - 0
                         End If
-                        If row_line_masterr + list_scrn_row_vert - 1 > list_select_end Then
+                        If row_line_masterr + list_scrn_row_vert - 0 > list_select_end Then
                             list_select_end = row_line_masterr + list_scrn_row_vert - 0
                         End If
                     End If
