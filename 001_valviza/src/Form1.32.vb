@@ -870,14 +870,14 @@ Partial Friend Class Form1
                     rot_nu.Value = map_bitmap_rotatar(map_bitmapp_currentt)
                 End If
                 If rot_gam_select = 1 Then
-                    ' Setting Value outside the current Minimum..Maximum throws
-                    ' ArgumentOutOfRangeException. The empty Catch absorbs it, and ignore_rot_vuk
-                    ' is cleared after the Try in every case.
-                    rot_nu.Value = map_bitmap_gammy(map_bitmapp_currentt)
                     ' Gamma range is 0.1..20 in steps of 0.1.
                     rot_nu.Minimum = 0.1
                     rot_nu.Maximum = 20
                     rot_nu.Increment = 0.1
+                    ' Setting Value outside the current Minimum..Maximum throws
+                    ' ArgumentOutOfRangeException. The empty Catch absorbs it, and ignore_rot_vuk
+                    ' is cleared after the Try in every case.
+                    rot_nu.Value = map_bitmap_gammy(map_bitmapp_currentt)
                 End If
             End If
 
