@@ -159,6 +159,9 @@ Partial Friend Class Form1
         End If
         Dim i As Integer
         logi_count = 0
+        For i = 0 To 9
+            logii(i) = ""
+        Next
         If File.Exists(sas) Then
             If Not open_sr(sas) Then Exit Sub
             Do While Not sr.Peek < 0
