@@ -130,7 +130,7 @@ Partial Friend Class Form1
                 Exit Do
 
             End If
-            If VB.Len(tp) > 2 Then
+            If VB.Len(tp) > 2 Or tp = "@E" Then
                 If VB.Left(Mid(tp, 1, 2), 1) = "@" Then
 
                     If VB.Left(Mid(tp, 1, 2), 2) = "@5" Then
@@ -278,6 +278,7 @@ Partial Friend Class Form1
         load_true_maparr = 1
         Exit Function
 getout:
+        If sr IsNot Nothing Then sr.Close()
         do_msgboz("Unknown Error on load system map", "", -1, "")
         load_true_maparr = -1
     End Function
@@ -337,6 +338,7 @@ getout:
                     ' A header y value of 1 marks the outline as closed. Otherwise it counts as
                     ' closed only when the last point repeats the first and more than two points
                     ' remain.
+                    kk = False
                     If lipod_xy_stak(1, lipodixx(jj)) = 1 Then
                         kk = True
                     Else
