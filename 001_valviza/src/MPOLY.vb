@@ -715,6 +715,7 @@ l_nrew:
         ' .Βρίσκουμε τη θέση του σημείου R(x, y) της τομής τωνδυο ευθειών που ορίζουν τα ευθύγραμμα τμήματαP1Q1 και P2Q2.
         If sx1 = sx2 Then
             ' first one is a vertical line
+            If tx1 = tx2 Then Return False
             slope2 = (ty2 - ty1) / (tx2 - tx1)
             cept2 = ty1 - (slope2 * tx1)
             y_intersect = (slope2 * sx1) + cept2
