@@ -545,7 +545,7 @@ jumpout200:
                                 ' the anchor, so the block hangs down from the stored point.
                                 ddg = drawstak_xyz_1(1, j) - drawstak_diam(2, j) * map_units_factor
                                 If mtextt_flagg Then
-                                    If t1 <> "" Then
+                                    If t1 <> "" Or t2 <> "" Or t3 <> "" Then
                                         ' The mtext width is the longest line's length times the
                                         ' height times 0.7, kept at least 1. i is an Integer, so
                                         ' the product is rounded. Example: 10 characters at height
@@ -567,7 +567,7 @@ jumpout200:
                                         SSW("tl" & nl)
                                         SSW("w" & nl)
                                         SSW(i * map_units_factor & nl)
-                                        SSW(t1 & nl)
+                                        If t1 <> "" Then SSW(t1 & nl)
                                     End If
                                     If t2 <> "" Then
                                         SSW(t2 & nl)
