@@ -23,7 +23,7 @@ Partial Friend Class dxf_form
             ' for plus-minus, % for a literal percent. Any other letter is dropped with the code.
             If last_percent And last_second_percent Then
                 If ch = "c" Then wk = wk + Chr(&HD8)
-                If ch = "d" Then wk = wk + Chr(&HBA)
+                If ch = "d" Then wk = wk + Chr(&HB0)
                 If ch = "p" Then wk = wk + Chr(&HB1)
                 If ch = "%" Then wk = wk + "%"
                 last_percent = False
@@ -80,6 +80,11 @@ Partial Friend Class dxf_form
                             last_slash = False
                             last_F = True
                         End If
+                        If ch = "T" Or ch = "p" Then
+                            last_slash = False
+                            last_F = True
+                        End If
+                        last_slash = False
 
                     Else
                         If ch = "%" Then
@@ -89,6 +94,10 @@ Partial Friend Class dxf_form
                                 last_percent = True
                             End If
                         Else
+                            If last_percent Then
+                                wk = wk + "%"
+                                last_percent = False
+                            End If
                             ' Group braces are dropped and cancel a pending % code.
                             If ch = "}" Then
                                 last_percent = False
@@ -116,6 +125,7 @@ Partial Friend Class dxf_form
             End If
 
         Next index
+        If last_percent And Not last_second_percent Then wk = wk + "%"
 
         ' Drops one leading ";" left over from a skipped code. This only happens when the text
         ' changed and more than one character remains.
