@@ -114,11 +114,11 @@ Partial Friend Class dxf_form
                 If q45 = True Then
                     ' The pair right after $ACADVER must be code 1, holding the version
                     ' string.
-                    If Val(q42) <> 1 Then Return -11
-                    If q43.ToUpper = "AC1006" Then Return -10 'r10
-                    If q43.ToUpper = "AC1009" Then Return -10 'r11, r12
-                    If q43.ToUpper = "AC1012" Then Return -10 'r13
-                    If q43.ToUpper = "AC1014" Then Return -10 'r14
+                    If Val(q42) <> 1 Then sr.Close() : Return -11
+                    If q43.ToUpper = "AC1006" Then sr.Close() : Return -10 'r10
+                    If q43.ToUpper = "AC1009" Then sr.Close() : Return -10 'r11, r12
+                    If q43.ToUpper = "AC1012" Then sr.Close() : Return -10 'r13
+                    If q43.ToUpper = "AC1014" Then sr.Close() : Return -10 'r14
 
                     q35 = True
                 End If
@@ -127,6 +127,7 @@ Partial Friend Class dxf_form
                 ' Reaching ENTITIES without a version returns the same result as a bad version
                 ' pair.
                 If Val(q42) = 2 And q43.ToUpper = "ENTITIES" Then
+                    sr.Close()
                     Return -11
                 End If
 
@@ -497,7 +498,7 @@ Partial Friend Class dxf_form
 
                                                     ' bulge on the last vertex
                                                     If seg_kind = 2 Then
-                                                        If line_op_count > 1 Then
+                                                        If line_op_count > 0 Then
                                                             chk_dxf_array("lip", 1000, 1, False)
                                                             lipoka(0, lipoo_total) = 29
                                                             lipoka(1, lipoo_total) = cur_layerr
@@ -570,7 +571,7 @@ Partial Friend Class dxf_form
 
                                                     ' only lines left
                                                     If seg_kind = 0 Then
-                                                        If line_op_count > 1 Then
+                                                        If line_op_count > 1 Or (line_op_count = 1 AndAlso seg_arc_count <> 0 AndAlso poly_dump_closedd) Then
                                                             chk_dxf_array("lip", 1000, 1, False)
                                                             lipoka(0, lipoo_total) = 29
                                                             lipoka(1, lipoo_total) = cur_layerr
@@ -2178,6 +2179,7 @@ Partial Friend Class dxf_form
                     iter = 0
                     Application.DoEvents()
                     If abort_dxf_conv = True Then
+                        sr.Close()
                         Return -15
                     End If
 
@@ -2443,6 +2445,7 @@ Partial Friend Class dxf_form
 
 ' Any runtime error anywhere in the import ends it with -13.
 Error_Handler:
+        If sr IsNot Nothing Then sr.Close()
         Return -13
 
     End Function
