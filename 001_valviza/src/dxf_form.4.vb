@@ -226,9 +226,10 @@ Partial Friend Class dxf_form
             Else
                 px1 = lipod_xy_stak(0, djar + 2) * skx 'get centre xy
                 py1 = lipod_xy_stak(1, djar + 2) * sky
-                pz1 = lipod_xy_stak(0, djar) * skx          'radius
+                pz1 = lipod_xy_stak(0, djar) * Abs(skx)          'radius
                 py2 = lipod_xy_stak(0, djar + 1) 'start and end angles, do not scale obviously
                 pz2 = lipod_xy_stak(1, djar + 1)
+                If skx < 0 Then py2 = (py2 + 180) Mod 360 : pz2 = (pz2 + 180) Mod 360
                 If rotak <> 0 Then
                     x1 = get_distance_Doublee(0, 0, px1, py1)
                     If Double.IsNaN(x1) Then x1 = 0
@@ -401,7 +402,7 @@ Partial Friend Class dxf_form
         extract_it = False : If boun_box = True Then extract_it = True : extract_x1 = scale_x1 : extract_x2 = scale_x2 : extract_y1 = scale_y1 : extract_y2 = scale_y2
         tp = "" : doing_shp_reduce = False : shp_output_entity_countt = 0
 
-        br = New BinaryReader(File.Open(cux, FileMode.Open))
+        br = New BinaryReader(File.Open(cux, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         If read_shp_header() = False Then br.Close() : Return -1
 
         ' Accepted shape types are point, polyline, polygon and multipoint, plus their Z and M
@@ -434,7 +435,7 @@ Partial Friend Class dxf_form
         shp_output_entity_countt = 0
         ' The first reader is closed, so the file is reopened. The header must be read again to
         ' reach the first record.
-        br = New BinaryReader(File.Open(cux, FileMode.Open))
+        br = New BinaryReader(File.Open(cux, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
         If read_shp_header() = False Then br.Close() : Return -1
         Do
             If br.PeekChar() < 0 Then Exit Do
