@@ -79,11 +79,13 @@ Partial Friend Class dxf_form
                 For i = 0 To shp_rec_numpoints - 1
                     d64 = br.ReadDouble
                 Next i
-                d64 = br.ReadDouble
-                d64 = br.ReadDouble
-                For i = 0 To shp_rec_numpoints - 1
+                If shp_rec_clen * 2L >= 76L + 4L * shp_rec_numparts + 32L * shp_rec_numpoints Then
                     d64 = br.ReadDouble
-                Next i
+                    d64 = br.ReadDouble
+                    For i = 0 To shp_rec_numpoints - 1
+                        d64 = br.ReadDouble
+                    Next i
+                End If
             End If
 
             ' M types carry an m range and an m per point, skipped for the same reason.
@@ -287,16 +289,16 @@ try_nxt_pt:
 
                 If Me.extract_it = True Then
                     If easting < Me.extract_x1 Then
-                        Return True
+                        Continue For
                     End If
                     If easting > Me.extract_x2 Then
-                        Return True
+                        Continue For
                     End If
                     If northing < Me.extract_y1 Then
-                        Return True
+                        Continue For
                     End If
                     If northing > Me.extract_y2 Then
-                        Return True
+                        Continue For
                     End If
                 End If
                 Me.shp_output_entity_countt = Me.shp_output_entity_countt + 1
@@ -307,7 +309,7 @@ try_nxt_pt:
                         If Me.doing_shp_reduce_countt < 0 Then
                             Me.doing_shp_reduce_countt = Me.doing_shp_reduce_count_reset
                         Else
-                            Return True
+                            Continue For
                         End If
                     End If
 
