@@ -396,6 +396,7 @@ lll1:
                 lipod_rz_stak_idd(jj) = lipod_rz_stak_idd(ax)
                 lipod_rz_stak_data(jj) = lipod_rz_stak_data(ax)
                 jj = jj + 1
+                If lipod_rz_stak_idd(ax) < 0 Then dd = False
             End If
         Next ax
 
