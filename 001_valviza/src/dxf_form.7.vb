@@ -161,10 +161,10 @@ linea:
             ' Repeats until a full pass adds nothing. A circle added late can touch circles that
             ' were checked earlier in the same pass.
             Do
+                xkxk = False
                 For i = 0 To circy_count - 1
                     If circy_rad(i) <= 0 Then GoTo label196
                     If circy_famy(i) <> family_countt Then GoTo label196
-                    xkxk = False
                     For j = 0 To circy_count - 1
                         If circy_rad(j) <= 0 Then GoTo linec
                         If i <> j Then
