@@ -16,9 +16,10 @@ Partial Class dxf_form
         ' jumps to the end and returns False instead of raising.
         On Error GoTo 1
         ' In bounding-box display mode every entity is drawn black and the layer state checks are
-        ' skipped, so entities on hidden layers are drawn too. Pen width is not reset on this
-        ' path.
+        ' skipped, so entities on hidden layers are drawn too. Pen width is reset to 1 on this
+        ' path as well.
         If boun_boxx_dspit = True Then
+            dspar_pen.Width = 1
             dspar_pen.Color = Color.Black
             GoTo jmpvd
         End If
@@ -146,7 +147,7 @@ zzz04:
                         If boun_boxx_markit = True Then lipstat(gp_mint) = True
                         q_gra.DrawLines(Pens.Magenta, gp_com)
                         ents_drawn_counta = ents_drawn_counta + 1
-                        Exit Function
+                        Return True
                     End If
                 End If
             End If
@@ -235,7 +236,7 @@ zzz14:
                         If boun_boxx_markit = True Then lipstat(gp_mint) = True
                         q_gra.DrawLines(Pens.Magenta, gp_com)
                         ents_drawn_counta = ents_drawn_counta + 1
-                        Exit Function
+                        Return True
                     End If
                 End If
             End If
@@ -609,6 +610,7 @@ txt001:
         ' Text whose pixel height falls outside 5 to 1000 is not drawn but can still be marked at
         ' chakth. Height 2.5 at zoom_rrate 0.1 gives 25 pixels and is drawn.
         If sx1 > 1000 Then GoTo chakth
+        If pb_txta IsNot Nothing Then pb_txta.Dispose()
         pb_txta = New Font("Microsoft Sans Serif", sx1, GraphicsUnit.Pixel)
         xx1 = (lipod_xy_stak(0, lipodixx(gp_mint) + 2) - view_xx) / zoom_rrate
         yy1 = (lipod_xy_stak(1, lipodixx(gp_mint) + 2) - view_yy) / zoom_rrate
