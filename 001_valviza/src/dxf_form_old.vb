@@ -123,7 +123,7 @@ Partial Friend Class dxf_form
             Exit Function
         End If
 
-        ' Caps at 255 layers; entities whose layer index is above 255 are put on layer 0 below.
+        ' Caps at 255 layers; entities whose layer index is above 254 are put on layer 0 below.
         If total_nlayers > 255 Then total_nlayers = 255 : chk_array("dxf_layers", 255, -1, True)
 
         ReDim liplayy(lipoo_total)
@@ -134,7 +134,7 @@ Partial Friend Class dxf_form
         For q = 0 To lipoo_total - 1
             lipkode(q) = lipoka(0, q)
             qliplayy = lipoka(1, q)
-            If qliplayy > 255 Then qliplayy = 0
+            If qliplayy > 254 Then qliplayy = 0
             liplayy(q) = qliplayy
             ' For code 5 entities, the first XY slot is overwritten with the XY two slots further
             ' on.
@@ -353,10 +353,10 @@ Partial Friend Class dxf_form
         zone_num = 1 + Math.Floor((lon + 180) / 6)
         band_idx = 0
         ' The +2 skips A and B. E.g. lat 51.5: floor(131.5/8)+2 = 18, which gives letter 19 of
-        ' band_letters, "U". A latitude of exactly -80, 72 or 84, or below -80, leaves band_idx 0,
+        ' band_letters, "U". A latitude of exactly -80 or 84, or below -80, leaves band_idx 0,
         ' which is "A".
         If lat > -80 And lat < 72 Then band_idx = Math.Floor((lat + 80) / 8) + 2
-        If lat > 72 And lat < 84 Then band_idx = 21
+        If lat >= 72 And lat < 84 Then band_idx = 21
         If lat > 84 Then band_idx = 23
         lon0 = 3 + 6 * (zone_num - 1) - 180
         e_prime = e / Math.Sqrt(1 - e * e)
@@ -490,6 +490,7 @@ Partial Friend Class dxf_form
     End Function
 
     Private Sub dxf_copy_to_mbit()
+        If c_gra IsNot Nothing Then c_gra.Dispose()
         c_gra = Graphics.FromImage(c_bitt)
         q_gra.DrawImage(c_bitt, 0, 0)
     End Sub
