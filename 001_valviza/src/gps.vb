@@ -82,10 +82,6 @@ Class gps
             oup_lab.Text = oup_lab.Text & "Longitude: " & Math.Round(Longitude_double, 5) & nl
             oup_lab.Text = oup_lab.Text & "Latitude: " & Math.Round(Latitude_doublee, 5) & nl
             oup_lab.Text = oup_lab.Text & nl
-            If conv_no_rb.Checked Then
-                gps_conv_mode = 0
-
-            End If
             If conv_os_rb.Checked Then
                 oup_lab.Text = oup_lab.Text & "Convert to OS" & nl
                 oup_lab.Text = oup_lab.Text & "OS easting: " & Math.Round(gps_OSeasting, 5) & nl
