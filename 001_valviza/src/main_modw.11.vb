@@ -208,8 +208,8 @@ Partial Module main_modw
 
         End If
 
-        ' An annotation's box corner is only checked in the Else branch, after the extents have
-        ' already been seeded.
+        ' An annotation's box corner is checked after its target point, including when the target
+        ' point seeds the extents.
         If annotation_countt <> 0 Then
             For a = 0 To annotation_countt - 1
                 If data_map_statuss = False Then
@@ -223,13 +223,13 @@ Partial Module main_modw
                     If annotation_targ_xx(a) > data_map_x2 Then data_map_x2 = annotation_targ_xx(a)
                     If annotation_targ_y(a) * -1 < data_map_y1 Then data_map_y1 = annotation_targ_y(a) * -1
                     If annotation_targ_y(a) * -1 > data_map_y2 Then data_map_y2 = annotation_targ_y(a) * -1
+                End If
 
                     If annotation_box_x(a) < data_map_x1 Then data_map_x1 = annotation_box_x(a)
                     If annotation_box_x(a) > data_map_x2 Then data_map_x2 = annotation_box_x(a)
                     If annotation_box_y(a) * -1 < data_map_y1 Then data_map_y1 = annotation_box_y(a) * -1
                     If annotation_box_y(a) * -1 > data_map_y2 Then data_map_y2 = annotation_box_y(a) * -1
 
-                End If
             Next
         End If
 
@@ -519,11 +519,13 @@ Partial Module main_modw
         tp = system_work_path & "\System\photo_log.axr"
         ' Any file error ends the listing quietly, which can leave the log missing or only partly
         ' written.
+        Dim sw_open As Boolean = False
         Try
             If System.IO.File.Exists(tp) = True Then System.IO.File.Delete(tp)
             If force_erase_and_quit = True Then Exit Sub
             If photo_Mainpath <> "" Then
                 If create_sw(tp) = True Then
+                    sw_open = True
                     Dim filu As String
                     filu = Dir(photo_Mainpath & "\*.*", FileAttribute.Normal)
                     Do
@@ -538,6 +540,12 @@ Partial Module main_modw
                 End If
             End If
         Catch
+            If sw_open = True Then
+                Try
+                    sw.Close()
+                Catch
+                End Try
+            End If
         End Try
     End Sub
     ''' <summary>
