@@ -235,7 +235,7 @@ Partial Module main_modw
                     If wik(counta) = "z" Then
                         xyz_pick_array(2, xyz_pick_count) = Val(jat)
                         jat = ""
-                        If add_vertice = xyz_count Then
+                        If add_vertice = xyz_pick_count Then
                             chk_array("xyz_pick", 7, 1, False)
                             xyz_pick_array(0, xyz_pick_count + 1) = xyz_pick_array(0, xyz_pick_count)
                             xyz_pick_array(1, xyz_pick_count + 1) = xyz_pick_array(1, xyz_pick_count)
