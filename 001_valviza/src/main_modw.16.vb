@@ -157,6 +157,7 @@ Partial Module main_modw
                                         ' when values are equal the later row wins. Example:
                                         ' selected items with values 3 and 7 give 7.
                                         VARZTEMPval = ""
+                                        Dim UFU_varz_target As Integer = -1
                                         For UFU_sidea = 0 To unpack_listval_countt - 1
                                             For UFU_counta3 = 0 To IuserVARZz_count - 1
                                                 If unpack_listval(UFU_sidea) = IuserVARZz_FIELDitem(UFU_counta3) Then
@@ -165,6 +166,7 @@ Partial Module main_modw
                                                             If Val(IuserVARZz_FIELDvalue(UFU_counta3)) >= Val(VARZTEMPval) Then
                                                                 VARZTEMPval = IuserVARZz_FIELDvalue(UFU_counta3)
                                                                 VARZTEMPmoda = IuserVARZz_FIELDmoda(UFU_counta3)
+                                                                UFU_varz_target = UFU_loj
                                                                 Exit For
                                                             End If
                                                         End If
@@ -173,7 +175,7 @@ Partial Module main_modw
                                             Next UFU_counta3
                                         Next UFU_sidea
                                         For UFU_loj = 0 To VARZz_count - 1
-                                            If VARZTEMPval <> "" Then
+                                            If VARZTEMPval <> "" And UFU_loj = UFU_varz_target Then
                                                 If VARZTEMPmoda < 0 Then VARZz_CURvalue(UFU_loj) = VARZTEMPval
                                                 If VARZTEMPmoda = 0 Then VARZz_CURvalue(UFU_loj) = CStr(Val(VARZz_CURvalue(UFU_loj)) + Val(VARZTEMPval))
                                                 If VARZTEMPmoda = 1 Then VARZz_CURvalue(UFU_loj) = CStr(Val(VARZz_CURvalue(UFU_loj)) * Val(VARZTEMPval))
@@ -559,7 +561,7 @@ Partial Module main_modw
                             ' branches keep whatever an earlier pass left there.
                             fields_formula_statuss2(UFU_cas2) = 0
                             unpack_list_stringss(fields_controldata(UFU_cas2), "|")
-                            If unpack_listval_countt < 6 Then
+                            If unpack_listval_countt < 7 Then
                                 fields_formula_statuss(UFU_cas2) = -11
                             Else
                                 ReDim gp_array(6)
@@ -747,7 +749,7 @@ Partial Module main_modw
                         If fields_aux_option_1(UFU_cas2) = 7 Then  'crown volume user area user
                             UFU_faili = False
                             unpack_list_stringss(fields_controldata(UFU_cas2), "|")
-                            If unpack_listval_countt < 6 Then
+                            If unpack_listval_countt < 8 Then
                                 fields_formula_statuss(UFU_cas2) = -11
                             Else
                                 ReDim gp_array(7)
@@ -797,7 +799,7 @@ Partial Module main_modw
                                 diams(0) = (diams(0) + diams(1) + diams(2) + diams(3)) / 4 'averaged_diam
                                 'F   "Fluted cylinder",     "M" = "Paraboloid with champfer",
                                 '    "N" = "Narrow paraboloid with champfer",     "S" = "Trunc. paraboloid" 'for crown percy shape
-                                tp = get_txta_field(gp_array(6).ToUpper)  'crown shape
+                                tp = get_txta_field(gp_array(6)).ToUpper  'crown shape
                                 If tp = "" Then
                                     fields_formula_statuss2(UFU_cas2) = 9
                                     fields_formula_statuss(UFU_cas2) = -3
@@ -979,7 +981,7 @@ Partial Module main_modw
                 For UFU_cas2 = 0 To fields_count - 1
                     If fields_typk(UFU_cas2) = 200 Or fields_typk(UFU_cas2) = 202 Then
                         'calcuate formula user values
-                        If fields_formula_statuss(UFU_cas2) <= 0 Then
+                        If fields_formula_statuss(UFU_cas2) = 0 Then
                             fields_data_error(UFU_cas2) = 2    'formula cannot calculate
                             make_field_error(make_error_dump, 5, UFU_cas2, -8, 0) 'formula cannot calculate
                             fields_userdata(UFU_cas2) = "Error"
@@ -1672,9 +1674,9 @@ Partial Module main_modw
                                         If UFU_genflag = False Then diams(0) = diams(0) * 2
 
                                         If proceed_gfx = True Then
-                                            ' Each accepted size is stored back at its own index
-                                            ' as a diameter.
-                                            valers(UFU_ako) = (diams(0))
+                                            ' Each accepted size is stored back, in order, at the
+                                            ' next kept index as a diameter.
+                                            valers(new_valers_count) = (diams(0))
                                             new_valers_count = CShort(new_valers_count + 1)
                                         End If
                                     Next UFU_ako
@@ -2468,7 +2470,7 @@ Partial Module main_modw
                                         drawstak_colour(drawstak_count) = UFU_dis_colour
                                         drawstak_type(drawstak_count) = 1
                                         load_hatch_gear(UFU_counta3, drawstak_count)
-                                        If sort_array_counter >= 2 Then Form1.do_global_CANOPY_mergeyy_ROTATe(-1, drawstak_count, False)
+                                        If sort_array_counter >= 1 Then Form1.do_global_CANOPY_mergeyy_ROTATe(-1, drawstak_count, False)
                                         UFU_some_thing_plotted = True
                                     End If
 
