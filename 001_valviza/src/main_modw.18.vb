@@ -249,7 +249,7 @@ Partial Module main_modw
                         Next
                     Else ' add array to stored_array
                         dex = result_count
-                        If dex < result_count_store Then dex = result_count_store
+                        If dex > result_count_store Then dex = result_count_store
                         For i = 0 To dex - 1
                             result_double_storea(i) = result_double_storea(i) + result_double(i)
                         Next
@@ -265,7 +265,7 @@ Partial Module main_modw
                         Next
                     Else ' divide array by stored_array  of results
                         dex = result_count
-                        If dex < result_count_store Then dex = result_count_store
+                        If dex > result_count_store Then dex = result_count_store
                         For i = 0 To dex - 1
                             result_double_storea(i) = result_double_storea(i) / result_double(i)
                         Next
@@ -280,7 +280,7 @@ Partial Module main_modw
                         Next
                     Else ' multiply saved with cureent arraya
                         dex = result_count
-                        If dex < result_count_store Then dex = result_count_store
+                        If dex > result_count_store Then dex = result_count_store
                         For i = 0 To dex - 1
                             result_double_storea(i) = result_double_storea(i) * result_double(i)
                         Next
@@ -288,11 +288,13 @@ Partial Module main_modw
                 End If
             End If
             ' Unlike asv, dsv and msv, a single current value is not spread here; entries pair by
-            ' index over the current count only. With saved 10,20,30 and current 4, ssv gives
+            ' index over the shorter count only. With saved 10,20,30 and current 4, ssv gives
             ' 6,20,30 while asv gives 14,24,34.
             If form1 = "ssv" Then 'subtract results array from savedresults with corresponding index numbers
                 If result_stored = True Then
-                    For i = 0 To result_count - 1
+                    dex = result_count
+                    If dex > result_count_store Then dex = result_count_store
+                    For i = 0 To dex - 1
                         result_double_storea(i) = result_double_storea(i) - result_double(i)
                     Next
                 End If
@@ -570,6 +572,7 @@ Partial Module main_modw
             Else
                 ' Each entry after the first is preceded by a comma; CStr formats with the current
                 ' culture.
+                fields_userdata(findex) = ""
                 For xe = 0 To result_count - 1
                     If xe <> 0 Then fields_userdata(findex) = fields_userdata(findex) + ","
                     fields_userdata(findex) = fields_userdata(findex) + CStr(result_double(xe))
