@@ -18,17 +18,23 @@ Partial Module main_modw
             If Form1.epb.Height <= 10 Then Return
 
 
+            If e_gra IsNot Nothing Then e_gra.Dispose()
             e_bit = New Bitmap(Form1.epb.Width, Form1.epb.Height)
             e_gra = Graphics.FromImage(e_bit)
+            Dim old_ima As Image = Form1.epb.Image
             Form1.epb.Image = e_bit
+            If old_ima IsNot Nothing Then old_ima.Dispose()
 
         Else
 
             If juga.epb.Width <= 10 Then Return
             If juga.epb.Height <= 10 Then Return
+            If e_gra IsNot Nothing Then e_gra.Dispose()
             e_bit = New Bitmap(juga.epb.Width, juga.epb.Height)
             e_gra = Graphics.FromImage(e_bit)
+            Dim old_imaj As Image = juga.epb.Image
             juga.epb.Image = e_bit
+            If old_imaj IsNot Nothing Then old_imaj.Dispose()
         End If
 
         ' The defaults below survive only when edit_field_sizerr is outside 0 to 2. Each preset
@@ -133,7 +139,7 @@ Partial Module main_modw
         ' The scroll value is checked against the column count from the previous draw, because the
         ' count is reset at the next step and rebuilt during this pass. Column pitch is title +
         ' control + 8, so at size 0 with scroll 2 drawing starts at x = -(35+125+8)*2 = -336.
-        If edit_scrn_scroll_val > edit_scrn_last_column_count Then edit_scrn_scroll_val = 0
+        If edit_scrn_scroll_val >= edit_scrn_last_column_count Then edit_scrn_scroll_val = 0
         DES_es_column_runna_x = (DES_es_title_width + DES_es_control_width + 8) * edit_scrn_scroll_val * -1
 
         edit_scrn_last_column_count = 1
@@ -281,6 +287,7 @@ Partial Module main_modw
             End If
 
             atext = fields_edittitle(DES_cas)
+            If pb_txta IsNot Nothing Then pb_txta.Dispose()
             If edit_field_sizerr = 2 Then pb_txta = New Font("Microsoft Sans Serif", 12, GraphicsUnit.Pixel) Else pb_txta = New Font("Microsoft Sans Serif", 10, GraphicsUnit.Pixel)
 
             If fields_typk(DES_cas) = 120 Or fields_typk(DES_cas) = 102 Then
@@ -358,6 +365,7 @@ Partial Module main_modw
             fields_cont_rect(DES_cas).Width = drawRect.Width
             fields_cont_rect(DES_cas).Height = drawRect.Height
 
+            pb_txta.Dispose()
             pb_txta = New Font("Microsoft Sans Serif", DES_kontrol_txt_hgtt, GraphicsUnit.Pixel)
             e_gra.DrawString(DES_kontexttt, pb_txta, cell_txt_col, drawRect, format_modablee)
 
@@ -373,6 +381,7 @@ Partial Module main_modw
                 cell_bg_col.Color = Color.LightYellow
                 e_gra.FillRectangle(cell_bg_col, drawRect)
                 e_gra.DrawRectangle(gp_pen, drawRect)
+                pb_txta.Dispose()
                 pb_txta = New Font("Microsoft Sans Serif", 10, GraphicsUnit.Pixel)
                 e_gra.DrawString("+" & DES_do_a_overflow_txt, pb_txta, cell_txt_col, drawRect, format_centree)
             End If
@@ -415,6 +424,7 @@ Partial Module main_modw
                     If fields_aux_option_1(DES_cas) = 3 Then
                         tp = ">>"
                     End If
+                    pb_txta.Dispose()
                     If edit_field_sizerr > 0 Then pb_txta = New Font("Microsoft Sans Serif", 18, GraphicsUnit.Pixel) Else pb_txta = New Font("Microsoft Sans Serif", 12, GraphicsUnit.Pixel)
                     e_gra.DrawString(tp, pb_txta, cell_txt_col, drawRect, format_centree)
 
@@ -439,6 +449,7 @@ Partial Module main_modw
                     tp = "?"
                     If fields_aux_option_2(DES_cas) = 2 Then tp = ">"
                     If fields_aux_option_2(DES_cas) = 3 Then tp = ">>"
+                    pb_txta.Dispose()
                     If edit_field_sizerr > 0 Then pb_txta = New Font("Microsoft Sans Serif", 18, GraphicsUnit.Pixel) Else pb_txta = New Font("Microsoft Sans Serif", 12, GraphicsUnit.Pixel)
                     e_gra.DrawString(tp, pb_txta, cell_txt_col, drawRect, format_centree)
 
