@@ -14,7 +14,7 @@ Partial Module main_modw
         Dim exists As Boolean
         insert_number = ""
         Do
-            dname = System.IO.Path.GetDirectoryName(pathy) + System.IO.Path.DirectorySeparatorChar + noex + insert_number + ex
+            dname = System.IO.Path.Combine(If(System.IO.Path.GetDirectoryName(pathy), ""), noex + insert_number + ex)
             exists = System.IO.File.Exists(dname)
             If (exists = False) Then Exit Do
             ' First try has no number, then 1, 2 and so on before the extension: report.txt,
