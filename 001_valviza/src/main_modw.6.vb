@@ -215,10 +215,13 @@ Partial Module main_modw
         If sel < kav.Items.Count Then kav.SelectedIndex = sel
     End Sub
     ''' <summary>
-    ''' No selection and the blank entry both read back as factor 1.
+    ''' With no selection, typed text that reads as a number is returned as that factor. The blank
+    ''' entry, or text that is not a number, reads back as factor 1.
     ''' </summary>
     Friend Function unload_a_unit_cb(ByVal kav As ComboBox) As Decimal
         If kav.SelectedIndex = -1 Then
+            Dim cust As Decimal
+            If Decimal.TryParse(kav.Text, cust) Then unload_a_unit_cb = cust : Exit Function
             unload_a_unit_cb = 1 : Exit Function
         ElseIf kav.SelectedIndex = 0 Then
             unload_a_unit_cb = 1 : Exit Function
