@@ -186,7 +186,7 @@ Partial Module main_modw
         m_grid(grid_count) = 10.0
         grid_count += 1
         '======== 51 point to 25 points increase
-        b_grid(grid_count) = 100.0
+        b_grid(grid_count) = 50.0
         m_grid(grid_count) = 25.0
         grid_count += 1
         '======== 101 point to 50 points increase
@@ -272,6 +272,7 @@ Partial Module main_modw
         Dim i As Integer
         For i = 0 To rule_count - 1
             sms = sms & rule_commandd(i)
+            If rule_layer(i) = "" And rule_val1(i) = "" And rule_val2(i) = "" Then sms = sms & "#"
             If rule_layer(i) <> "" Then sms = sms & "l" & rule_layer(i) & "#"
             If rule_val1(i) <> "" Then sms = sms & "u" & rule_val1(i) & "#"
             If rule_val2(i) <> "" Then sms = sms & "v" & rule_val2(i) & "#"
@@ -358,6 +359,7 @@ Partial Module main_modw
     ''' </summary>
     Friend Function format_number_into_thousands_no_decimal(numa As Integer) As String
         Dim num As String = Trim(numa.ToString)
+        If numa < 0 AndAlso numa <> Integer.MinValue Then Return "-" & format_number_into_thousands_no_decimal(-numa)
         '=======================================   
         If Len(num) <= 3 Then Return num
         '=======================================   
