@@ -178,6 +178,7 @@ Partial Friend Class map_settings
         ccdesc_tb.Text = ""
         text1_combo.Text = ""
         text2_combo.Text = ""
+        text3_combo.Text = ""
     End Sub
 
     ''' <summary>
