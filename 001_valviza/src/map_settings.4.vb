@@ -194,6 +194,7 @@ Partial Class map_settings
 
         ' The hold string is replaced by the editor's text however the dialog was closed.
         Hlayer_rule_holdd = layer_rule_formm.tran_rule_string
+        layer_rule_formm.Dispose()
 
     End Sub
 
@@ -205,6 +206,7 @@ Partial Class map_settings
 
         ' The hold string is replaced by the editor's text however the dialog was closed.
         Hc_rule_hold = layer_rule_formm.tran_rule_string
+        layer_rule_formm.Dispose()
 
     End Sub
 
@@ -227,7 +229,8 @@ Partial Class map_settings
         layer_rule_formm.tran_rule_string = rul
         layer_rule_formm.rule_edit_type = typ
         layer_rule_formm.ShowDialog()
-        Return layer_rule_formm.tran_rule_string
+        do_rule_edit = layer_rule_formm.tran_rule_string
+        layer_rule_formm.Dispose()
     End Function
 
     Private Sub show_colour_swatch(ByVal cb As ComboBox, ByVal lab As Label)
