@@ -756,7 +756,7 @@ Friend Class mod_form
                 ' opens the editor; a click on any other field just selects it.
                 If fields_cont_rect(i).Contains(pt) Then
                     If modification_index = i Then
-                        Edititarr()
+                        If fields_typk(i) <> 100 Then Edititarr()
                         Return
                     End If
                     modification_index = i
