@@ -43,6 +43,8 @@ Public Class mult_pick_mod
             MOD_PLOT_DIA_field = read_field_combo.Text
             MOD_PLOT_DIA_FACTOR = Val(read_mod_lab.Text)
             MOD_PLOT_DIA_MM = read_mm_cb.Checked
+        Else
+            Force_read_DIAM_mode = False
         End If
         CLONE_modar = clone_cb.Checked
         vert_ret = 1
