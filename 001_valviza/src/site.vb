@@ -102,6 +102,9 @@ Public Class site
         ' Guards against re-entry while the rows are being rebuilt.
         If doing_dizp Then Exit Sub
         doing_dizp = True
+        Do While flp.Controls.Count > 0
+            flp.Controls(0).Dispose()
+        Loop
         flp.Controls.Clear()
         If naza_count <= 0 Then
             current_naza = -1
@@ -255,6 +258,7 @@ Public Class site
                 Loop
 
                 naza_utextt(current_naza) = stk
+                naza_changes = True
             End If
         End If
 
@@ -318,6 +322,7 @@ Public Class site
                 End If
                 If tp <> jolak Then
                     naza_utextt(current_naza) = tp
+                    naza_changes = True
                 End If
             End If
         End If
@@ -334,7 +339,10 @@ Public Class site
             AXIOMM.ShowDialog()
 
             If AXIOMM.axiom_return_status >= 0 Then
-                If AXIOMM.ret_texti(0) <> jolak Then naza_utextt(current_naza) = AXIOMM.ret_texti(0)
+                If AXIOMM.ret_texti(0) <> jolak Then
+                    naza_utextt(current_naza) = AXIOMM.ret_texti(0)
+                    naza_changes = True
+                End If
             End If
         End If
 
@@ -352,6 +360,7 @@ Public Class site
                 ' For type 120 the dialog result is rebuilt into one text line from the combo
                 ' state loaded by loadup_cb_fieldyy.
                 naza_utextt(current_naza) = return_cb_fieldy_as_textline_for_sitefield()
+                naza_changes = True
             End If
         End If
 
