@@ -219,7 +219,7 @@ Module table_template_mod
 
         Try
 
-            Dim bmp As New Bitmap(flop.Width, flop.Height)
+            Using bmp As New Bitmap(flop.Width, flop.Height)
             draw_to_bitmapp(flop, bmp, 0, 0)
 
 
@@ -230,6 +230,7 @@ Module table_template_mod
                 If IO.File.Exists(filenamea) Then IO.File.Delete(filenamea)
                 bmp.Save(filenamea, Imaging.ImageFormat.Png)
             End If
+            End Using
 
         Catch
             ' Any drawing, clipboard or file error returns -1, which the caller counts as a failed
@@ -1042,6 +1043,7 @@ Module table_template_mod
         ReDim edited_namee(0)
         ReDim edited_OLDnamee(0)
         ReDim edited_aux(0)
+        edited_countt = 0
 
         flop.Controls.Clear()
         redim_templata(0)
