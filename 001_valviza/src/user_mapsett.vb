@@ -156,7 +156,7 @@ Friend Class user_mapsett
         load_textline_map_field_combo()
 
         If mapsett_rot_flagg = True Then rota_cb.Checked = True
-        rota_lab.Text = CStr(mapsett_rot_angla)
+        rota_lab.Text = mapsett_rot_angla.ToString(System.Globalization.CultureInfo.InvariantCulture)
 
 
         iga = False
@@ -260,13 +260,13 @@ Friend Class user_mapsett
     Private Sub rota_lab_Click(sender As Object, e As EventArgs) Handles rota_lab.Click
         tp = do_remote_valar("Select Value for Rotate", 0, 10, rota_lab.Text, 2)
         If tp = "" Then Exit Sub
-        ' An empty reply cancels. Text that is not a number becomes 0, which passes the range
-        ' check.
-        If Val(tp) < -359 Or Val(tp) > 359 Then
+        ' An empty reply cancels; any other reply is a number written in the current culture.
+        Dim ang As Double = CDbl(tp)
+        If ang < -359 Or ang > 359 Then
             MsgBox("Value must be between -359 and 359.", MsgBoxStyle.Critical, "Error")
             Exit Sub
         Else
-            rota_lab.Text = CStr(Val(tp))
+            rota_lab.Text = ang.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
     End Sub
 End Class
