@@ -224,8 +224,9 @@ Module Map_routinez
         While sr.Peek >= 0
             tp = Trim(sr.ReadLine)
             ' Only lines of three or more characters starting with "@" count: a two-character tag,
-            ' then the value from the third character. Separator lines and blanks are skipped.
-            If Len(tp) > 2 Then
+            ' then the value from the third character. Separator lines and blanks are skipped; a
+            ' bare "@E" is kept as an empty text entry.
+            If Len(tp) > 2 Or tp = "@E" Then
                 If Mid(tp, 1, 1) = "@" Then
                     If Mid(tp, 1, 2) = "@5" Then dxf_map_x1 = CDbl(Mid(tp, 3, Len(tp) - 2))
                     If Mid(tp, 1, 2) = "@6" Then dxf_map_x2 = CDbl(Mid(tp, 3, Len(tp) - 2))
@@ -281,6 +282,7 @@ Module Map_routinez
         End If
         Return (1)
 erep:
+        If sr IsNot Nothing Then sr.Close()
         do_msgboz("Unknown Error on load system map", "", -1, "")
 
         Return (-1)
@@ -368,7 +370,12 @@ erep:
 
             sw.Close()
 
-        Catch : save_true_mapdata = False : Exit Function
+        Catch
+            Try
+                If sw IsNot Nothing Then sw.Close()
+            Catch
+            End Try
+            save_true_mapdata = False : Exit Function
         End Try
 
         save_true_mapdata = True
