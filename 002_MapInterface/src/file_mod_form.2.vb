@@ -162,10 +162,10 @@ Partial Public Class file_mod_form
         lat0 = lat * deg2rad
         zone = 1 + System.Math.Floor((lon + 180) / 6)
         ' For example, lat 51.5 gives floor(131.5/8) + 2 = 18, and Mid picks the 19th letter, "U".
-        ' A latitude of exactly 72 or 84, or one at or below −80, leaves utm_shift at 0 and gives
+        ' A latitude of exactly 84, or one at or below −80, leaves utm_shift at 0 and gives
         ' "A".
         If (lat > -80 And lat < 72) Then utm_shift = (System.Math.Floor((lat + 80) / 8) + 2)
-        If (lat > 72 And lat < 84) Then utm_shift = 21
+        If (lat >= 72 And lat < 84) Then utm_shift = 21
         If (lat > 84) Then utm_shift = 23
         lon0 = -180 + ((zone - 1) * 6) + 3
 
@@ -318,6 +318,7 @@ Partial Public Class file_mod_form
     End Function
 
     Private Sub dxf_copy_to_mbit()
+        If c_gra IsNot Nothing Then c_gra.Dispose()
         c_gra = Graphics.FromImage(c_bitt)
         q_gra.DrawImage(c_bitt, 0, 0)
     End Sub
@@ -420,11 +421,11 @@ Partial Public Class file_mod_form
         sukunut = ""
         For i = 1 To Len(muj)
             c = Mid(muj, i, 1)
-            ' The character after %% is consumed: c, d and p become Ø, º and ±, %%% gives %, and
+            ' The character after %% is consumed: c, d and p become Ø, ° and ±, %%% gives %, and
             ' any other character is dropped.
             If per_one And per_two Then
                 If c = "c" Then sukunut &= Chr(216)
-                If c = "d" Then sukunut &= Chr(186)
+                If c = "d" Then sukunut &= Chr(176)
                 If c = "p" Then sukunut &= Chr(177)
                 If c = "%" Then sukunut &= "%"
                 per_one = False
@@ -475,8 +476,13 @@ Partial Public Class file_mod_form
                             pm_fmt = False
                             pm_fnt = True
                         End If
+                        If c = "T" Or c = "p" Then                     'tracking, paragraph
+                            pm_fmt = False
+                            pm_fnt = True
+                        End If
+                        pm_fmt = False
                     Else
-                        ' A % is never copied itself; it is only counted toward a %% sequence.
+                        ' A % is held back until the next character shows whether it starts a %% sequence.
                         If c = "%" Then
                             If per_one Then
                                 per_two = True
@@ -484,6 +490,8 @@ Partial Public Class file_mod_form
                                 per_one = True
                             End If
                         Else
+                            If per_one Then sukunut &= "%"
+                            per_one = False
                             If c = "}" Then                       'closing brackets
                                 per_one = False
                                 per_two = False
@@ -507,6 +515,7 @@ Partial Public Class file_mod_form
                 End If
             End If
         Next i
+        If per_one And Not per_two Then sukunut &= "%"
 
         ' A leading ';' is removed only if the text was changed and more than one character
         ' remains.
