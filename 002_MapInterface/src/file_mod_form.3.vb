@@ -121,19 +121,24 @@ Partial Public Class file_mod_form
             If doing_header1 = False Then
                 If doing_header2 Then
                     If Val(line1) <> 1 Then
+                        sr.Close()
                         Return -11
                     End If
                     ' These version strings are refused with -10; any other value is accepted.
                     If line2.ToUpper = "AC1006" Then
+                        sr.Close()
                         Return -10
                     End If
                     If line2.ToUpper = "AC1009" Then
+                        sr.Close()
                         Return -10
                     End If
                     If line2.ToUpper = "AC1012" Then
+                        sr.Close()
                         Return -10
                     End If
                     If line2.ToUpper = "AC1014" Then
+                        sr.Close()
                         Return -10
                     End If
 
@@ -146,6 +151,7 @@ Partial Public Class file_mod_form
                 ' Reaching ENTITIES before a version was read returns -11, the same as a $ACADVER
                 ' not followed by code 1.
                 If Val(line1) = 2 And line2.ToUpper = "ENTITIES" Then
+                    sr.Close()
                     Return -11
                 End If
 
@@ -563,7 +569,7 @@ Partial Public Class file_mod_form
                                                         Exit Do
                                                     Else
                                                         If crslt = 2 Then
-                                                            If line_op_count > 1 Then
+                                                            If line_op_count > 0 Then
                                                                 Call chk_dxf_array("lip", 1000, 1, False)
                                                                 lipoka(0, lipoo_total) = 29
                                                                 lipoka(1, lipoo_total) = cur_layerr
@@ -650,7 +656,7 @@ Partial Public Class file_mod_form
                                                     End If
                                                 Loop While crslt <> 0
 
-                                                If line_op_count > 1 Then
+                                                If line_op_count > 1 Or (line_op_count = 1 AndAlso cyppx > 0 AndAlso poly_dump_closedd) Then
                                                     Call chk_dxf_array("lip", 1000, 1, False)
                                                     lipoka(0, lipoo_total) = 29
                                                     lipoka(1, lipoo_total) = cur_layerr
@@ -2548,6 +2554,7 @@ skipper:
                     ctrx = 0
                     Application.DoEvents()
                     If abort_dxf_conv Then
+                        sr.Close()
                         Return -15
                     End If
                     ' The mes flags keep each message from repeating on later checks within the
@@ -2817,6 +2824,7 @@ skipper:
         Return 0
 
 err1:
+        If sr IsNot Nothing Then sr.Close()
         Return -13
     End Function
 End Class
