@@ -45,7 +45,7 @@ Partial Public Class file_mod_form
         ' sets it.
         doing_shp_reduce = False
         shp_output_entity_countt = 0
-        br = New System.IO.BinaryReader(System.IO.File.Open(cux, IO.FileMode.Open))
+        br = New System.IO.BinaryReader(System.IO.File.Open(cux, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
 
         If read_shp_header() = False Then
             br.Close()
@@ -92,7 +92,7 @@ Partial Public Class file_mod_form
         shp_output_entity_countt = 0
         ' The first pass closed the reader, so the file is reopened and its header read again to
         ' reach the first record.
-        br = New System.IO.BinaryReader(System.IO.File.Open(cux, IO.FileMode.Open))
+        br = New System.IO.BinaryReader(System.IO.File.Open(cux, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
 
         If read_shp_header() = False Then
             br.Close()
@@ -469,9 +469,10 @@ eR1:
                 ' holds the start and end angles. The angles are not scaled.
                 px1 = lipod_xy_stak(0, lpij + 2) * skx
                 py1 = lipod_xy_stak(1, lpij + 2) * sky
-                pz1 = lipod_xy_stak(0, lpij) * skx
+                pz1 = lipod_xy_stak(0, lpij) * Math.Abs(skx)
                 py2 = lipod_xy_stak(0, lpij + 1)
                 pz2 = lipod_xy_stak(1, lpij + 1)
+                If skx < 0 Then py2 = (py2 + 180) Mod 360 : pz2 = (pz2 + 180) Mod 360
                 If rotak <> 0 Then
                     x1 = get_distance_Doublee(0, 0, px1, py1)
                     If Double.IsNaN(x1) Then
