@@ -44,16 +44,18 @@ Partial Public Class file_mod_form
                 d64 = br.ReadDouble() : pt_arra(0, j) = d64
                 d64 = br.ReadDouble() : pt_arra(1, j) = d64
             Next
-            ' Types 13 and 15 carry a Z range, one Z per point, then an M range and one M per
-            ' point. They are read and thrown away only to reach the next record. Nothing seeks by
-            ' the content length, so the bytes read must match exactly.
+            ' Types 13 and 15 carry a Z range, one Z per point, then, when the content length leaves
+            ' room, an M range and one M per point. They are read and thrown away only to reach the
+            ' next record. Nothing seeks by the content length, so the bytes read must match exactly.
             If shp_rec_shptyp = 15 Or shp_rec_shptyp = 13 Then ' polyline z
                 d64 = br.ReadDouble()
                 d64 = br.ReadDouble()
                 For j = 0 To shp_rec_numpoints - 1 : d64 = br.ReadDouble() : Next
-                d64 = br.ReadDouble()
-                d64 = br.ReadDouble()
-                For j = 0 To shp_rec_numpoints - 1 : d64 = br.ReadDouble() : Next
+                If shp_rec_clen * 2L >= 76L + 4L * shp_rec_numparts + 32L * shp_rec_numpoints Then
+                    d64 = br.ReadDouble()
+                    d64 = br.ReadDouble()
+                    For j = 0 To shp_rec_numpoints - 1 : d64 = br.ReadDouble() : Next
+                End If
             End If
             ' Types 23 and 25 carry only the M range and one M per point.
             If shp_rec_shptyp = 23 Or shp_rec_shptyp = 25 Then ' polyline m
@@ -106,7 +108,7 @@ Partial Public Class file_mod_form
                         If stor = True Then
                             If doing_shp_reduce = True Then
                                 doing_shp_reduce_countt -= 1
-                                If doing_shp_reduce_countt >= 0 Then Return True
+                                If doing_shp_reduce_countt >= 0 Then Continue For
                                 doing_shp_reduce_countt = doing_shp_reduce_count_reset
                             End If
                             If targg = 0 Then
@@ -184,16 +186,16 @@ Partial Public Class file_mod_form
                 northing = pt_arra(1, k)
                 northing = -northing
                 If extract_it = True Then
-                    If easting < extract_x1 Then Return True
-                    If easting > extract_x2 Then Return True
-                    If northing < extract_y1 Then Return True
-                    If northing > extract_y2 Then Return True
+                    If easting < extract_x1 Then Continue For
+                    If easting > extract_x2 Then Continue For
+                    If northing < extract_y1 Then Continue For
+                    If northing > extract_y2 Then Continue For
                 End If
                 shp_output_entity_countt += 1
                 If stor = True Then
                     If doing_shp_reduce = True Then
                         doing_shp_reduce_countt -= 1
-                        If doing_shp_reduce_countt >= 0 Then Return True
+                        If doing_shp_reduce_countt >= 0 Then Continue For
                         doing_shp_reduce_countt = doing_shp_reduce_count_reset
                     End If
                     If targg = 0 Then
