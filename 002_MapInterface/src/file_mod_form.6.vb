@@ -397,6 +397,7 @@ cheker:             is_duped = False
                         lipod_rz_stak_idd(zp2) = lipod_rz_stak_idd(zp1)
                         lipod_rz_stak_data(zp2) = lipod_rz_stak_data(zp1)
                         zp2 += 1
+                        If lipod_rz_stak_idd(zp1) < 0 Then zap = False
                     End If
                 End If
             Next zp1
