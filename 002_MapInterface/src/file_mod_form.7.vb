@@ -144,10 +144,10 @@ Again1z:        For k = 0 To circy_count - 1
 ' Flood fill: an unassigned circle joins when its centre distance to a member is at most the sum
 ' of both radii, so touching counts. Passes repeat until one adds nobody, so a chain of touching
 ' circles ends up in one family.
-Again2:             For k = 0 To circy_count - 1
+Again2:             xst = False
+                    For k = 0 To circy_count - 1
                         If circy_rad(k) > 0.0# Then
                             If circy_famy(k) = family_countt Then
-                                xst = False
                                 For kk = 0 To circy_count - 1
                                     If circy_rad(kk) > 0.0# Then
                                         If k <> kk Then
