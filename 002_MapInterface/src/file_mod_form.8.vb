@@ -16,6 +16,7 @@ Partial Public Class file_mod_form
 		If boun_boxx_dspit = True Then
 			' always draw in black
 			dspar_pen.Color = Color.Black
+			dspar_pen.Width = 1.0F
 		Else
 			' do colouring and black if not current screen
 			dspar_pen.Width = 1.0F
@@ -149,7 +150,7 @@ Partial Public Class file_mod_form
 								If boun_boxx_markit = True Then lipstat(gp_mint) = True
 								q_gra.DrawLines(Pens.Magenta, gp_com)
 								ents_drawn_counta += 1
-								Return False
+								Return True
 							End If
 						End If
 					End If
@@ -238,7 +239,7 @@ Partial Public Class file_mod_form
 								If boun_boxx_markit = True Then lipstat(gp_mint) = True
 								q_gra.DrawLines(Pens.Magenta, gp_com)
 								ents_drawn_counta += 1
-								Return False
+								Return True
 							End If
 						End If
 					End If
@@ -658,6 +659,7 @@ Partial Public Class file_mod_form
 				Return False
 			End If
 
+			If pb_txta IsNot Nothing Then pb_txta.Dispose()
 			pb_txta = New Font("Microsoft Sans Serif", sx1, GraphicsUnit.Pixel)
 			xx1 = (lipod_xy_stak(0, lipodixx(gp_mint) + 2) - view_xx) / zoom_rrate
 			yy1 = (lipod_xy_stak(1, lipodixx(gp_mint) + 2) - view_yy) / zoom_rrate
