@@ -356,9 +356,9 @@ Partial Public Class file_mod_form
         For i = 0 To mmod.lipoo_total - 1
             mmod.lipkode(i) = lipoka(0, i)
             i3 = lipoka(1, i)
-            ' Layers are capped at 255 above, so a layer index over 255 falls back to layer 0
+            ' Layers are capped at 255 above, so a layer index over 254 falls back to layer 0
             ' rather than pointing past the layer table.
-            If i3 > 255 Then
+            If i3 > 254 Then
                 i3 = 0
             End If
             mmod.liplayy(i) = i3
