@@ -513,9 +513,9 @@ jumpy:
         ofd.InitialDirectory = ""
         ofd.FileName = ""
         tp = "(ESRI format) Shape File"
+        ofd.Title = tp
         If typi = 0 Then ofd.Title = "Open " & tp
         If typi = 1 Then ofd.Title = "Merge " & tp
-        ofd.Title = tp
         ofd.Filter = "SHP Files [SHP]|*.shp"
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
             dxf_tc.SelectedIndex = 1
