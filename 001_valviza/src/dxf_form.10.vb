@@ -395,6 +395,7 @@ kko:    Return (tyout)
         ' With unsaved changes, the user must confirm before the map is discarded.
         If mapa_changes AndAlso do_yesno_box("changes_smp", "") = False Then Exit Sub
         changez_map = False
+        mapa_changes = False
         reset_to_no_mapp()
 
     End Sub
