@@ -100,6 +100,18 @@ Public Class CadExportTests
     End Sub
 
     <Fact>
+    Public Sub Mtext_label_whose_first_line_is_empty_starts_its_mtext_command()
+        SmallDatabase()
+        data(1) = "NAME#" & vbCrLf & "Ash~SVK#t~SVX#7x8y0z~"
+        Dim p As String = DxfTests.TempFile(".scr")
+        Build("bs_but", p, Sub(f)
+                               f.marked_rb.Checked = True
+                               f.mtext_cb.Checked = True
+                           End Sub)
+        Assert.True(Has(File.ReadAllLines(p), "-mtext", "7,8,0", "h", "1", "j", "tl", "w", "2", "Ash", ""))
+    End Sub
+
+    <Fact>
     Public Sub Dxf_file_reads_back_through_the_dxf_reader_with_its_basepoint()
         SmallDatabase()
         Dim p As String = DxfTests.TempFile(".dxf")

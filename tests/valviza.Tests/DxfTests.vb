@@ -119,6 +119,54 @@ Public Class DxfTests
     End Sub
 
     <Fact>
+    Public Sub Bulged_polylines_keep_every_straight_edge_in_both_programs()
+        ' Closed: two arcs then the closing line; and an arc, a line, then an arc back to the start.
+        Dim dxf As String = "0;SECTION;2;HEADER;9;$ACADVER;1;AC1015;0;ENDSEC;" &
+            "0;SECTION;2;TABLES;0;TABLE;2;LAYER;70;1;0;LAYER;100;AcDbLayerTableRecord;2;Walls;70;0;62;1;0;ENDTAB;0;ENDSEC;" &
+            "0;SECTION;2;ENTITIES;" &
+            "0;LWPOLYLINE;100;AcDbEntity;8;Walls;100;AcDbPolyline;90;3;70;1;10;0;20;0;42;0.5;10;10;20;0;42;0.5;10;10;20;10;" &
+            "0;LWPOLYLINE;100;AcDbEntity;8;Walls;100;AcDbPolyline;90;3;70;1;10;100;20;0;42;0.5;10;110;20;0;10;110;20;10;42;0.5;" &
+            "0;ENDSEC;0;EOF"
+        Dim p As String = TempFile(".dxf")
+        File.WriteAllText(p, Join(dxf.Split(";"c), vbCrLf) & vbCrLf)
+        For Each f As Form In New Form() {New dxf_form, New Map_Interface.file_mod_form}
+            Click(f, "OpenDXFMapFileToolStripMenuItem", p, TempFile(".axm"))
+            Assert.Equal("AAAAPP WALLS", Kinds())
+            f.Dispose()
+        Next
+        main_modw.database_LIVE_Npath = ""
+    End Sub
+
+    <Fact>
+    Public Sub Mtext_codes_and_percent_signs_become_plain_text_in_both_programs()
+        For Each f As Form In New Form() {New dxf_form, New Map_Interface.file_mod_form}
+            Assert.Equal("Oak", Inv(f, "strip_mtext", "\pxqc;Oak"))
+            Assert.Equal("50% of 90" & ChrW(176), Inv(f, "strip_mtext", "50% of 90%%d"))
+            f.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>Writes a one-record shape file of the given type: a line from (0, 0) to (10, 0), then what follows its points.</summary>
+    Private Shared Function ShapeFile(name As String, typ As Integer, ParamArray after() As Double) As String
+        Dim dir As String = TempFile("")
+        Directory.CreateDirectory(dir)
+        Dim p As String = IO.Path.Combine(dir, name & ".shp")
+        Using bw As New BinaryWriter(File.Create(p))
+            Dim be As Action(Of Integer) = Sub(v) bw.Write(BitConverter.GetBytes(v).Reverse().ToArray())
+            be(9994) : be(0) : be(0) : be(0) : be(0) : be(0) : be(0)
+            bw.Write(1000) : bw.Write(typ)
+            For Each d As Double In {0, 0, 10, 10, 0, 0, 0, 0} : bw.Write(d) : Next
+            be(1) : be(40 + 4 * after.Length)
+            bw.Write(typ)
+            For Each d As Double In {0, 0, 10, 0} : bw.Write(d) : Next
+            bw.Write(1) : bw.Write(2) : bw.Write(0)
+            For Each d As Double In {0, 0, 10, 0} : bw.Write(d) : Next
+            For Each d As Double In after : bw.Write(d) : Next
+        End Using
+        Return p
+    End Function
+
+    <Fact>
     Public Sub Shape_file_opens_as_lines_on_a_layer_named_after_it()
         Dim dir As String = TempFile("")
         Directory.CreateDirectory(dir)
@@ -138,6 +186,22 @@ Public Class DxfTests
             Click(f, "LoadShapeFileshpToolStripMenuItem", p)
         End Using
         Assert.Equal("LL Roads", Kinds())
+    End Sub
+
+    <Fact>
+    Public Sub Shape_file_open_in_another_program_and_a_z_line_without_m_values_open_in_both_programs()
+        ' A z line: its z range and one z a point, and no m range.
+        Dim z As String = ShapeFile("Pipes", 13, 0, 0, 0, 0)
+        Dim held As String = ShapeFile("Roads", 3)
+        For Each f As Form In New Form() {New dxf_form, New Map_Interface.file_mod_form}
+            Click(f, "LoadShapeFileshpToolStripMenuItem", z)
+            Assert.Equal("L Pipes", Kinds())
+            Using other = File.Open(held, FileMode.Open, FileAccess.Read, FileShare.Read)
+                Click(f, "LoadShapeFileshpToolStripMenuItem", held)
+            End Using
+            Assert.Equal("L Roads", Kinds())
+            f.Dispose()
+        Next
     End Sub
 
     <Fact>

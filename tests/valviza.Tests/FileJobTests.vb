@@ -195,6 +195,36 @@ Public Class FileJobTests
     End Sub
 
     <Fact>
+    Public Sub Axc_names_pair_in_every_entry_and_comment_text_after_the_last_full_stop_is_kept()
+        Fresh()
+        F.load_arborcad_file(Tmp(".axc", "arborcad_pfx_22334_7", "TREE", "tag", "T1", "b_name", "Oak",
+                                 "TREE", "tag", "T2", "b_name", "Oak,Ash", "name", "Quercus,Fraxinus"), False)
+        Assert.Equal("tag#T1~name#Oak~", main_modw.data(0))
+        Assert.Equal("tag#T2~name#Oak (Quercus),Ash (Fraxinus)~", main_modw.data(1))
+        Fresh("AXdbt_901_01", "407", "res", "Ctag", "D101", "~", "Cpick_comments", "D120", "I#x~|P~^Ivy~", "~", "*H-1")
+        F.load_arborcad_file(Tmp(".axc", "arborcad_pfx_22334_7", "TREE", "tag", "T1", "comments", "Deadwood. Ivy. Lean to east"), False)
+        Assert.Equal("tag#T1~pick_comments#P^Ivy~comments#Deadwood. Lean to east~", main_modw.data(0))
+    End Sub
+
+    <Fact>
+    Public Sub Image_saved_over_itself_keeps_the_file()
+        Dim dA = IO.Path.Combine(IO.Path.GetTempPath(), "vt_a_" & Guid.NewGuid().ToString("N"))
+        Dim dB = IO.Path.Combine(IO.Path.GetTempPath(), "vt_b_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dA) : Directory.CreateDirectory(dB)
+        main_modw.database_LIVE_Npath = IO.Path.Combine(dA, "db.axd")
+        Dim img = IO.Path.Combine(dB, "pic.jpg")
+        Using b As New System.Drawing.Bitmap(20, 10)
+            b.Save(img, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim got As Object
+        Using a As New DialogAnswerer(DxfTests.Answers(img, img))
+            got = Run("load_image_pathh", "")
+        End Using
+        Assert.True(File.Exists(img))
+        Assert.Equal(img, got)
+    End Sub
+
+    <Fact>
     Public Sub Text_file_is_imported_by_its_filter()
         Fresh()
         Dim txt As String = Tmp(".csv", "tag,Height,Note", "T1,12,""a, b""", "T2,,x")

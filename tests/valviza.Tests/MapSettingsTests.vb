@@ -209,4 +209,29 @@ Public Class MapSettingsTests
         Assert.Equal(S, main_modw.mapsett(1))
         File.Delete(path)
     End Sub
+
+    <Fact>
+    Public Sub Rule_without_values_keeps_the_next_rule()
+        main_modw.unpack_layer_rules("a#bl3#")
+        main_modw.unpack_layer_rules(main_modw.repack_layer_rule())
+        Assert.Equal(2, main_modw.rule_count)
+        Assert.Equal("3", main_modw.rule_layer(1))
+    End Sub
+
+    <Fact>
+    Public Sub Rotation_angle_survives_the_map_options_in_a_comma_culture()
+        Dim old = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            main_modw.klr_mapsett()
+            main_modw.mapsett_count = 0 : main_modw.mapsett_current = -1 : main_modw.fields_count = 0
+            main_modw.mapsett_rot_angla = 12.5 : main_modw.mapsett_rot_flagg = True
+            Using f As New user_mapsett
+                f.Show() : f.Close()
+            End Using
+            Assert.Equal(12.5, main_modw.mapsett_rot_angla)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = old
+        End Try
+    End Sub
 End Class

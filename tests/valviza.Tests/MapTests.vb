@@ -100,6 +100,8 @@ Public Class MapTests
         Assert.Equal(-2.0, get_ofst_y_dub(180, 2), 9)
         calc_centre_double(2, 4, 6, 10)
         Assert.Equal(4.0, xx1) : Assert.Equal(7.0, yy1)
+        ' Two overlapping vertical edges on one x do not cross.
+        Assert.False(MPOLY.get_crossing_line(0, 0, 0, 4, 0, 3, 0, 1))
         ' Extents cover objects and sketch circles (grown by their radius), with y negated.
         Using f = NewMap()
             geometry_xyz(0) = "50x5y0z" : geometry_type(0) = 2 : geometry_rad(0) = 2 : geometry_countt = 1
@@ -319,6 +321,51 @@ Public Class MapTests
             Assert.Equal({"1 4 TREES", "1 6 TREES"}, Enumerable.Range(0, drawstak_count).Select(Function(i) drawstak_type(i) & " " & drawstak_diam(0, i) & " " & drawstak_layer(i)).ToArray())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Clone_after_read_diameter_is_unticked_adds_one_row_per_pick()
+        Using f = NewMap(), a As New DialogAnswerer(AddressOf Yes)
+            Force_read_DIAM_mode = True : MOD_PLOT_DIA_field = "Tag" : MOD_PLOT_DIA_FACTOR = 1
+            Using m As New mult_pick_mod
+                m.Show() : m.read_dia_cb.Checked = False : m.clone_cb.Checked = True : m.Button1.PerformClick()
+            End Using
+            Assert.False(Force_read_DIAM_mode)
+            SetMode(f, 1983)
+            xyz_pick_array(0, 0) = 40 : xyz_pick_array(1, 0) = 0 : xyz_pick_array(2, 0) = 0
+            xyz_pick_array(0, 1) = 50 : xyz_pick_array(1, 1) = 5 : xyz_pick_array(2, 1) = 0
+            xyz_pick_count = 2
+            Click(f.map_ml_fin_but)
+            CLONE_modar = False
+            Assert.Equal(4, data_count)
+            Assert.Equal("40x0y0z", Xyz(2)) : Assert.Equal("50x5y0z", Xyz(3))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Single_point_record_is_ringed_at_its_own_point()
+        Using f = NewMap()
+            map_units_factor = 10
+            Dim dme = GetType(Form1).GetMethod("draw_move_entity", NI)
+            decode_xyz_field_stringy("100x-50y0z200x-50y0z300x-50y0z", -1) : current_verticee = 0
+            dme.Invoke(f, {CShort(1)})
+            Assert.Equal(0, Marked(f, 40, 140, 60, 160))
+            decode_xyz_field_stringy("50x-150y0z", -1) : current_verticee = -1
+            dme.Invoke(f, {CShort(0)})
+            Assert.True(Marked(f, 40, 140, 60, 160) > 0)
+        End Using
+    End Sub
+
+    ''' <summary>Counts the pixels of the map box in the given screen box that are not background.</summary>
+    Private Shared Function Marked(f As Form1, x0 As Integer, y0 As Integer, x1 As Integer, y1 As Integer) As Integer
+        Dim bmp = CType(f.mpb.Image, Bitmap)
+        Dim n = 0
+        For x = x0 To x1
+            For y = y0 To y1
+                If bmp.GetPixel(x, y).ToArgb <> Color.WhiteSmoke.ToArgb Then n += 1
+            Next
+        Next
+        Return n
+    End Function
 
     <Fact>
     Public Sub Image_is_scaled_by_four_picks_and_cropped_to_file()

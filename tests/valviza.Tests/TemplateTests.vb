@@ -218,4 +218,70 @@ Public Class TemplateTests
         main_modw.update_fields_userdatar(0, 1, False)
         Assert.Equal("30", main_modw.fields_userdata(1))
     End Sub
+
+    <Fact>
+    Public Sub Custom_unit_factor_survives_the_field_editor()
+        blank_template()
+        main_modw.preset_blank_fields(0)
+        main_modw.fields_namee(0) = "h" : main_modw.fields_gridtitle(0) = "H" : main_modw.fields_edittitle(0) = "H"
+        main_modw.fields_typk(0) = 101 : main_modw.fields_unitz(0) = 0.5 : main_modw.fields_count = 1
+        main_modw.juga = New mod_form
+        main_modw.juga.Show()
+        main_modw.modification_index = 0
+        Using a As New DialogAnswerer(Function(f, t) answer_editor(f, "H"))
+            main_modw.juga.edi_but.PerformClick()
+        End Using
+        main_modw.juga.Button1.PerformClick()
+        Assert.Equal(0.5F, main_modw.fields_unitz(0))
+    End Sub
+
+    ''' <summary>Fields a and b (numbers) and f, a formula of the given steps, worked out over one record.</summary>
+    Private Shared Sub formula_over(formula As String, record As String)
+        blank_template()
+        For i As Integer = 0 To 2
+            main_modw.preset_blank_fields(i)
+        Next
+        main_modw.fields_namee(0) = "a" : main_modw.fields_typk(0) = 101
+        main_modw.fields_namee(1) = "b" : main_modw.fields_typk(1) = 101
+        main_modw.fields_namee(2) = "f" : main_modw.fields_typk(2) = 200 : main_modw.fields_controldata(2) = formula
+        main_modw.fields_count = 3
+        work_out(record)
+    End Sub
+
+    ''' <summary>Works the fields out over one record.</summary>
+    Private Shared Sub work_out(record As String)
+        ReDim main_modw.data(1)
+        main_modw.data(0) = record
+        main_modw.data_count = 1
+        main_modw.update_fields_userdatar(0, 1, False)
+    End Sub
+
+    <Fact>
+    Public Sub Formula_pairs_saved_and_current_lists_of_other_lengths_and_replaces_a_stored_result()
+        formula_over("eq#a@~srv#~eq#b@~asv#~use#~", "a#5~b#1,2,3~")
+        Assert.Equal("6", main_modw.fields_userdata(2))
+        formula_over("eq#a@~srv#~eq#b@~ssv#~use#~", "a#5~b#1,2,3~")
+        Assert.Equal("4", main_modw.fields_userdata(2))
+        formula_over("eq#a@~", "a#5~f#99~")
+        Assert.Equal("5", main_modw.fields_userdata(2))
+    End Sub
+
+    <Fact>
+    Public Sub Picked_items_change_only_the_variable_their_row_names()
+        blank_template()
+        main_modw.chk_array("varz", 2, 1, False)
+        main_modw.VARZz_name(0) = "rate" : main_modw.VARZz_DEFvaluee(0) = "2"
+        main_modw.VARZz_name(1) = "depth" : main_modw.VARZz_DEFvaluee(1) = "1"
+        main_modw.VARZz_count = 2
+        For i As Integer = 0 To 2
+            main_modw.preset_blank_fields(i)
+        Next
+        main_modw.fields_namee(0) = "sel" : main_modw.fields_typk(0) = 103 : main_modw.fields_VARZdatar(0) = "Oak#rate^-1*3~Ash#rate^-1*7~"
+        main_modw.fields_namee(1) = "r" : main_modw.fields_typk(1) = 555 : main_modw.fields_controldata(1) = "rate"
+        main_modw.fields_namee(2) = "d" : main_modw.fields_typk(2) = 555 : main_modw.fields_controldata(2) = "depth"
+        main_modw.fields_count = 3
+        work_out("sel#Oak,Ash~")
+        Assert.Equal("7", main_modw.fields_userdata(1))
+        Assert.Equal("1", main_modw.fields_userdata(2))
+    End Sub
 End Class
