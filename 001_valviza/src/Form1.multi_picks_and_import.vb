@@ -891,8 +891,8 @@ Partial Friend Class Form1
                             '20005/7/23
 
                             If xyz_pick_count <> 0 Then
-                                ' Each pick needs its own diameter. If the counts differ, no row
-                                ' is added, but the mode still ends below.
+                                ' With read diameter on, each pick needs its own diameter. If the
+                                ' counts differ, no row is added, but the mode still ends below.
                                 If Force_read_DIAM_mode = False OrElse xyz_pick_count = xyz_read_diam_count Then
 
                                     ' Picks are copied to xyz_array because xyz_pick_array is

@@ -225,10 +225,10 @@ Partial Module main_modw
                     If annotation_targ_y(a) * -1 > data_map_y2 Then data_map_y2 = annotation_targ_y(a) * -1
                 End If
 
-                    If annotation_box_x(a) < data_map_x1 Then data_map_x1 = annotation_box_x(a)
-                    If annotation_box_x(a) > data_map_x2 Then data_map_x2 = annotation_box_x(a)
-                    If annotation_box_y(a) * -1 < data_map_y1 Then data_map_y1 = annotation_box_y(a) * -1
-                    If annotation_box_y(a) * -1 > data_map_y2 Then data_map_y2 = annotation_box_y(a) * -1
+                If annotation_box_x(a) < data_map_x1 Then data_map_x1 = annotation_box_x(a)
+                If annotation_box_x(a) > data_map_x2 Then data_map_x2 = annotation_box_x(a)
+                If annotation_box_y(a) * -1 < data_map_y1 Then data_map_y1 = annotation_box_y(a) * -1
+                If annotation_box_y(a) * -1 > data_map_y2 Then data_map_y2 = annotation_box_y(a) * -1
 
             Next
         End If

@@ -220,16 +220,16 @@ Module table_template_mod
         Try
 
             Using bmp As New Bitmap(flop.Width, flop.Height)
-            draw_to_bitmapp(flop, bmp, 0, 0)
+                draw_to_bitmapp(flop, bmp, 0, 0)
 
 
-            If filenamea = "" Then
-                ' Passing True keeps the image on the clipboard after the program exits.
-                Clipboard.SetDataObject(bmp, True)
-            Else     'file
-                If IO.File.Exists(filenamea) Then IO.File.Delete(filenamea)
-                bmp.Save(filenamea, Imaging.ImageFormat.Png)
-            End If
+                If filenamea = "" Then
+                    ' Passing True keeps the image on the clipboard after the program exits.
+                    Clipboard.SetDataObject(bmp, True)
+                Else     'file
+                    If IO.File.Exists(filenamea) Then IO.File.Delete(filenamea)
+                    bmp.Save(filenamea, Imaging.ImageFormat.Png)
+                End If
             End Using
 
         Catch
