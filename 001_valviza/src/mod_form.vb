@@ -753,7 +753,8 @@ Friend Class mod_form
             If fields_count = 0 Then Return
             For i = 0 To fields_count - 1
                 ' The first rectangle containing the point wins. A click on the selected field
-                ' opens the editor; a click on any other field just selects it.
+                ' opens the editor, except for an XYZ field; a click on any other field just
+                ' selects it.
                 If fields_cont_rect(i).Contains(pt) Then
                     If modification_index = i Then
                         If fields_typk(i) <> 100 Then Edititarr()
