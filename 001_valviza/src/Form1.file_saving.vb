@@ -205,13 +205,6 @@ narks:
         Return False
     End Function
 
-    Private Sub close_sw_quietly()
-        Try
-            If sw IsNot Nothing Then sw.Close()
-        Catch
-        End Try
-    End Sub
-
     Private Sub save_dbase_raw(ByVal just_data As Boolean)
         Dim t As Integer
 

@@ -519,13 +519,11 @@ Partial Module main_modw
         tp = system_work_path & "\System\photo_log.axr"
         ' Any file error ends the listing quietly, which can leave the log missing or only partly
         ' written.
-        Dim sw_open As Boolean = False
         Try
             If System.IO.File.Exists(tp) = True Then System.IO.File.Delete(tp)
             If force_erase_and_quit = True Then Exit Sub
             If photo_Mainpath <> "" Then
                 If create_sw(tp) = True Then
-                    sw_open = True
                     Dim filu As String
                     filu = Dir(photo_Mainpath & "\*.*", FileAttribute.Normal)
                     Do
@@ -540,12 +538,7 @@ Partial Module main_modw
                 End If
             End If
         Catch
-            If sw_open = True Then
-                Try
-                    sw.Close()
-                Catch
-                End Try
-            End If
+            close_sw_quietly()
         End Try
     End Sub
     ''' <summary>

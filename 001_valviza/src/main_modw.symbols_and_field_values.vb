@@ -919,6 +919,13 @@ HJAAAA:
         End Try
     End Function
 
+    Friend Sub close_sw_quietly()
+        Try
+            If sw IsNot Nothing Then sw.Close()
+        Catch
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Text import/export filter files (Active\text_*_filters.axr): a "#name" line starts each
     ''' filter and the non-blank lines up to the next "#" line are its body, kept as lines ending

@@ -371,10 +371,7 @@ erep:
             sw.Close()
 
         Catch
-            Try
-                If sw IsNot Nothing Then sw.Close()
-            Catch
-            End Try
+            close_sw_quietly()
             save_true_mapdata = False : Exit Function
         End Try
 
