@@ -278,7 +278,7 @@ Partial Class Form1
         If data_count <= 0 Then Exit Sub
         If inf < 0 Then Exit Sub
         chk_array("data", (spaceneeded + 1), spaceneeded, False)
-        If inf < (data_count - 1) Then
+        If inf < data_count Then
             ' The loop runs from the top down so that each record is copied before its slot is
             ' written to.
             For i = (data_count - 1) To 0 Step -1

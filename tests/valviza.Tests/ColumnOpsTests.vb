@@ -201,6 +201,17 @@ Public Class ColumnOpsTests
         End Using
     End Sub
     <Fact>
+    Public Sub Copied_block_pasted_on_the_second_to_last_row_keeps_the_last_row()
+        Using f = load("name#r0~", "name#r1~", "name#r2~", "name#r3~")
+            main_modw.list_select_start = 0 : main_modw.list_select_end = 1
+            main_modw.list_select_stat_startt = True : main_modw.list_select_stat_end = True
+            click(f.CopyToolStripMenuItem)
+            main_modw.current_index = 2
+            click(f.ReplaceToolStripMenuItem)
+            Assert.Equal({"r0", "r1", "r0", "r1", "r3"}, Enumerable.Range(0, main_modw.data_count).Select(Function(i) v(i, 1)).ToArray())
+        End Using
+    End Sub
+    <Fact>
     Public Sub Column_targets_leave_out_formula_variable_table_xyz_tick_and_date_fields()
         main_modw.chk_field_arrayyy(9, True, 0)
         Dim typs() As Short = {100, 200, 202, 555, 557, 120, 300, 101, 105}
