@@ -43,6 +43,12 @@ Friend Class mod_form
     Friend Hfields_sortedd(fields_count) As Boolean
     Friend Hfields_PreFILLdatar(fields_count) As String
     Friend Hfields_VARZdata(fields_count) As String
+    ''' <summary>
+    ''' Copies of the RESOURCE_* arrays taken at Load, put back with the fields on Cancel.
+    ''' </summary>
+    Dim HRESOURCE_countt As Integer = 0
+    Dim HRESOURCE_name(), HRESOURCE_datar(), HRESOURCE_auxx(), HRESOURCE_fieldNAME() As String
+    Dim HRESOURCE_fieldTYPE() As Short
 
     Private Sub Button10_Click(sender As System.Object, e As System.EventArgs) Handles Button10.Click
         gp_return_text = ""
@@ -330,7 +336,11 @@ Friend Class mod_form
                     Return
                 End If
                 ' The live list is rebuilt from the snapshot and fields_count is recounted from
-                ' zero, so fields added during the session are dropped.
+                ' zero, so fields added during the session are dropped. The resources go back to
+                ' their copies too, as deleting a type 557 field purges its resources at once.
+                RESOURCE_countt = HRESOURCE_countt
+                RESOURCE_name = HRESOURCE_name : RESOURCE_datar = HRESOURCE_datar : RESOURCE_auxx = HRESOURCE_auxx
+                RESOURCE_fieldNAME = HRESOURCE_fieldNAME : RESOURCE_fieldTYPE = HRESOURCE_fieldTYPE
                 chk_field_arrayyy(Hfields_count, True, 0)
                 fields_count = 0
                 If Hfields_count <> 0 Then
@@ -380,6 +390,10 @@ Friend Class mod_form
 
         modification_index = -1
         Hfields_count = 0
+        HRESOURCE_countt = RESOURCE_countt
+        HRESOURCE_name = CType(RESOURCE_name.Clone(), String()) : HRESOURCE_datar = CType(RESOURCE_datar.Clone(), String())
+        HRESOURCE_auxx = CType(RESOURCE_auxx.Clone(), String()) : HRESOURCE_fieldNAME = CType(RESOURCE_fieldNAME.Clone(), String())
+        HRESOURCE_fieldTYPE = CType(RESOURCE_fieldTYPE.Clone(), Short())
         If fields_count = 0 Then
         Else
             ' With no fields the selection stays -1, which leaves Edit, Mandatory and Divider

@@ -127,6 +127,28 @@ Public Class TemplateTests
         Assert.Contains("Result:" & vbTab & "5", outp)
     End Sub
 
+    <Fact>
+    Public Sub Deleted_table_field_gets_its_table_back_when_the_editor_is_cancelled()
+        blank_template()
+        main_modw.preset_blank_fields(0)
+        main_modw.fields_namee(0) = "hab" : main_modw.fields_typk(0) = 557 : main_modw.fields_count = 1
+        table_template_mod.RESOURCE_countt = 0
+        main_modw.chk_array("resource", 1, 1, False)
+        table_template_mod.RESOURCE_name(0) = "Table1" : table_template_mod.RESOURCE_datar(0) = "$%&Good^~"
+        table_template_mod.RESOURCE_fieldTYPE(0) = 557 : table_template_mod.RESOURCE_fieldNAME(0) = "hab"
+        table_template_mod.RESOURCE_countt = 1
+        main_modw.juga = New mod_form
+        main_modw.juga.Show()
+        main_modw.modification_index = 0
+        Using a As New DialogAnswerer()
+            main_modw.juga.Button24.PerformClick()
+            Assert.Equal(0, table_template_mod.RESOURCE_countt)
+            main_modw.juga.Button3.PerformClick()
+        End Using
+        Assert.Equal({"hab", "Table1", "$%&Good^~"}, {main_modw.fields_namee(0), table_template_mod.RESOURCE_name(0), table_template_mod.RESOURCE_datar(0)})
+        Assert.Equal(1, table_template_mod.RESOURCE_countt)
+    End Sub
+
     Private Shared Function answer_file(f As Form, path As String) As Boolean
         If Not f.GetType().FullName.Contains("CommonDialog") Then Return False
         For Each c As Control In f.Controls
