@@ -296,8 +296,10 @@ Partial Friend Class dxf_form
                 If liplayy(i2) = current_nlayers Then GoTo nucko2 'check different layer
                 If nlayers_stata(liplayy(i2)) = False Then GoTo nucko2 'don't check if layer off
                 If lipkode(i2) <> 63 Then GoTo nucko2
+                xx1 = lipod_xy_stak(0, lipodixx(i1) + 1) : yy1 = lipod_xy_stak(1, lipodixx(i1) + 1)
+                xx2 = lipod_xy_stak(0, lipodixx(i2) + 2) : yy2 = lipod_xy_stak(1, lipodixx(i2) + 2)
                 xx1 = Math.Abs(xx2 - xx1) : yy1 = Math.Abs(yy2 - yy1)
-                If xx1 = 7 And yy1 = 0.5 Then Exit For
+                If xx1 = 7 And yy1 = 0.5 Then tp = lipod_texti(lipod_xy_stak(0, lipodixx(i2) + 1)) : Exit For
 nucko2:     Next i2
             If dlang <> "" Then dlang = dlang & ffx
             dlang = dlang & tp
@@ -307,8 +309,10 @@ nucko2:     Next i2
                 If liplayy(i2) = current_nlayers Then GoTo nucko3 'check different layer
                 If nlayers_stata(liplayy(i2)) = False Then GoTo nucko3 'don't check if layer off
                 If lipkode(i2) <> 63 Then GoTo nucko3
+                xx1 = lipod_xy_stak(0, lipodixx(i1) + 1) : yy1 = lipod_xy_stak(1, lipodixx(i1) + 1)
+                xx2 = lipod_xy_stak(0, lipodixx(i2) + 2) : yy2 = lipod_xy_stak(1, lipodixx(i2) + 2)
                 xx1 = Math.Abs(xx2 - xx1) : yy1 = Math.Abs(yy2 - yy1)
-                If xx1 = 7 And yy1 = 1 Then Exit For
+                If xx1 = 7 And yy1 = 1 Then tp = lipod_texti(lipod_xy_stak(0, lipodixx(i2) + 1)) : Exit For
 nucko3:     Next i2
             If dlang <> "" Then dlang = dlang & ffx
             dlang = dlang & tp

@@ -205,6 +205,31 @@ Public Class DxfTests
     End Sub
 
     <Fact>
+    Public Sub Csv_export_lists_the_labels_set_beside_each_item_of_the_layer_in_both_programs()
+        Dim dxf As String = "0;SECTION;2;HEADER;9;$ACADVER;1;AC1015;0;ENDSEC;0;SECTION;2;TABLES;0;TABLE;2;LAYER;70;2;" &
+            "0;LAYER;100;AcDbLayerTableRecord;2;Trees;70;0;62;3;" &
+            "0;LAYER;100;AcDbLayerTableRecord;2;Labels;70;0;62;1;0;ENDTAB;0;ENDSEC;0;SECTION;2;ENTITIES;" &
+            "0;CIRCLE;100;AcDbEntity;8;Trees;100;AcDbCircle;10;100;20;200;30;0;40;2;" &
+            "0;CIRCLE;100;AcDbEntity;8;Trees;100;AcDbCircle;10;50;20;50;30;0;40;2;" &
+            "0;TEXT;100;AcDbEntity;8;Labels;100;AcDbText;10;107;20;200.5;30;0;40;0.5;1;T1;50;0;" &
+            "0;TEXT;100;AcDbEntity;8;Labels;100;AcDbText;10;107;20;201;30;0;40;0.5;1;Oak;50;0;0;ENDSEC;0;EOF"
+        For Each f As Form In New Form() {New dxf_form, New Map_Interface.file_mod_form}
+            Dim p As String = TempFile(".dxf")
+            File.WriteAllText(p, Join(dxf.Split(";"c), vbCrLf) & vbCrLf)
+            Click(f, "OpenDXFMapFileToolStripMenuItem", p, TempFile(".axm"))
+            Clipboard.Clear()
+            CType(Ctl(f, "laya_cb"), ListBox).SelectedIndex = 0
+            ' The button is hidden in both designers, so its Click is raised directly.
+            Using a As New DialogAnswerer()
+                Inv(Ctl(f, "Button12"), "OnClick", EventArgs.Empty)
+            End Using
+            Assert.Equal("T1*Oak" & vbCrLf, Clipboard.GetText())
+            f.Dispose()
+        Next
+        main_modw.database_LIVE_Npath = ""
+    End Sub
+
+    <Fact>
     Public Sub Layer_tools_erase_inside_box_convert_polylines_and_remove_a_layer()
         Using f As New dxf_form
             OpenSmallDxf(f)
