@@ -870,8 +870,15 @@ Partial Friend Class Form1
             work_scale_y_ext = Math.Abs(work_scale_y_ext)
             work_scale_xx = Math.Abs(work_scale_xx)
             work_scale_yy = Math.Abs(work_scale_yy)
+            ' A zero span on either axis leaves no finite scale, so the image is left as it was.
+            If work_scale_x_ext = 0 Or work_scale_y_ext = 0 Or work_scale_xx = 0 Or work_scale_yy = 0 Then
+                do_msgboz("Input error - the points of each pair must differ in both X and Y", "", 0, "")
+                reset_map_interface(False, True, True, True, True)
+                disp_screens(False, False, True)
+                Exit Sub
+            End If
             ' New scale is the map span divided by the image span. Example: 150 map units over 50
-            ' image units gives scale 3. A zero span on either axis leaves no finite scale.
+            ' image units gives scale 3.
             map_bitmap_scale_x(map_bitmapp_currentt) = work_scale_xx / work_scale_x_ext
             map_bitmap_scale_y(map_bitmapp_currentt) = work_scale_yy / work_scale_y_ext
 

@@ -389,6 +389,10 @@ Public Class MapTests
             Assert.Equal(2.0, map_bitmap_scale_y(0), 9)
             Assert.Equal(230.0, map_bitmap_x(0), 9)
             Assert.Equal(140.0, map_bitmap_y(0), 9)
+            ' Two image points on one horizontal line give no y scale, and the image stays as it is.
+            Click(f.ima_scale4_cms)
+            Pick(f, 10, 10) : Pick(f, 30, 10) : Pick(f, 50, 60) : Pick(f, 90, 80)
+            Assert.Equal({2.0, 2.0, 230.0, 140.0}, {map_bitmap_scale_x(0), map_bitmap_scale_y(0), map_bitmap_x(0), map_bitmap_y(0)})
             ' Crop: the left edge (x 30) is dragged 100 map units, 50 pixels, in.
             Click(f.ima_crop_cms)
             Assert.Equal(8880, Mode(f))
